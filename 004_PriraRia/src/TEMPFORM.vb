@@ -1,0 +1,6 @@
+''' <summary>
+''' All controls come from the designer partial; tabctrlMain starts hidden.
+''' </summary>
+Public Class TEMPFORM
+
+End Class

@@ -1,0 +1,247 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ctlPictureBoxMeasure
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctlPictureBoxMeasure))
+        Me.pnlBorder = New System.Windows.Forms.Panel()
+        Me.pnlPictureBox = New PriraRia.ctlPanelDoubleBuffer()
+        Me.btnPanRight = New System.Windows.Forms.Button()
+        Me.imgListButtons = New System.Windows.Forms.ImageList(Me.components)
+        Me.btnPanDown = New System.Windows.Forms.Button()
+        Me.btnPanUp = New System.Windows.Forms.Button()
+        Me.btnPanLeft = New System.Windows.Forms.Button()
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.tbBtnZoomAndPan = New System.Windows.Forms.ToolStripButton()
+        Me.tbBtnZoomIn = New System.Windows.Forms.ToolStripButton()
+        Me.tbBtnZoomOut = New System.Windows.Forms.ToolStripButton()
+        Me.tbBtnZoomExtents = New System.Windows.Forms.ToolStripButton()
+        Me.btBtnPanOrigin = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tbBtnAddMeasureUnit = New System.Windows.Forms.ToolStripButton()
+        Me.tbBtnRemoveMeasureUnit = New System.Windows.Forms.ToolStripButton()
+        Me.tbLblLengthMeasureUnit = New System.Windows.Forms.ToolStripLabel()
+        Me.pnlBorder.SuspendLayout()
+        Me.ToolStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'pnlBorder
+        '
+        Me.pnlBorder.BackColor = System.Drawing.Color.White
+        Me.pnlBorder.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pnlBorder.Controls.Add(Me.pnlPictureBox)
+        Me.pnlBorder.Controls.Add(Me.btnPanRight)
+        Me.pnlBorder.Controls.Add(Me.btnPanDown)
+        Me.pnlBorder.Controls.Add(Me.btnPanUp)
+        Me.pnlBorder.Controls.Add(Me.btnPanLeft)
+        Me.pnlBorder.Location = New System.Drawing.Point(0, 25)
+        Me.pnlBorder.Name = "pnlBorder"
+        Me.pnlBorder.Size = New System.Drawing.Size(600, 340)
+        Me.pnlBorder.TabIndex = 11
+        '
+        'pnlPictureBox
+        '
+        Me.pnlPictureBox.BackColor = System.Drawing.Color.White
+        Me.pnlPictureBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pnlPictureBox.Location = New System.Drawing.Point(16, 16)
+        Me.pnlPictureBox.Margin = New System.Windows.Forms.Padding(0)
+        Me.pnlPictureBox.Name = "pnlPictureBox"
+        Me.pnlPictureBox.Size = New System.Drawing.Size(568, 308)
+        Me.pnlPictureBox.TabIndex = 15
+        '
+        'btnPanRight
+        '
+        Me.btnPanRight.BackColor = System.Drawing.SystemColors.ControlDark
+        Me.btnPanRight.ImageIndex = 3
+        Me.btnPanRight.ImageList = Me.imgListButtons
+        Me.btnPanRight.Location = New System.Drawing.Point(584, 158)
+        Me.btnPanRight.Margin = New System.Windows.Forms.Padding(0)
+        Me.btnPanRight.Name = "btnPanRight"
+        Me.btnPanRight.Size = New System.Drawing.Size(16, 40)
+        Me.btnPanRight.TabIndex = 14
+        Me.btnPanRight.UseVisualStyleBackColor = False
+        '
+        'imgListButtons
+        '
+        Me.imgListButtons.ImageStream = CType(resources.GetObject("imgListButtons.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.imgListButtons.TransparentColor = System.Drawing.Color.Transparent
+        Me.imgListButtons.Images.SetKeyName(0, "")
+        Me.imgListButtons.Images.SetKeyName(1, "")
+        Me.imgListButtons.Images.SetKeyName(2, "")
+        Me.imgListButtons.Images.SetKeyName(3, "")
+        '
+        'btnPanDown
+        '
+        Me.btnPanDown.BackColor = System.Drawing.SystemColors.ControlDark
+        Me.btnPanDown.ImageIndex = 1
+        Me.btnPanDown.ImageList = Me.imgListButtons
+        Me.btnPanDown.Location = New System.Drawing.Point(280, 324)
+        Me.btnPanDown.Name = "btnPanDown"
+        Me.btnPanDown.Size = New System.Drawing.Size(40, 16)
+        Me.btnPanDown.TabIndex = 13
+        Me.btnPanDown.UseVisualStyleBackColor = False
+        '
+        'btnPanUp
+        '
+        Me.btnPanUp.BackColor = System.Drawing.SystemColors.ControlDark
+        Me.btnPanUp.ImageIndex = 0
+        Me.btnPanUp.ImageList = Me.imgListButtons
+        Me.btnPanUp.Location = New System.Drawing.Point(280, 0)
+        Me.btnPanUp.Margin = New System.Windows.Forms.Padding(0)
+        Me.btnPanUp.Name = "btnPanUp"
+        Me.btnPanUp.Size = New System.Drawing.Size(40, 16)
+        Me.btnPanUp.TabIndex = 11
+        Me.btnPanUp.UseVisualStyleBackColor = False
+        '
+        'btnPanLeft
+        '
+        Me.btnPanLeft.BackColor = System.Drawing.SystemColors.ControlDark
+        Me.btnPanLeft.ImageIndex = 2
+        Me.btnPanLeft.ImageList = Me.imgListButtons
+        Me.btnPanLeft.Location = New System.Drawing.Point(0, 158)
+        Me.btnPanLeft.Margin = New System.Windows.Forms.Padding(0)
+        Me.btnPanLeft.Name = "btnPanLeft"
+        Me.btnPanLeft.Size = New System.Drawing.Size(16, 40)
+        Me.btnPanLeft.TabIndex = 12
+        Me.btnPanLeft.UseVisualStyleBackColor = False
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.AutoSize = False
+        Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.None
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbBtnZoomAndPan, Me.tbBtnZoomIn, Me.tbBtnZoomOut, Me.tbBtnZoomExtents, Me.btBtnPanOrigin, Me.ToolStripSeparator1, Me.tbBtnAddMeasureUnit, Me.tbBtnRemoveMeasureUnit, Me.tbLblLengthMeasureUnit})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(600, 25)
+        Me.ToolStrip1.TabIndex = 12
+        Me.ToolStrip1.Text = "ToolStrip1"
+        '
+        'tbBtnZoomAndPan
+        '
+        Me.tbBtnZoomAndPan.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tbBtnZoomAndPan.Image = CType(resources.GetObject("tbBtnZoomAndPan.Image"), System.Drawing.Image)
+        Me.tbBtnZoomAndPan.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tbBtnZoomAndPan.Name = "tbBtnZoomAndPan"
+        Me.tbBtnZoomAndPan.Size = New System.Drawing.Size(23, 22)
+        Me.tbBtnZoomAndPan.Text = "Zoom && Pan"
+        '
+        'tbBtnZoomIn
+        '
+        Me.tbBtnZoomIn.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tbBtnZoomIn.Image = CType(resources.GetObject("tbBtnZoomIn.Image"), System.Drawing.Image)
+        Me.tbBtnZoomIn.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tbBtnZoomIn.Name = "tbBtnZoomIn"
+        Me.tbBtnZoomIn.Size = New System.Drawing.Size(23, 22)
+        Me.tbBtnZoomIn.Text = "Zoom In"
+        '
+        'tbBtnZoomOut
+        '
+        Me.tbBtnZoomOut.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tbBtnZoomOut.Image = CType(resources.GetObject("tbBtnZoomOut.Image"), System.Drawing.Image)
+        Me.tbBtnZoomOut.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tbBtnZoomOut.Name = "tbBtnZoomOut"
+        Me.tbBtnZoomOut.Size = New System.Drawing.Size(23, 22)
+        Me.tbBtnZoomOut.Text = "Zoom Out"
+        '
+        'tbBtnZoomExtents
+        '
+        Me.tbBtnZoomExtents.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tbBtnZoomExtents.Image = CType(resources.GetObject("tbBtnZoomExtents.Image"), System.Drawing.Image)
+        Me.tbBtnZoomExtents.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tbBtnZoomExtents.Name = "tbBtnZoomExtents"
+        Me.tbBtnZoomExtents.Size = New System.Drawing.Size(23, 22)
+        Me.tbBtnZoomExtents.Text = "Zoom Extents"
+        '
+        'btBtnPanOrigin
+        '
+        Me.btBtnPanOrigin.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btBtnPanOrigin.Image = CType(resources.GetObject("btBtnPanOrigin.Image"), System.Drawing.Image)
+        Me.btBtnPanOrigin.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btBtnPanOrigin.Name = "btBtnPanOrigin"
+        Me.btBtnPanOrigin.Size = New System.Drawing.Size(23, 22)
+        Me.btBtnPanOrigin.Text = "Pan Origin"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 25)
+        '
+        'tbBtnAddMeasureUnit
+        '
+        Me.tbBtnAddMeasureUnit.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tbBtnAddMeasureUnit.Image = CType(resources.GetObject("tbBtnAddMeasureUnit.Image"), System.Drawing.Image)
+        Me.tbBtnAddMeasureUnit.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tbBtnAddMeasureUnit.Name = "tbBtnAddMeasureUnit"
+        Me.tbBtnAddMeasureUnit.Size = New System.Drawing.Size(23, 22)
+        Me.tbBtnAddMeasureUnit.Text = "Add measure unit mode"
+        '
+        'tbBtnRemoveMeasureUnit
+        '
+        Me.tbBtnRemoveMeasureUnit.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tbBtnRemoveMeasureUnit.Image = CType(resources.GetObject("tbBtnRemoveMeasureUnit.Image"), System.Drawing.Image)
+        Me.tbBtnRemoveMeasureUnit.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.tbBtnRemoveMeasureUnit.Name = "tbBtnRemoveMeasureUnit"
+        Me.tbBtnRemoveMeasureUnit.Size = New System.Drawing.Size(23, 22)
+        Me.tbBtnRemoveMeasureUnit.Text = "Remove measure unit"
+        '
+        'tbLblLengthMeasureUnit
+        '
+        Me.tbLblLengthMeasureUnit.Name = "tbLblLengthMeasureUnit"
+        Me.tbLblLengthMeasureUnit.Size = New System.Drawing.Size(182, 22)
+        Me.tbLblLengthMeasureUnit.Text = "Length of measure unit in metres"
+        '
+        'ctlPictureBoxMeasure
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Controls.Add(Me.pnlBorder)
+        Me.MinimumSize = New System.Drawing.Size(600, 365)
+        Me.Name = "ctlPictureBoxMeasure"
+        Me.Size = New System.Drawing.Size(600, 365)
+        Me.pnlBorder.ResumeLayout(False)
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents pnlBorder As System.Windows.Forms.Panel
+    Friend WithEvents btnPanRight As System.Windows.Forms.Button
+    Friend WithEvents btnPanDown As System.Windows.Forms.Button
+    Friend WithEvents pnlPictureBox As PriraRia.ctlPanelDoubleBuffer
+    Friend WithEvents btnPanUp As System.Windows.Forms.Button
+    Friend WithEvents btnPanLeft As System.Windows.Forms.Button
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tbBtnZoomAndPan As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbBtnZoomIn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbBtnZoomOut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbBtnZoomExtents As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btBtnPanOrigin As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbBtnAddMeasureUnit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbBtnRemoveMeasureUnit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbLblLengthMeasureUnit As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents imgListButtons As System.Windows.Forms.ImageList
+
+End Class

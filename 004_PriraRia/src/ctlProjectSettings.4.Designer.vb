@@ -1,0 +1,4 @@
+Partial Class ctlProjectSettings
+    Inherits System.Windows.Forms.UserControl
+
+End Class

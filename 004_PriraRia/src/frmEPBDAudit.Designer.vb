@@ -1,0 +1,82 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmEPBDAudit
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+    Friend WithEvents ctlEPBDAudit As PriraRia.ctlEPBDAudit
+    Friend WithEvents cmdCancel As System.Windows.Forms.Button
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.ctlEPBDAudit = New PriraRia.ctlEPBDAudit
+        Me.cmdCancel = New System.Windows.Forms.Button
+        Me.cmdOK = New System.Windows.Forms.Button
+        Me.HelpProvider1 = New System.Windows.Forms.HelpProvider
+        Me.SuspendLayout()
+        '
+        'ctlEPBDAudit
+        '
+        Me.ctlEPBDAudit.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.ctlEPBDAudit.Location = New System.Drawing.Point(8, 8)
+        Me.ctlEPBDAudit.Name = "ctlEPBDAudit"
+        Me.ctlEPBDAudit.Size = New System.Drawing.Size(680, 496)
+        Me.ctlEPBDAudit.TabIndex = 0
+        '
+        'cmdCancel
+        '
+        Me.cmdCancel.BackColor = System.Drawing.SystemColors.Control
+        Me.cmdCancel.Location = New System.Drawing.Point(384, 520)
+        Me.cmdCancel.Name = "cmdCancel"
+        Me.cmdCancel.Size = New System.Drawing.Size(216, 32)
+        Me.cmdCancel.TabIndex = 7
+        Me.cmdCancel.Text = "&Cancel"
+        Me.cmdCancel.UseVisualStyleBackColor = False
+        '
+        'cmdOK
+        '
+        Me.cmdOK.BackColor = System.Drawing.SystemColors.Control
+        Me.cmdOK.Location = New System.Drawing.Point(120, 520)
+        Me.cmdOK.Name = "cmdOK"
+        Me.cmdOK.Size = New System.Drawing.Size(216, 32)
+        Me.cmdOK.TabIndex = 6
+        Me.cmdOK.Text = "&OK"
+        Me.cmdOK.UseVisualStyleBackColor = False
+        '
+        'frmEPBDAudit
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.CancelButton = Me.cmdCancel
+        Me.ClientSize = New System.Drawing.Size(696, 565)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.cmdCancel)
+        Me.Controls.Add(Me.cmdOK)
+        Me.Controls.Add(Me.ctlEPBDAudit)
+        Me.HelpProvider1.SetHelpKeyword(Me, "EPBD_AUDIT_window.htm")
+        Me.HelpProvider1.SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.Topic)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmEPBDAudit"
+        Me.HelpProvider1.SetShowHelp(Me, True)
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "EPBD Audit"
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class
