@@ -19,7 +19,7 @@ Public Class clsGlassType
     Private m_VisSolarTrans As Single
     Private m_CoatingID As Integer = 1      '1=uncoated, 2=coated
 
-    Public Sub CleanUp()
+    Public Sub CleanUp() Implements basRenaming.ICCBaseObject.CleanUp
 
         m_sName = Nothing
         m_sGlazing = Nothing

@@ -95,7 +95,7 @@ Public Class clsTSC
         Return pNewResult
     End Function
 
-    Public Sub CleanUp()
+    Public Sub CleanUp() Implements basRenaming.ICCBaseObject.CleanUp
 
         m_Name = Nothing
         m_Type = Nothing

@@ -5,7 +5,7 @@ Imports System.IO
 ''' assessment type produces, and builds the paths of the calculation's input, log, key and report
 ''' files.
 ''' </summary>
-Module basSBEMOutput
+Partial Module basSBEMOutput
 
 
     ''' <summary>

@@ -5,7 +5,7 @@ Imports System.Collections.Generic
 Imports System.Text
 Imports System.Text.RegularExpressions
 
-Module basSBEMOutput
+Partial Module basSBEMOutput
 
 #Region "Constants"
 

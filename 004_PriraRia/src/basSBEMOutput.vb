@@ -7,10 +7,7 @@ Partial Module basSBEMOutput
 
     Private Const PREFIX_HVAC_SYSTEM As String = "HVACTYPE - "
 
-    Private Const LINE_END As String = ControlChars.CrLf
-    Private Const SBEM_SECTION_BREAK As String = "   .." & ControlChars.CrLf
 
-    Public g_bForceWatermarked As Boolean = False
 
     Public Sub CreateSBEMInputFile(ByRef pOutCancelled As Boolean)
 

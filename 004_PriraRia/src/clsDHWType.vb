@@ -66,7 +66,7 @@ Friend Class clsDHWType
             m_DHWBivalentData = value
         End Set
     End Property
-    Public Sub CleanUp()
+    Public Sub CleanUp() Implements basRenaming.ICCBaseObject.CleanUp
         m_sName = Nothing
         m_sHeatGenType = Nothing
         m_sFuelType = Nothing
@@ -168,7 +168,7 @@ Friend Class clsDHWType
 
     End Sub
 
-    Public Property Name() As String
+    Public Property Name() As String Implements basRenaming.ICCBaseObject.Name
         Get
             Name = m_sName
         End Get

@@ -1689,7 +1689,7 @@ failcase:
         End Get
     End Property
 
-    Public Sub CleanUp()
+    Public Sub CleanUp() Implements basRenaming.ICCBaseObject.CleanUp
 
         'GENERATED CODE: MAIN STRINGS
         m_sName = Nothing

@@ -215,7 +215,7 @@ Friend Class clsSES
     End Property
 
 
-    Public Sub CleanUp()
+    Public Sub CleanUp() Implements basRenaming.ICCBaseObject.CleanUp
         m_sName = Nothing
         m_sDHWGen = Nothing
         m_sOrientation = Nothing

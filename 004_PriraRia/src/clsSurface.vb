@@ -404,7 +404,7 @@ Public Class clsSurface
     Public Sub RemoveExtraThermalBridgeSetting(ByVal ArrayListNumber As Integer)
         m_ExtraThermalBridgeSettingsArraylist.RemoveAt(ArrayListNumber - 1)
     End Sub
-    Public ReadOnly Property Name() As String
+    Public ReadOnly Property Name() As String Implements IExternalInternalConstructionNames.Name
         Get
             Return "Surface"
         End Get

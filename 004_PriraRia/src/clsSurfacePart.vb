@@ -481,7 +481,7 @@ Public Class clsSurfacePart
 
 #Region " Properties "
 
-    ReadOnly Property Name() As String
+    ReadOnly Property Name() As String Implements IExternalInternalConstructionNames.Name
         Get
             Dim pNameLocal As String = "Part " & Trim(Str(m_PartNumber))
             Return pNameLocal

@@ -16,7 +16,7 @@ Class clsWindGen
     ' area of the wind generator
     Private m_Area As Single
     '==============================================================================
-    Public Sub CleanUp()
+    Public Sub CleanUp() Implements ICCBaseObject.CleanUp
         m_sName = Nothing
         m_sTerrainType = Nothing
     End Sub

@@ -7,7 +7,7 @@ Imports PriraRia.GpcWrapper
 
 Public Class clsZone
     Inherits SYTAREXBaseObject
-    Implements IDisposable
+    Implements IDisposable, basRenaming.ICCBaseObject
 
     Private m_UniqueID As Integer = basGlobal.UNIQUEID_GetNext_ZONE() 'Take from parent layer
     Private m_ZoneGUID As Guid = Guid.NewGuid()                'GUID used for 'Find using IES to ensure a unique zone is found
@@ -3022,7 +3022,7 @@ End Sub
 
     End Function
 
-    Public Sub CleanUp()
+    Public Sub CleanUp() Implements basRenaming.ICCBaseObject.CleanUp
         m_ZoneName = Nothing
         m_ZoneGUID = Nothing
         m_HVACTypeName = Nothing
@@ -3845,7 +3845,7 @@ End Sub
   End Property
 
 
-  Public Property Name() As String
+  Public Property Name() As String Implements basRenaming.ICCBaseObject.Name
     Get
       Return m_ZoneName
     End Get

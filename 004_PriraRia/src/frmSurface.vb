@@ -79,14 +79,6 @@ Partial Public Class frmSurface
     ''' </summary>
     Dim m_CurrentMode As enumMode
 
-    ''' <summary>
-    ''' Only the two pointer modes are listed here. Creating rectangular or freehand openings and
-    ''' TSCs is tracked by the separate Boolean create states, not by this enum.
-    ''' </summary>
-    Enum enumMode
-        Selection
-        Move
-    End Enum
 
     Dim m_Cursor As System.Windows.Forms.Cursor
 

@@ -1224,7 +1224,7 @@ Public Class gGlobalValidatedTextBoxCntrl
         Return xErrorMsg
     End Function
 
-    Public Sub SetMessage(ByVal pMessageKind As gGlobalValueCntrlM.egGlobalMessageKind, ByVal pMessage As String)
+    Public Sub SetMessage(ByVal pMessageKind As gGlobalValueCntrlM.egGlobalMessageKind, ByVal pMessage As String) Implements gGlobalValueCntrlContainedCntrlInterface.SetMessage
         Dim xMsg As String
 
 
@@ -1264,7 +1264,7 @@ Public Class gGlobalValidatedTextBoxCntrl
 
     End Sub
 
-    Public Sub ClearMessage()
+    Public Sub ClearMessage() Implements gGlobalValueCntrlContainedCntrlInterface.ClearMessage
 
         _message = ""
         _messageKind = gGlobalValueCntrlM.egGlobalMessageKind.Cleared
@@ -2317,7 +2317,7 @@ Public Class gGlobalValidatedTextBoxCntrl
         Return xDecimal
     End Function
 
-    Public Function GetIconForDesignTime() As System.Drawing.Icon
+    Public Function GetIconForDesignTime() As System.Drawing.Icon Implements gGlobalValueCntrlContainedCntrlInterface.GetIconForDesignTime
         Dim xIconObject As System.Resources.ResourceManager
         Dim xIcon As Icon
 

@@ -327,6 +327,10 @@ Namespace uk.co.prirerel.secure
         End Function
     End Class
     
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub Check_Assessor_CreditsCompletedEventHandler(ByVal sender As Object, ByVal e As Check_Assessor_CreditsCompletedEventArgs)
+    
     ''' <summary>
     ''' Event arguments for Check_Assessor_CreditsAsync. Read Error or Cancelled before Result.
     ''' </summary>
@@ -355,6 +359,10 @@ Namespace uk.co.prirerel.secure
         End Property
     End Class
     
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub Decrement_Assessor_CreditCompletedEventHandler(ByVal sender As Object, ByVal e As Decrement_Assessor_CreditCompletedEventArgs)
+    
     ''' <summary>
     ''' Event arguments for Decrement_Assessor_CreditAsync. Result throws when the call failed or
     ''' was cancelled.
@@ -379,6 +387,10 @@ Namespace uk.co.prirerel.secure
             End Get
         End Property
     End Class
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub Check_CreditUsage_SuccessfulCompletedEventHandler(ByVal sender As Object, ByVal e As Check_CreditUsage_SuccessfulCompletedEventArgs)
     
     ''' <summary>
     ''' Event arguments for Check_CreditUsage_SuccessfulAsync. Result throws when the call failed or
@@ -405,6 +417,10 @@ Namespace uk.co.prirerel.secure
         End Property
     End Class
     
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub Check_Account_ActiveCompletedEventHandler(ByVal sender As Object, ByVal e As Check_Account_ActiveCompletedEventArgs)
+    
     ''' <summary>
     ''' Event arguments for Check_Account_ActiveAsync. Result throws when the call failed or was
     ''' cancelled.
@@ -429,6 +445,10 @@ Namespace uk.co.prirerel.secure
             End Get
         End Property
     End Class
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub Check_Charged_per_calculationCompletedEventHandler(ByVal sender As Object, ByVal e As Check_Charged_per_calculationCompletedEventArgs)
     
     ''' <summary>
     ''' Event arguments for Check_Charged_per_calculationAsync. Result throws when the call failed
