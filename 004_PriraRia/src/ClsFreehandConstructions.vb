@@ -295,6 +295,11 @@ Public Class clsFreehandZoneConstruction
         End Get
     End Property
 
+    '''<summary>The zone's last vertex on its layer (abstract), where the rubber line starts.</summary>
+    Public Function ptLastLayerPoint(ByVal Grid As clsGrid, ByVal Transforms As clsTransforms) As PointF
+        Return Me.RubberLineStart(Grid, Transforms)
+    End Function
+
     Public Sub New(ByVal Grid As clsGrid, ByVal Transforms As clsTransforms, ByVal x As Single, ByVal y As Single, ByVal iLayerNumber As Integer, ByVal ZoneColour As Color)
 
         ' This constructor is called only when a user performs the first "OnMouseDown" for a freehand zone.

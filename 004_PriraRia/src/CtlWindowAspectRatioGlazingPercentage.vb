@@ -31,7 +31,7 @@ Public Class ctlWindowAspectRatioGlazingPercentage
         If (Part Is Nothing) Then
             m_BackupGlazingAspectRatio = pSurface.GlazingAspectRatio()
         Else
-            m_BackupGlazingAspectRatio = pPart.SurfacePartFaceData.GlazingAspectRatio()
+            m_BackupGlazingAspectRatio = pPart.SurfacePartFaceData.GlazingAspectRatio
         End If
 
         ' Set before TransferToControl, which does nothing until initialized.
@@ -47,7 +47,7 @@ Public Class ctlWindowAspectRatioGlazingPercentage
         If (Part Is Nothing) Then
             Surface.GlazingAspectRatio() = m_BackupGlazingAspectRatio
         Else
-            Part.SurfacePartFaceData.GlazingAspectRatio() = m_BackupGlazingAspectRatio
+            Part.SurfacePartFaceData.GlazingAspectRatio = m_BackupGlazingAspectRatio
         End If
     End Sub
 
@@ -94,7 +94,7 @@ Public Class ctlWindowAspectRatioGlazingPercentage
                 If Part Is Nothing Then
                     Me.nudGlazingAspectRatio.Value = Surface.GlazingAspectRatio()
                 Else
-                    Me.nudGlazingAspectRatio.Value = Part.SurfacePartFaceData.GlazingAspectRatio()
+                    Me.nudGlazingAspectRatio.Value = Part.SurfacePartFaceData.GlazingAspectRatio
                 End If
             End If
 
@@ -108,7 +108,7 @@ Public Class ctlWindowAspectRatioGlazingPercentage
             If Part Is Nothing Then
                 Surface.GlazingAspectRatio() = Me.nudGlazingAspectRatio.Value
             Else
-                Part.SurfacePartFaceData.GlazingAspectRatio() = Me.nudGlazingAspectRatio.Value
+                Part.SurfacePartFaceData.GlazingAspectRatio = Me.nudGlazingAspectRatio.Value
             End If
         End If
     End Sub

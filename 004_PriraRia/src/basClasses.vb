@@ -196,6 +196,19 @@ Public Class clsDrawRectangle
     Private m_Color As Color
     Private m_StartPoint As PointF
 
+    ''' <summary>
+    ''' A rectangle starting at pt (snapped to the grid when one is given), to be sized by
+    ''' SizeBottomLeft.
+    ''' </summary>
+    Public Sub New(ByVal pt As PointF, ByVal Grid As clsGrid, ByVal Transforms As clsTransforms)
+        If Grid IsNot Nothing And Transforms IsNot Nothing Then
+            Grid.SnapWorld(Transforms, pt)
+        End If
+        m_StartPoint = pt
+        m_boundingRect = New RectangleF(pt, SizeF.Empty)
+        m_Color = Color.Black
+    End Sub
+
     Public Property dragPoint() As PointF
         Get
             Return m_dragPoint

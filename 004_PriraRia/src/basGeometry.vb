@@ -46,7 +46,7 @@ Module basGeometry
 
     End Sub
 
-    Public Sub AdjacentToUpdateAllZones(ByRef pZoneHashTable As Hashtable)
+    Public Sub AdjacentToUpdateAllZones(Optional ByRef pZoneHashTable As Hashtable = Nothing)
 
         Dim useZoneHashTable As Hashtable = Nothing
         ' Passing Nothing rebuilds the name lookup from Layers, which can throw on duplicate zone
@@ -72,7 +72,7 @@ Module basGeometry
 
 #Region "Perimeter Length"
 
-    Public Sub CalcPerimeterLengthDefaultsForAllZones(ByRef pZoneHashTable As Hashtable)
+    Public Sub CalcPerimeterLengthDefaultsForAllZones(Optional ByRef pZoneHashTable As Hashtable = Nothing)
         Dim useZoneHashTable As Hashtable = Nothing
         If pZoneHashTable Is Nothing Then
             useZoneHashTable = GetZoneZoneNameAsKeyHashtable(Layers)

@@ -56,18 +56,10 @@ Friend Module basImage
 
     Private Function GetWindowPicture(ByVal ctrl As Control) As Bitmap
 
-        Dim g1 As Graphics = ctrl.CreateGraphics
-        Dim PIC As New Bitmap(ctrl.Width, ctrl.Height, g1)
-        Dim g2 As Graphics = Graphics.FromImage(PIC)
-        Dim hDC1 As IntPtr = g1.GetHdc
-        Dim hDC2 As IntPtr = g2.GetHdc
-        ' The picture is built from what the control currently shows on screen.
-        BitBlt(hDC2, 0, 0, ctrl.Width, ctrl.Height, hDC1, 0, 0, TernaryRasterOperations.SRCCOPY)
-        ' Both device contexts are released before their Graphics are disposed.
-        g1.ReleaseHdc(hDC1)
-        g1.Dispose()
-        g2.ReleaseHdc(hDC2)
-        g2.Dispose()
+        Dim PIC As New Bitmap(ctrl.Width, ctrl.Height)
+        ' The picture is what the control shows, drawn by the control itself (a copy from the
+        ' screen's device context needs gdi32, which is Windows only).
+        ctrl.DrawToBitmap(PIC, New Rectangle(0, 0, ctrl.Width, ctrl.Height))
 
         ' Recolouring runs only after the handles are released, because the bitmap's Graphics no
         ' longer holds it.

@@ -17,7 +17,7 @@ Partial Friend Module basRenaming
     ''' pCurrentNamedObject must already carry its new name, because the new name is read from
     ''' it and pOriginalName is the old one. Object types not listed below are ignored.
     ''' </summary>
-    Public Sub RenameObjectReferences(ByVal pOriginalName As String, ByVal pCurrentNamedObject As ICCBaseObject, ByVal pExternalInternal As eExternalInternal)
+    Public Sub RenameObjectReferences(ByVal pOriginalName As String, ByVal pCurrentNamedObject As ICCBaseObject, Optional ByVal pExternalInternal As eExternalInternal = eExternalInternal.NOT_DEFINED)
         ' Without an original name there is nothing to match, so the call returns with no
         ' change.
         If pOriginalName Is Nothing OrElse pOriginalName = "" Then Exit Sub

@@ -191,7 +191,7 @@ Partial Module basRepair
                 ' its position within the group. Three systems named "A" reach
                 ' GetNewObjectNameRepair with indexes 0, 1 and 2.
                 For l = 0 To LSESRepairInfo.SESCount - 1
-                    LSES = LSESRepairInfo.Item(l)
+                    LSES = LSESRepairInfo(l)
                     pStringBuilder.Append(LObjectNamesCarbonChecker)
                     pStringBuilder.Append(" """)
                     ' Must be appended before the assignment below replaces the name, or the log
@@ -383,7 +383,7 @@ Partial Module basRepair
                 LPVSRepairInfo = lPVSRepairInfosWhereDuplicatesFound.Item(k)
 
                 For l = 0 To LPVSRepairInfo.PVSCount - 1
-                    LPVS = LPVSRepairInfo.Item(l)
+                    LPVS = LPVSRepairInfo(l)
                     pStringBuilder.Append(LObjectNamesCarbonChecker)
                     pStringBuilder.Append(" """)
                     ' Must precede the rename below so the log keeps the old name.
@@ -570,7 +570,7 @@ Partial Module basRepair
                 LWindgenRepairInfo = lWindgenRepairInfosWhereDuplicatesFound.Item(k)
 
                 For l = 0 To LWindgenRepairInfo.WindgenCount - 1
-                    LWindgen = LWindgenRepairInfo.Item(l)
+                    LWindgen = LWindgenRepairInfo(l)
                     pStringBuilder.Append(LObjectNamesCarbonChecker)
                     pStringBuilder.Append(" """)
                     ' Must precede the rename below so the log keeps the old name.
@@ -743,7 +743,7 @@ Partial Module basRepair
 
                     pStringBuilder.Append(vbCrLf)
                     For ii = 0 To LHVACTypeNoLongerSupportedInfo.HVACTypeCarbonCheckerCount - 1
-                        LHVACType = LHVACTypeNoLongerSupportedInfo.Item(ii)
+                        LHVACType = LHVACTypeNoLongerSupportedInfo.HVACTypeCarbonCheckerName(ii)
                         pStringBuilder.Append("- ")
                         pStringBuilder.Append(String.Format("HVAC type: ""{0}""", _
                                                  LHVACType))

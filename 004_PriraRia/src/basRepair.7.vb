@@ -176,13 +176,13 @@ Partial Module basRepair
                     myZonesMerged_NoLongerExistingZonesSB.Append(vbNewLine.ToString())
 
                     'erste layerinfo setzen
-                    myMasterZoneRepairInfoLayerZone = myZoneRepairInfo.Item(0)
+                    myMasterZoneRepairInfoLayerZone = myZoneRepairInfo(0)
 
                     myMasterZoneRepairInfoLayerZone.Zone.ZoneType = eZoneType.MASTER
                     myMasterZoneRepairInfoLayerZone.Zone.MasterZone = ""
                     If Not myMasterZoneRepairInfoLayerZone Is Nothing Then
                         For j = 0 To myZoneRepairInfo.ZoneLayerInfoCount - 1
-                            myZoneRepairInfoLayerZone = myZoneRepairInfo.Item(j)
+                            myZoneRepairInfoLayerZone = myZoneRepairInfo(j)
                             myZonesMerged_NoLongerExistingZonesSB.Append(mySpace.ToString())
                             myZonesMerged_NoLongerExistingZonesSB.Append("- ")
 

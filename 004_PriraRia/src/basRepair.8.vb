@@ -78,7 +78,7 @@ Partial Module basRepair
             pStringBuilder.Append(vbNewLine.ToString)
             pStringBuilder.Append(vbNewLine.ToString)
             For ii = 0 To lCorrectManualSurfaceAdjacencyInfo.ZoneEntryCount - 1
-                lCorrectManualSurfaceAdjacencyInfoZone = lCorrectManualSurfaceAdjacencyInfo.Item(ii)
+                lCorrectManualSurfaceAdjacencyInfoZone = lCorrectManualSurfaceAdjacencyInfo(ii)
                 pStringBuilder.Append(lStringIdent)
                 pStringBuilder.Append("- Layer ")
                 pStringBuilder.Append(lCorrectManualSurfaceAdjacencyInfoZone.Layer.LayerNumber)
@@ -87,7 +87,7 @@ Partial Module basRepair
                 pStringBuilder.Append("'")
                 pStringBuilder.Append(vbNewLine.ToString)
                 For ii2 = 0 To lCorrectManualSurfaceAdjacencyInfoZone.FaceEntryCount - 1
-                    lCorrectManualSurfaceAdjacencyInfoFace = lCorrectManualSurfaceAdjacencyInfoZone.Item(ii2)
+                    lCorrectManualSurfaceAdjacencyInfoFace = lCorrectManualSurfaceAdjacencyInfoZone(ii2)
                     pStringBuilder.Append(lStringIdent)
                     pStringBuilder.Append(lStringIdent)
                     pStringBuilder.Append("- ")
@@ -362,7 +362,7 @@ Partial Module basRepair
 
 
         For i = 0 To pTable.EntryCount - 1
-            lEntry = pTable.Item(i)
+            lEntry = pTable(i)
             Select Case lEntry.HVACandDHWRepairInfoKind
                 Case Is = eHVACandDHWRepairInfoKind.HVAC
                     pStringBuilder.Append(String.Format("- HVAC type ""{0}""", lEntry.HVACorDHWName))
@@ -379,7 +379,7 @@ Partial Module basRepair
                     pStringBuilder.Append(vbNewLine.ToString)
                 Next
                 For iZone = 0 To lEntry.EntryCount - 1
-                    lEntryZone = lEntry.Item(iZone)
+                    lEntryZone = lEntry(iZone)
                     pStringBuilder.Append(lStringIndent.ToString)
                     pStringBuilder.Append("- Layer ")
                     pStringBuilder.Append(lEntryZone.Layer.LayerNumber)
@@ -407,7 +407,7 @@ Partial Module basRepair
 
         If pDetailed Then
             For i = 0 To pConstructionGlassTypeNotExistTable.EntryCount - 1
-                lEntry = pConstructionGlassTypeNotExistTable.Item(i)
+                lEntry = pConstructionGlassTypeNotExistTable(i)
                 Select Case pConstructionGlassTypeNotExistTable.InfoKind
                     Case Is = eRepairConstructionGlassTypeInfoKind.GlassType
                         pStringBuilder.Append("- Glass type '")
@@ -444,7 +444,7 @@ Partial Module basRepair
 
                 End If
                 For iZone = 0 To lEntry.ZoneEntryCount - 1
-                    lEntryZone = lEntry.Item(iZone)
+                    lEntryZone = lEntry(iZone)
                     pStringBuilder.Append(lStringIndent)
                     pStringBuilder.Append("- Layer ")
                     pStringBuilder.Append(lEntryZone.Layer.LayerNumber)
@@ -454,7 +454,7 @@ Partial Module basRepair
                     pStringBuilder.Append(vbNewLine.ToString)
 
                     For iSurface = 0 To lEntryZone.SurfaceEntryCount - 1
-                        lEntrySurface = lEntryZone.Item(iSurface)
+                        lEntrySurface = lEntryZone(iSurface)
                         ' A negative SurfaceIndex marks entries that are not tied to one surface.
                         ' They print as "Surfaces inside zone" instead of a surface description.
                         If lEntrySurface.SurfaceIndex >= 0 Then
@@ -473,7 +473,7 @@ Partial Module basRepair
                         End If
 
                         For iEntry = 0 To lEntrySurface.EntryCount - 1
-                            lEntrySurfaceEntry = lEntrySurface.Item(iEntry)
+                            lEntrySurfaceEntry = lEntrySurface(iEntry)
                             ' This is cleared for each entry, so a suffix from the previous entry
                             ' is never reused. The construction kinds below are the only ones that
                             ' append it.
@@ -540,7 +540,7 @@ Partial Module basRepair
         Else
             ' Summary mode writes one line per entry with its kind label and name only.
             For JJ = 0 To pConstructionGlassTypeNotExistTable.EntryCount - 1
-                lEntry = pConstructionGlassTypeNotExistTable.Item(JJ)
+                lEntry = pConstructionGlassTypeNotExistTable(JJ)
                 Select Case pConstructionGlassTypeNotExistTable.InfoKind
                     Case Is = eRepairConstructionGlassTypeInfoKind.GlassType
                         pStringBuilder.Append("- Glass type '")

@@ -290,7 +290,7 @@ Partial Module basRepair
                 pStringBuilder.Append("- " & pSurfacesSameSpaceRepairInfo.ToString)
                 pStringBuilder.Append("" & vbNewLine)
                 For iSurfaceSameSpaceRepairIndex = 0 To pSurfacesSameSpaceRepairInfo.SurfaceSameSpaceCount - 1
-                    pSurfaceSameSpaceRepairInfo = pSurfacesSameSpaceRepairInfo(iSurfaceSameSpaceRepairIndex)
+                    pSurfaceSameSpaceRepairInfo = pSurfacesSameSpaceRepairInfo.SurfaceSameSpace(iSurfaceSameSpaceRepairIndex)
                     ' Surfaces are indented four spaces under their zone's line.
                     pStringBuilder.Append(sSpaceName)
                     pStringBuilder.Append("- Surface inside zone " & Chr(34) & pSurfaceSameSpaceRepairInfo.Name & Chr(34))

@@ -355,7 +355,7 @@ Partial Module basRepair
             ' The loop runs over indices 0 to RecCount - 1. The default comment, the user-edited
             ' comment and the recommendation text are each repaired and written back through pRec.
             For i = 0 To .RecCount - 1
-                pRec = .Item(i)
+                pRec = .Rec(i)
 
                 sTextTmp = pRec.RecComment_DEFAULT
                 strTextRepaired = GetTextRepaired(sTextTmp, pDuplicateNameCorrectionsDoneTmp)

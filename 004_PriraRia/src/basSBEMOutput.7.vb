@@ -248,7 +248,7 @@ Partial Module basSBEMOutput
         For RecIdx = 0 To Recs.RecCount - 1
             ' The default payback of every recommendation is overwritten below, whether or not it
             ' is written out.
-            Rec = Recs.Item(RecIdx)
+            Rec = Recs(RecIdx)
 
             'overwrite default payback (< 1 year)
             Rec.PaybackNum_DEFAULT = -1

@@ -602,7 +602,7 @@ Partial Module basSBEMOutput
         Dim sYear As String = Format(Year(pDate), "0000")
         Dim sMonth As String = Format(Month(pDate), "00")
         ' Month 3 and day 5 are zero-padded to 03 and 05, and the year is padded to four digits.
-        Dim sDay As String = Format(Day(pDate), "00")
+        Dim sDay As String = Format(DateAndTime.Day(pDate), "00")
 
         Dim sReturnValue As String = "{ " & sYear & ", " & sMonth & ", " & sDay & " }"
 
@@ -614,7 +614,7 @@ Partial Module basSBEMOutput
 
         Dim sYear As String = Format(Year(pDate), "0000")
         Dim sMonth As String = Format(Month(pDate), "00")
-        Dim sDay As String = Format(Day(pDate), "00")
+        Dim sDay As String = Format(DateAndTime.Day(pDate), "00")
 
         ' The same date as GetSBEMDateBrackets, written as a quoted yyyy-mm-dd string.
         Dim sReturnValue As String = """" & sYear & "-" & sMonth & "-" & sDay & """"

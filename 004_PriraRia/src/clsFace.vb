@@ -427,9 +427,9 @@ CheckFaceIsValidEnd:
 
         For i = 0 To l2DTriangles.Count - 1
             ltriangleStructure = l2DTriangles.Item(i)
-            lVertex1 = lVertices.Item(ltriangleStructure.Vertex1)
-            lVertex2 = lVertices.Item(ltriangleStructure.Vertex2)
-            lVertex3 = lVertices.Item(ltriangleStructure.Vertex3)
+            lVertex1 = lVertices.Item(ltriangleStructure(0))
+            lVertex2 = lVertices.Item(ltriangleStructure(1))
+            lVertex3 = lVertices.Item(ltriangleStructure(2))
             lTriangle3D = New clsTriangle3D(lVertex1, lVertex2, lVertex3)
             Me.TrianglesList.Add(lTriangle3D)
         Next
@@ -739,9 +739,9 @@ CheckFaceIsValidEnd:
 
         For i = 0 To l2DTriangles.Count - 1
             ltriangleStructure = l2DTriangles.Item(i)
-            lVertex1_3D = lVertices.Item(ltriangleStructure.Vertex1)
-            lVertex2_3D = lVertices.Item(ltriangleStructure.Vertex2)
-            lVertex3_3D = lVertices.Item(ltriangleStructure.Vertex3)
+            lVertex1_3D = lVertices.Item(ltriangleStructure(0))
+            lVertex2_3D = lVertices.Item(ltriangleStructure(1))
+            lVertex3_3D = lVertices.Item(ltriangleStructure(2))
             lTriangle3D = New clsTriangle3D(lVertex1_3D, lVertex2_3D, lVertex3_3D)
             Me.TrianglesIncludingWallsList.Add(lTriangle3D)
         Next
@@ -891,6 +891,36 @@ CheckFaceIsValidEnd:
             Next
         End If
     End Sub
+
+    ''' <summary>
+    ''' The face in its own 2D frame (GetPolygon2DPointsWithRespectToSurface), moved so that the
+    ''' centre of its extent lies at the origin of the surface view. GetSurface3DPoints moves
+    ''' points of this frame back.
+    ''' </summary>
+    Public Function GetSurface2DPoints(ByVal cPolyhedron As clsPolyhedron) As PointF()
+        Dim i As Integer
+        Dim lPoints As PointF()
+        lPoints = GetPolygon2DPointsWithRespectToSurface(Me.GetVertices(cPolyhedron), cPolyhedron)
+
+        m_ptCentre = New PointF(0, 0)
+        If lPoints.Length = 0 Then Return lPoints
+
+        Dim lMin As PointF = lPoints(0)
+        Dim lMax As PointF = lPoints(0)
+        For i = 1 To UBound(lPoints)
+            lMin.X = Math.Min(lMin.X, lPoints(i).X)
+            lMin.Y = Math.Min(lMin.Y, lPoints(i).Y)
+            lMax.X = Math.Max(lMax.X, lPoints(i).X)
+            lMax.Y = Math.Max(lMax.Y, lPoints(i).Y)
+        Next
+        m_ptCentre = New PointF((lMin.X + lMax.X) / 2, (lMin.Y + lMax.Y) / 2)
+
+        For i = 0 To UBound(lPoints)
+            lPoints(i).X -= m_ptCentre.X
+            lPoints(i).Y -= m_ptCentre.Y
+        Next
+        Return lPoints
+    End Function
 
     Public Function GetSurface3DPoints(ByVal pts() As PointF) As ArrayList
         Dim i As Integer

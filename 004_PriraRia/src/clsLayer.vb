@@ -12,6 +12,11 @@ Public Class clsLayer
   Private m_AbstractOriginMarker As PointF
   Private m_NumberOfZones As Integer
 
+  Public Sub New(ByVal iLayerNumber As Integer)
+    m_iLayerNumber = iLayerNumber
+    Zones = New ArrayList
+  End Sub
+
   Public Sub DistributeAdjacenciesToSurfacesForAllZones()
     Dim cZone As clsZone
     Dim i As Integer

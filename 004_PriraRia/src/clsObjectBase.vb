@@ -196,6 +196,12 @@ Public MustInherit Class clsObjectBase
         m_bDragging = True
     End Sub
 
+    Public Sub EndDrag(ByVal Grid As clsGrid, ByVal Transforms As clsTransforms)
+        'Stop dragging: the object moves by the distance dragged and the rubber band goes.
+        m_Polygon.Move(Grid, Transforms, m_dragToPoint)
+        m_bDragging = False
+    End Sub
+
     Public Sub BeginMoveSide()
         m_bIsMovingSide = True
 

@@ -703,22 +703,22 @@ Public Class clsPolyhedron
         Dim cTVertexOther2 As cls3DCoord
         Dim cTVertexOther3 As cls3DCoord
 
-        cTVertex1 = cTriangle3D.Vertices3D.Item(0).Clone()
+        cTVertex1 = cTriangle3D.Vertices3D(0).Clone()
         cTVertex1 = AddVec(cTVertex1, iScaleCoord2)
 
-        cTVertex2 = cTriangle3D.Vertices3D.Item(1).Clone()
+        cTVertex2 = cTriangle3D.Vertices3D(1).Clone()
         cTVertex2 = AddVec(cTVertex2, iScaleCoord2)
 
-        cTVertex3 = cTriangle3D.Vertices3D.Item(2).Clone()
+        cTVertex3 = cTriangle3D.Vertices3D(2).Clone()
         cTVertex3 = AddVec(cTVertex3, iScaleCoord2)
 
-        cTVertexOther1 = cTriangle3D.Vertices3D.Item(0).Clone()
+        cTVertexOther1 = cTriangle3D.Vertices3D(0).Clone()
         cTVertexOther1 = AddVec(cTVertexOther1, iScaleCoord1)
 
-        cTVertexOther2 = cTriangle3D.Vertices3D.Item(1).Clone()
+        cTVertexOther2 = cTriangle3D.Vertices3D(1).Clone()
         cTVertexOther2 = AddVec(cTVertexOther2, iScaleCoord1)
 
-        cTVertexOther3 = cTriangle3D.Vertices3D.Item(2).Clone()
+        cTVertexOther3 = cTriangle3D.Vertices3D(2).Clone()
         cTVertexOther3 = AddVec(cTVertexOther3, iScaleCoord1)
 
         'Setup edge points
@@ -1493,6 +1493,52 @@ Public Class clsPolyhedron
         End If
 
     End Sub
+    ''' <summary>
+    ''' The face as the current 2D view (plan, left, front, right, back) shows it, in abstract
+    ''' units: the inverse of the mapping that builds a zone drawn in that view.
+    ''' </summary>
+    Public Function Get2DAbstractRepresentation(ByVal cFace As clsFace, ByVal bCloseFigure As Boolean) As GraphicsPath
+        Dim z As Integer
+        Dim cCoord As cls3DCoord
+        Dim lVertices As ArrayList = cFace.GetVertices(Me)
+        Dim lPoints(lVertices.Count - 1) As PointF
+
+        For z = 0 To lVertices.Count - 1
+            cCoord = lVertices.Item(z)
+            Select Case basGlobalSettings.View2D
+                Case eView2D.Plan
+                    lPoints(z) = New PointF(cCoord.X, cCoord.Y)
+                Case eView2D.Left
+                    lPoints(z) = New PointF(cCoord.Y, -cCoord.Z)
+                Case eView2D.Front
+                    lPoints(z) = New PointF(cCoord.X, -cCoord.Z)
+                Case eView2D.Right
+                    lPoints(z) = New PointF(-cCoord.Y, -cCoord.Z)
+                Case eView2D.Back
+                    lPoints(z) = New PointF(-cCoord.X, -cCoord.Z)
+            End Select
+        Next z
+
+        Dim lPath As New GraphicsPath
+        If lPoints.Length > 1 Then
+            lPath.AddLines(lPoints)
+        End If
+        If bCloseFigure Then
+            lPath.CloseFigure()
+        End If
+        Return lPath
+    End Function
+
+    ''' <summary>
+    ''' The centre of the plan extent, about which RotateClockwise turns the zone.
+    ''' </summary>
+    Public Function GetRotationPoint() As PointF
+        Dim cMax As cls3DCoord = Nothing
+        Dim cMin As cls3DCoord = Nothing
+        Get3DMaxAndMinPoints(cMax, cMin)
+        Return New PointF((cMax.X + cMin.X) / 2, (cMax.Y + cMin.Y) / 2)
+    End Function
+
     Public Sub RotateClockwise(ByVal pTransforms As clsTransforms, ByVal pDegrees As Single, ByVal pPtShift As PointF)
         Dim z As Integer
         Dim cCoord As cls3DCoord
@@ -1674,12 +1720,12 @@ Public Class clsPolyhedron
         Dim MinimumZ As Single
 
 
-        MaximumX = Max3Single(cTriangle.Vertices3D.Item(0).X, cTriangle.Vertices3D.Item(1).X, cTriangle.Vertices3D.Item(2).X)
-        MaximumY = Max3Single(cTriangle.Vertices3D.Item(0).Y, cTriangle.Vertices3D.Item(1).Y, cTriangle.Vertices3D.Item(2).Y)
-        MaximumZ = Max3Single(cTriangle.Vertices3D.Item(0).Z, cTriangle.Vertices3D.Item(1).Z, cTriangle.Vertices3D.Item(2).Z)
-        MinimumX = Min3Single(cTriangle.Vertices3D.Item(0).X, cTriangle.Vertices3D.Item(1).X, cTriangle.Vertices3D.Item(2).X)
-        MinimumY = Min3Single(cTriangle.Vertices3D.Item(0).Y, cTriangle.Vertices3D.Item(1).Y, cTriangle.Vertices3D.Item(2).Y)
-        MinimumZ = Min3Single(cTriangle.Vertices3D.Item(0).Z, cTriangle.Vertices3D.Item(1).Z, cTriangle.Vertices3D.Item(2).Z)
+        MaximumX = Max3Single(cTriangle.Vertices3D(0).X, cTriangle.Vertices3D(1).X, cTriangle.Vertices3D(2).X)
+        MaximumY = Max3Single(cTriangle.Vertices3D(0).Y, cTriangle.Vertices3D(1).Y, cTriangle.Vertices3D(2).Y)
+        MaximumZ = Max3Single(cTriangle.Vertices3D(0).Z, cTriangle.Vertices3D(1).Z, cTriangle.Vertices3D(2).Z)
+        MinimumX = Min3Single(cTriangle.Vertices3D(0).X, cTriangle.Vertices3D(1).X, cTriangle.Vertices3D(2).X)
+        MinimumY = Min3Single(cTriangle.Vertices3D(0).Y, cTriangle.Vertices3D(1).Y, cTriangle.Vertices3D(2).Y)
+        MinimumZ = Min3Single(cTriangle.Vertices3D(0).Z, cTriangle.Vertices3D(1).Z, cTriangle.Vertices3D(2).Z)
 
         If (Point3DToTest.X > MaximumX) And (RayPoint.X > MaximumX) Then
             Return False
@@ -1854,9 +1900,9 @@ Public Class clsPolyhedron
                 iPlaneNormal.Multiply(-cFace.SurfaceThickness)
 
                 '3 verts MUST be added for the intersection testing method - YES THIS MATTERS
-                cTriangle.Vertices3D.Item(0).Add(iPlaneNormal)
-                cTriangle.Vertices3D.Item(1).Add(iPlaneNormal)
-                cTriangle.Vertices3D.Item(2).Add(iPlaneNormal)
+                cTriangle.Vertices3D(0).Add(iPlaneNormal)
+                cTriangle.Vertices3D(1).Add(iPlaneNormal)
+                cTriangle.Vertices3D(2).Add(iPlaneNormal)
 
                 'make sure cTestFace is not going to intersect this face - in which case we should not add the thickness
                 IntersectionVertices = cTestFace.GetVertices(Me)

@@ -853,15 +853,15 @@ Public Class clsSurface
                 cUnitOffsetToRemoveZFighting.Y = cFace.UnitNormal.Y * -fZFighting
                 cUnitOffsetToRemoveZFighting.Z = cFace.UnitNormal.Z * -fZFighting
                 'Face away from the camera
-                Dim T1V1 As cls3DCoord = cVertexArrayList(cTriangle.V1).Clone
+                Dim T1V1 As cls3DCoord = cVertexArrayList(cTriangle(0)).Clone
                 T1V1.X = T1V1.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T1V1.Y = -T1V1.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T1V1.Z = T1V1.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z 'move closer to the camera
-                Dim T1V2 As cls3DCoord = cVertexArrayList(cTriangle.V2).Clone
+                Dim T1V2 As cls3DCoord = cVertexArrayList(cTriangle(1)).Clone
                 T1V2.X = T1V2.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T1V2.Y = -T1V2.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T1V2.Z = T1V2.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z
-                Dim T1V3 As cls3DCoord = cVertexArrayList(cTriangle.V3).Clone
+                Dim T1V3 As cls3DCoord = cVertexArrayList(cTriangle(2)).Clone
                 T1V3.X = T1V3.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T1V3.Y = -T1V3.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T1V3.Z = T1V3.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z
@@ -870,15 +870,15 @@ Public Class clsSurface
                 cUnitOffsetToRemoveZFighting.Y = cFace.UnitNormal.Y * fZFighting
                 cUnitOffsetToRemoveZFighting.Z = cFace.UnitNormal.Z * fZFighting
                 'Face the camera
-                Dim T2V1 As cls3DCoord = cVertexArrayList(cTriangle.V1).Clone
+                Dim T2V1 As cls3DCoord = cVertexArrayList(cTriangle(0)).Clone
                 T2V1.X = T2V1.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T2V1.Y = -T2V1.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T2V1.Z = T2V1.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z 'move closer to the screen
-                Dim T2V2 As cls3DCoord = cVertexArrayList(cTriangle.V2).Clone
+                Dim T2V2 As cls3DCoord = cVertexArrayList(cTriangle(1)).Clone
                 T2V2.X = T2V2.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T2V2.Y = -T2V2.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T2V2.Z = T2V2.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z
-                Dim T2V3 As cls3DCoord = cVertexArrayList(cTriangle.V3).Clone
+                Dim T2V3 As cls3DCoord = cVertexArrayList(cTriangle(2)).Clone
                 T2V3.X = T2V3.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T2V3.Y = -T2V3.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T2V3.Z = T2V3.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z
@@ -950,15 +950,15 @@ Public Class clsSurface
                 cUnitOffsetToRemoveZFighting.Y = cFace.UnitNormal.Y * -fZFighting
                 cUnitOffsetToRemoveZFighting.Z = cFace.UnitNormal.Z * -fZFighting
                 'Face away from the camera
-                Dim T1V1 As cls3DCoord = cVertexArrayList(cTriangle.V1).Clone
+                Dim T1V1 As cls3DCoord = cVertexArrayList(cTriangle(0)).Clone
                 T1V1.X = T1V1.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T1V1.Y = -T1V1.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T1V1.Z = T1V1.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z 'move closer to the camera
-                Dim T1V2 As cls3DCoord = cVertexArrayList(cTriangle.V2).Clone
+                Dim T1V2 As cls3DCoord = cVertexArrayList(cTriangle(1)).Clone
                 T1V2.X = T1V2.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T1V2.Y = -T1V2.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T1V2.Z = T1V2.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z
-                Dim T1V3 As cls3DCoord = cVertexArrayList(cTriangle.V3).Clone
+                Dim T1V3 As cls3DCoord = cVertexArrayList(cTriangle(2)).Clone
                 T1V3.X = T1V3.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T1V3.Y = -T1V3.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T1V3.Z = T1V3.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z
@@ -967,15 +967,15 @@ Public Class clsSurface
                 cUnitOffsetToRemoveZFighting.Y = cFace.UnitNormal.Y * fZFighting
                 cUnitOffsetToRemoveZFighting.Z = cFace.UnitNormal.Z * fZFighting
                 'Face the camera
-                Dim T2V1 As cls3DCoord = cVertexArrayList(cTriangle.V1).Clone
+                Dim T2V1 As cls3DCoord = cVertexArrayList(cTriangle(0)).Clone
                 T2V1.X = T2V1.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T2V1.Y = -T2V1.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T2V1.Z = T2V1.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z 'move closer to the screen
-                Dim T2V2 As cls3DCoord = cVertexArrayList(cTriangle.V2).Clone
+                Dim T2V2 As cls3DCoord = cVertexArrayList(cTriangle(1)).Clone
                 T2V2.X = T2V2.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T2V2.Y = -T2V2.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T2V2.Z = T2V2.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z
-                Dim T2V3 As cls3DCoord = cVertexArrayList(cTriangle.V3).Clone
+                Dim T2V3 As cls3DCoord = cVertexArrayList(cTriangle(2)).Clone
                 T2V3.X = T2V3.X / 400.0 + cUnitOffsetToRemoveZFighting.X
                 T2V3.Y = -T2V3.Y / 400.0 + cUnitOffsetToRemoveZFighting.Y
                 T2V3.Z = T2V3.Z / 400.0 + cUnitOffsetToRemoveZFighting.Z
@@ -1831,7 +1831,7 @@ Public Class clsSurface
     Public Sub DistributeOpeningsToParts(ByVal pZone As clsZone, _
                                          ByVal pFace As clsFace, _
                                          ByVal pFaceIndex As Integer, _
-                                         ByVal pListPrevOpeningAspectRatio As clsSurfacePartNumberWindowAspectRatioDataList)
+                                         Optional ByVal pListPrevOpeningAspectRatio As clsSurfacePartNumberWindowAspectRatioDataList = Nothing)
         Dim pPolyhedron As clsPolyhedron = pZone.Polyhedron
 
         Dim fSurfaceArea As Single

@@ -404,7 +404,7 @@ Public Class clsXmlImportExportCertifierData
         ' Only the date part is written, as yyyy-MM-dd, so time and offset are lost: 7 March 2015
         ' 14:30 gives "2015-03-07". The default date is written as "1900-01-01" rather than left
         ' empty.
-        retval = Format(Year(pDate), "0000") & "-" & Format(Month(pDate), "00") & "-" & Format(Day(pDate), "00")
+        retval = Format(Year(pDate), "0000") & "-" & Format(Month(pDate), "00") & "-" & Format(DateAndTime.Day(pDate), "00")
 
         Return retval
     End Function

@@ -1179,12 +1179,12 @@ End Sub
             If basSerialize.g_VersionNumber < 39 Then
 
 
-                Dim lOldZoneActivityInfo As clsZoneActivityInfoForOldSBEM = basGlobal.g_ZoneActivityInfo_SBEM_35a
+                Dim lOldZoneActivityInfo As clsZoneActivityInfoForOldSBEMList = basGlobal.g_ZoneActivityInfo_SBEM_35a
 
                 If lOldZoneActivityInfo.IsActivityDefined(Me.m_ZoneActivityNumber, Me.m_sZoneBuildingType, Me.m_sZoneActivity) Then
 
                     Dim lZoneActivityMapTable_35a_to_40c As clsZoneActivityMapTable = basGlobal.g_ZoneActivityMapTable_35a_to_40c
-                    Dim lZoneActivityInfo40c As clsZoneActivityInfoForOldSBEM = basGlobal.g_ZoneActivityInfo_SBEM_40c
+                    Dim lZoneActivityInfo40c As clsZoneActivityInfoForOldSBEMList = basGlobal.g_ZoneActivityInfo_SBEM_40c
 
                     Dim lOldBuildingActivityNr As Integer = Me.m_ZoneActivityNumber
 

@@ -393,7 +393,7 @@ Public Class ctlCADPictureBox
     Private Sub SetZoomPanPosition(ByVal ptPosition As PointF)
         'This function sets The Display location based a mouse position.
         _zoomPanPosition = ptPosition
-        _currentZoomScale = _transforms.ZoomLevel
+        _currentZoomScale = _transforms.ScaleLevel
 
     End Sub
 

@@ -473,6 +473,15 @@ Public Class ctlPDFPictureBoxMeasure
 
     End Sub
 
+    ''' <summary>
+    ''' Holds the press point and the zoom level at that moment, the base for drag panning and
+    ''' for ZoomAbsolute.
+    ''' </summary>
+    Private Sub SetZoomPanPosition(ByVal ptPosition As PointF)
+        _zoomPanPosition = ptPosition
+        _currentZoomScale = _transforms.ScaleLevel
+    End Sub
+
     Private Function GetXYZoomPanDifference(ByVal ptPosition As PointF) As PointF
 
         'recall the old zoom pan position differed from the current zoom pan position by the amount we translated in

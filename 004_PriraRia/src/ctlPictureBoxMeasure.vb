@@ -189,6 +189,15 @@ Public Class ctlPictureBoxMeasure
         _transforms.OriginY = pnlPictureBox.Height / 2
     End Sub
 
+    ''' <summary>
+    ''' Holds the press point and the zoom level at that moment, the base for drag panning and
+    ''' for ZoomAbsolute.
+    ''' </summary>
+    Private Sub SetZoomPanPosition(ByVal ptPosition As PointF)
+        _zoomPanPosition = ptPosition
+        _currentZoomScale = _transforms.ScaleLevel
+    End Sub
+
     Private Function GetXYZoomPanDifference(ByVal ptPosition As PointF) As PointF
         Dim x As Single = ptPosition.X - _zoomPanPosition.X
         Dim y As Single = ptPosition.Y - _zoomPanPosition.Y

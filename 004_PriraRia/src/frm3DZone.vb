@@ -236,6 +236,41 @@ Public Class frm3DZone
 
     End Sub
 
+    ''' <summary>
+    ''' As in frm3DView: the next move is measured from the point pressed.
+    ''' </summary>
+    Private Sub OpenGLControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Try
+            m_MouseStartPoint = New PointF(e.X, e.Y)
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' As in frm3DView: a left drag turns the zone (5 pixels a degree), a right drag zooms (100
+    ''' pixels a unit).
+    ''' </summary>
+    Private Sub OpenGLControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Try
+            If e.Button = System.Windows.Forms.MouseButtons.Left Then
+                m_Zone.View3DXrot -= (m_MouseStartPoint.Y - e.Y) / 5
+                m_Zone.View3DZrot -= (m_MouseStartPoint.X - e.X) / 5
+                Refresh3D()
+            ElseIf e.Button = System.Windows.Forms.MouseButtons.Right Then
+                If g_bReverseZoomScrollDirection Then
+                    m_Zone.View3dZ += (m_MouseStartPoint.Y - e.Y) / 100
+                Else
+                    m_Zone.View3dZ -= (m_MouseStartPoint.Y - e.Y) / 100
+                End If
+                Refresh3D()
+            End If
+            m_MouseStartPoint = New PointF(e.X, e.Y)
+        Catch ex As Exception
+            ReportError(ex)
+        End Try
+    End Sub
+
     Private Shared Sub EnableLighting()
         Gl.glEnable(Gl.GL_LIGHTING)
         Gl.glColorMaterial(Gl.GL_FRONT_AND_BACK, Gl.GL_AMBIENT_AND_DIFFUSE)
@@ -470,7 +505,7 @@ Public Class frm3DZone
         If bWindowsOrDoorsAffected Or bSurfacePartsAffected Or bTSCOnSurfaceAffected Then
             Dim sWarning As String = "If you make this modification, any windows/doors, surface separations and solar collectors on any affected surfaces will be removed." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Are you sure you want to continue?"
 
-            If DisplayWarning(sWarning, "EditIn3DSurfacesWithOpenings", Me) Then
+            If DisplayWarning(sWarning, "EditIn3DSurfacesWithOpenings", Me, False) Then
 
                 'Destroys and Recreates Window/Doors
                 For iRow As Integer = 0 To VerticesMoved.Count - 1

@@ -278,12 +278,12 @@ Partial Friend Class frmMain
 
         ' Recommendations are cleared here, and the project NCM set is added again further down by
         ' AddRecsForProjectNCM.
-        CleanUpRecommendations()
-        CleanUpSBEMResults()
-        CleanUpEPBDAudit()
-        CleanUpCHP()
-        CleanUpRecCategories()
-        CleanUpRecommendationsDefault()
+        CleanUpRecommendations(True)
+        CleanUpSBEMResults(True)
+        CleanUpEPBDAudit(True)
+        CleanUpCHP(True)
+        CleanUpRecCategories(True)
+        CleanUpRecommendationsDefault(True)
         g_GlobalNumberID_DHW = 0
         g_GlobalNumberID_HVAC = 0
         g_GlobalNumberID_ZONE = 999

@@ -344,7 +344,7 @@ Partial Public Class frmSurface
                                 bHasHit = True
                                 ' Up to three decimals with no trailing zeros, for example 2.5
                                 ' shows as "2.5" and 1.23456 as "1.235".
-                                ShowStatusBarPanel3Text("Surface Part Area = " & Format(cSurfacePart.GetAreaInMetres(), "0.###") & "m²")
+                                ShowStatusBarPanel3Text("Surface Part Area = " & Strings.Format(cSurfacePart.GetAreaInMetres(), "0.###") & "m²")
                                 Exit For
                             End If
                         Next j1
@@ -452,7 +452,7 @@ Partial Public Class frmSurface
         Dim panel As StatusBarPanel
         Call SurfaceTransforms.TransformToAbstractFromWorld(pt)
         panel = statbarMain.Panels(1)
-        panel.Text = "Coordinates: " & Format(ConvertAbstractToMetres(pt.X), "0.000") & "m," & Format(ConvertAbstractToMetres(pt.Y), "0.000") & "m"
+        panel.Text = "Coordinates: " & Strings.Format(ConvertAbstractToMetres(pt.X), "0.000") & "m," & Strings.Format(ConvertAbstractToMetres(pt.Y), "0.000") & "m"
     End Sub
 
     ''' <summary>

@@ -609,6 +609,16 @@ Partial Public Class frmSurface
         RefreshSurfacePanel()
     End Sub
 
+    ''' <summary>
+    ''' The menu of the surface itself (right click where no opening or collector is): Paste puts
+    ''' the copied opening at the point clicked, so it is offered only once an opening is copied.
+    ''' </summary>
+    Private Sub ShowSurfaceContextMenu(ByVal c As Control, ByVal pt As Point)
+        m_PastingPanelPoint = New PointF(pt.X, pt.Y)
+        mnuPaste.Enabled = Not (m_CopiedOpening Is Nothing)
+        ctxmnuSurface.Show(c, pt)
+    End Sub
+
     Private Sub ShowSurfaceOrSurfacePartContextMenu(ByVal c As Control, ByVal pt As PointF)
         Dim Pointi As Point
         Pointi = New Point(CInt(pt.X), CInt(pt.Y))

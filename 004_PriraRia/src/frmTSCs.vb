@@ -318,12 +318,12 @@ Public Class frmTSCs
                   "Do you want to continue?"
 
         If YesNoDialog(sMessage, Nothing) Then
-            With basGlobalSettings
+            With basGlobalSettings.Layers
 
                 ' Layers are indexed from 1 here, while zones, zone collectors, surfaces and parts
                 ' are indexed from 0.
-                For lLayerIndex = 1 To .Layers.Count
-                    Dim oLayer As clsLayer = .Layers.Item(lLayerIndex)
+                For lLayerIndex = 1 To .Count
+                    Dim oLayer As clsLayer = .Item(lLayerIndex)
                     For lZoneIndex = 0 To oLayer.Zones.Count - 1
                         Dim oZone As clsZone = oLayer.Zones.Item(lZoneIndex)
                         For lZoneTSCIndex = 0 To oZone.ZoneTSCData.ZoneTSCs.Count - 1

@@ -56,7 +56,7 @@ Public Class frmWindowAspectRatio
             ' Starts empty so the list is never Nothing when the surface has no parts.
             m_PartOpeningTupleList = New clsSurfacePartOpeningTupleList()
 
-            ctlWindowAspectRatioSurfaceWhole.Init(pOpening, m_Surface)
+            ctlWindowAspectRatioSurfaceWhole.Init(pOpening, m_Surface, Nothing)
             m_WindowAspectRatioControls.Add(ctlWindowAspectRatioSurfaceWhole)
 
 

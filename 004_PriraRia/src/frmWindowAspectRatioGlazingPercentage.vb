@@ -42,7 +42,7 @@ Public Class frmWindowAspectRatioGlazingPercentage
 
         Me.SuspendLayout()
 
-        ctlWindowAspectRatioGlazingPercentage.Init(m_Surface)
+        ctlWindowAspectRatioGlazingPercentage.Init(m_Surface, Nothing)
         m_ctlWindowAspectRatioGlazingPercentageList.Add(ctlWindowAspectRatioGlazingPercentage)
 
         pnlGlazingAspectRatioParts.Visible = False

@@ -14,6 +14,10 @@ Partial Public Class frmZone
         Tab_9_ThermalBridgeNonMCCladding = 9
         Tab_Transpired_Solar_Collector = 10
         Tab_TU_Heat_Recovery = 11
+        ' The dialog's first page (fabric performance) is the general one, also for the zone's
+        ' surface factors.
+        TAB_GENERAL_SELECTED = Tab_1_FabricPerformance
+        FactorsFromSurface = Tab_1_FabricPerformance
     End Enum
 
     ''' <param name="sZoneBuildingType">This is the Zone building type as selected by user from cboBuildingType.Text</param>
