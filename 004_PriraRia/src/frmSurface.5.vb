@@ -683,7 +683,7 @@ Partial Public Class frmSurface
 
     End Sub
 
-    Private Sub DrawGrid(ByVal g As Graphics)
+    Private Sub DrawGrid(ByVal g As System.Drawing.Graphics)
 
         ' The g Graphics object has NO tricks applied to it.
 
