@@ -16,8 +16,6 @@ Namespace C1.C1Zip
         Private m_Zip As Ionic.Zip.ZipFile
         ' The stream given to Create; the archive's bytes are written back to it after each entry.
         Private m_TargetStream As Stream
-        ' The file given to Open.
-        Private m_FileName As String
         Private m_Entries As C1ZipEntryCollection
 
         Public Property Password As String = ""
@@ -40,7 +38,6 @@ Namespace C1.C1Zip
         Public Sub Open(ByVal fileName As String)
             Close()
             m_Zip = Ionic.Zip.ZipFile.Read(fileName)
-            m_FileName = fileName
         End Sub
 
         ''' <summary>Starts a new, empty archive that is written into the given stream.</summary>
@@ -57,7 +54,6 @@ Namespace C1.C1Zip
             End If
             m_Zip = Nothing
             m_TargetStream = Nothing
-            m_FileName = Nothing
         End Sub
 
         ' The archive stays open between calls anyway, so a batch needs no further work.
@@ -81,11 +77,11 @@ Namespace C1.C1Zip
 
         ''' <summary>
         ''' Adds or replaces an entry with the given data, encrypted with ZipCrypto when a password
-        ''' is set, and writes the archive back to its stream or file.
+        ''' is set, and writes the archive back to the stream given to Create.
         ''' </summary>
         Friend Sub WriteEntry(ByVal entryName As String, ByVal data As Byte())
-            If m_Zip Is Nothing Then
-                Throw New InvalidOperationException("No zip file is open.")
+            If m_TargetStream Is Nothing Then
+                Throw New InvalidOperationException("Entries are written only to an archive made with Create.")
             End If
             If String.IsNullOrEmpty(Password) Then
                 m_Zip.Password = Nothing
@@ -100,14 +96,7 @@ Namespace C1.C1Zip
                 m_Zip.CompressionLevel = Ionic.Zlib.CompressionLevel.Default
             End If
             m_Zip.UpdateEntry(entryName, data)
-            If m_TargetStream IsNot Nothing Then
-                WriteArchive(m_Zip)
-            Else
-                m_Zip.Save()
-                Dim fileName As String = m_FileName
-                Close()
-                Open(fileName)
-            End If
+            WriteArchive(m_Zip)
         End Sub
 
         ' Saves the archive into the target stream and reads it back from those bytes, so its
