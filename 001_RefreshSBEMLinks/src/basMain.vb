@@ -296,7 +296,7 @@ Module basMain
         Dim sPath As String
         Dim nPos As Int32
         sPath = System.Reflection.Assembly.GetExecutingAssembly.Location()
-        nPos = InStrRev(sPath, "\")
+        nPos = InStrRev(sPath, IO.Path.DirectorySeparatorChar)
         sPath = Left(sPath, nPos - 1)
         GetAppPath = sPath
     End Function
@@ -354,12 +354,12 @@ Module basMain
                     End If
                     If Len(sParameter) > Len("-SBEMVERSION") Then
                         If Left(sParameter, Len("-SBEMVERSION")) = "-SBEMVERSION" Then
-                            sSBEMVersionTemp = Mid(sParameter, Len("-SBEMVERSION") + 1)
+                            sSBEMVersionTemp = Mid(Trim(oArgs(i)), Len("-SBEMVERSION") + 1)
                         End If
                     End If
                     If Len(sParameter) > Len("-INSTALLDIR") Then
                         If Left(sParameter, Len("-INSTALLDIR")) = "-INSTALLDIR" Then
-                            sInstallationDirectoryAfterInstallation = Mid(sParameter, Len("-INSTALLDIR") + 1)
+                            sInstallationDirectoryAfterInstallation = Mid(Trim(oArgs(i)), Len("-INSTALLDIR") + 1)
                             ' The given folder is used only if it exists; otherwise the registry
                             ' value is used instead.
                             If System.IO.Directory.Exists(sInstallationDirectoryAfterInstallation) Then

@@ -374,14 +374,16 @@ Partial Module basDatabase
     ''' which exists only for 32-bit processes. Fill opens and closes the connection itself, so no
     ''' connection stays open between calls.
     ''' </summary>
-    Private Function GetData(ByVal sSQL As String, ByVal sDatabase As String, ByRef Adapter As OleDbDataAdapter) As DataSet
+    Private Function GetData(ByVal sSQL As String, ByVal sDatabase As String, ByRef Adapter As Mono.Data.Sqlite.SqliteDataAdapter) As DataSet
         Try
             Dim sSource As String
             Dim oDTS As DataSet
 
-            sSource = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & SBEM_FOLDER & "\" & sDatabase & ".mdb;User Id=admin;Password=;"
+            ' Database stand-in: the .mdb is a SQLite file (stubs/iSBEMDatabase) read through Mono.Data.Sqlite;
+            ' Jet's dialect stands, only a bare ORDER column is bracketed as Jet reads it.
+            sSource = "Data Source=" & (SBEM_FOLDER & "\" & sDatabase & ".mdb").Replace("\"c, IO.Path.DirectorySeparatorChar) & ";FailIfMissing=True;"
 
-            Adapter = New OleDbDataAdapter(sSQL, sSource)
+            Adapter = New Mono.Data.Sqlite.SqliteDataAdapter(System.Text.RegularExpressions.Regex.Replace(sSQL, "(?<![\[\w])ORDER(?![\]\w])(?!\s+BY\b)", "[ORDER]"), sSource)
 
             oDTS = New DataSet
 

@@ -774,7 +774,7 @@ Partial Module basDatabase
     ''' <summary>
     ''' Every cached table in this module is read through this one shared adapter.
     ''' </summary>
-    Private m_iSBEMAdapter As OleDbDataAdapter
+    Private m_iSBEMAdapter As Mono.Data.Sqlite.SqliteDataAdapter
 
     Private m_DataSet_hvac_system_type As DataSet
     Private m_DataSet_q_zone_ventilation As DataSet
