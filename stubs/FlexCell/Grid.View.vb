@@ -1,6 +1,5 @@
 ' Stand-in for the FlexCell grid control (FlexCell.Grid): its drawing, scrolling and editing.
-' Cells are drawn by hand; a TextBox over the cell edits text, a click ticks a check-box cell,
-' and a changed cell raises CellChange.
+' Cells are drawn by hand; a TextBox over the cell edits text and a click ticks a check-box cell.
 Namespace FlexCell
 
     Partial Public Class Grid
@@ -352,10 +351,7 @@ Namespace FlexCell
         End Sub
 
         Private Sub ToggleCheckBox(ByVal row As Integer, ByVal col As Integer)
-            Dim d As CellData = CellAt(row, col)
-            d.Text = If(New Cell(Me, row, col).BooleanValue, "0", "1")
-            Invalidate()
-            OnCellChange(row, col)
+            SetText(row, col, If(New Cell(Me, row, col).BooleanValue, "0", "1"))
         End Sub
 
         Private Sub BeginEdit(ByVal row As Integer, ByVal col As Integer, ByVal typed As String)
@@ -390,11 +386,7 @@ Namespace FlexCell
             Dim hadFocus As Boolean = m_Editor.Focused
             m_Editor.Visible = False
             If hadFocus Then Focus()
-            If commit AndAlso row < m_Rows.Count AndAlso col < m_Cols.Count AndAlso m_Editor.Text <> CellAt(row, col).Text Then
-                CellAt(row, col).Text = m_Editor.Text
-                Invalidate()
-                OnCellChange(row, col)
-            End If
+            If commit AndAlso row < m_Rows.Count AndAlso col < m_Cols.Count Then SetText(row, col, m_Editor.Text)
         End Sub
 
         Private Sub Editor_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
@@ -433,7 +425,7 @@ Namespace FlexCell
         End Sub
 
         Private Sub MoveActive(ByVal dRow As Integer, ByVal dCol As Integer)
-            Dim r As Integer = m_ActiveRow, c As Integer = m_ActiveCol
+            Dim r As Integer = Math.Min(m_ActiveRow, m_Rows.Count), c As Integer = Math.Min(m_ActiveCol, m_Cols.Count)
             Do
                 r += dRow
                 c += dCol

@@ -1,8 +1,9 @@
 ' Stand-in for the FlexCell grid control (FlexCell.Grid, a commercial WinForms grid that no
 ' registry serves). It keeps a table of cells sized by Rows/Cols, with fixed rows and columns,
 ' per-cell text, font, colour, alignment, border and lock state, check-box and masked columns,
-' merged ranges, and raises CellChange when the user edits a cell. Only the members the project
-' calls are here; the drawing and editing are in Grid.View.vb.
+' merged ranges, and raises CellChange when a cell's text changes, by the user or by the program
+' (the callers guard against the latter). Only the members the project calls are here; the
+' drawing and editing are in Grid.View.vb.
 Namespace FlexCell
 
     Partial Public Class Grid
@@ -68,7 +69,7 @@ Namespace FlexCell
             End Property
         End Class
 
-        ''' <summary>Raised after the user has changed the content of a cell.</summary>
+        ''' <summary>Raised after the text of a cell has changed.</summary>
         Public Event CellChange(ByVal Sender As Object, ByVal e As CellChangeEventArgs)
 
         Friend Class CellData
@@ -242,7 +243,7 @@ Namespace FlexCell
         ''' <summary>The cell that has the focus (or was last selected).</summary>
         Public ReadOnly Property ActiveCell As Cell
             Get
-                Return New Cell(Me, m_ActiveRow, m_ActiveCol)
+                Return New Cell(Me, Math.Min(m_ActiveRow, m_Rows.Count - 1), Math.Min(m_ActiveCol, m_Cols.Count - 1))
             End Get
         End Property
 
@@ -262,7 +263,6 @@ Namespace FlexCell
             CheckIndex(row, 0)
             m_Rows.RemoveAt(row)
             m_Merged.RemoveAll(Function(m) m.Bottom > m_Rows.Count)
-            If m_ActiveRow >= m_Rows.Count Then m_ActiveRow = m_Rows.Count - 1
             Changed()
         End Sub
 
@@ -276,7 +276,14 @@ Namespace FlexCell
             Return m_Rows(row).Cells(col)
         End Function
 
-        Protected Overridable Sub OnCellChange(ByVal row As Integer, ByVal col As Integer)
+        ''' <summary>Writes a cell's text; a new text raises CellChange, whether the user or the
+        ''' program wrote it.</summary>
+        Friend Sub SetText(ByVal row As Integer, ByVal col As Integer, ByVal text As String)
+            Dim d As CellData = CellAt(row, col)
+            text = If(text, "")
+            If d.Text = text Then Return
+            d.Text = text
+            Invalidate()
             RaiseEvent CellChange(Me, New CellChangeEventArgs(row, col))
         End Sub
 
@@ -311,8 +318,7 @@ Namespace FlexCell
                 Return Data.Text
             End Get
             Set(ByVal value As String)
-                Data.Text = If(value, "")
-                m_Grid.Invalidate()
+                m_Grid.SetText(m_Row, m_Col, value)
             End Set
         End Property
 
