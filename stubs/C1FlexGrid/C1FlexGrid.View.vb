@@ -5,7 +5,9 @@ Namespace C1.Win.C1FlexGrid
     Partial Public Class C1FlexGrid
 
         Private m_VScroll As VScrollBar
+        Private m_VShown As Boolean         ' the scroll bar is in use (Visible reads False until the form shows)
         Private m_TopRow As Integer         ' first non-fixed row shown
+        Private m_ShowRow As Integer = -1   ' row to scroll into view once the layout is known
 
         Private Sub InitView()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw _
@@ -26,7 +28,7 @@ Namespace C1.Win.C1FlexGrid
                 Return m_TopRow
             End Get
             Set(ByVal value As Integer)
-                If m_VScroll.Visible Then
+                If m_VShown Then
                     m_VScroll.Value = Math.Max(0, Math.Min(value - m_Rows.Fixed, m_VScroll.Maximum - m_VScroll.LargeChange + 1))
                 End If
             End Set
@@ -38,7 +40,7 @@ Namespace C1.Win.C1FlexGrid
         End Function
 
         Private Function ContentRect() As Rectangle
-            Dim w As Integer = ClientSize.Width - 2 - If(m_VScroll.Visible, m_VScroll.Width, 0)
+            Dim w As Integer = ClientSize.Width - 2 - If(m_VShown, m_VScroll.Width, 0)
             Return New Rectangle(1, 1, Math.Max(w, 0), Math.Max(ClientSize.Height - 2, 0))
         End Function
 
@@ -75,6 +77,7 @@ Namespace C1.Win.C1FlexGrid
                 total += RowHeight(r)
             Next
             Dim need As Boolean = (m_ScrollBars And ScrollBars.Vertical) <> 0 AndAlso total > avail
+            m_VShown = need
             m_VScroll.Visible = need
             If need Then
                 For r As Integer = 0 To Math.Min(m_Rows.Fixed, m_Rows.Count) - 1
@@ -94,11 +97,15 @@ Namespace C1.Win.C1FlexGrid
                 m_VScroll.Value = 0
             End If
             m_TopRow = m_Rows.Fixed + m_VScroll.Value
+            If m_ShowRow >= 0 Then
+                ShowRow(m_ShowRow)
+                m_ShowRow = -1
+            End If
             Invalidate()
         End Sub
 
         Private Sub ShowRow(ByVal row As Integer)
-            If Not m_VScroll.Visible OrElse row < m_Rows.Fixed OrElse row >= m_Rows.Count Then Return
+            If Not m_VShown OrElse row < m_Rows.Fixed OrElse row >= m_Rows.Count Then Return
             Dim maxValue As Integer = m_VScroll.Maximum - m_VScroll.LargeChange + 1
             If row < m_TopRow Then
                 m_VScroll.Value = row - m_Rows.Fixed
@@ -260,7 +267,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
-            If m_VScroll.Visible Then TopRow = m_TopRow - Math.Sign(e.Delta) * 3
+            If m_VShown Then TopRow = m_TopRow - Math.Sign(e.Delta) * 3
             MyBase.OnMouseWheel(e)
         End Sub
 

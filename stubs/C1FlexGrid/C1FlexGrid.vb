@@ -488,8 +488,8 @@ Namespace C1.Win.C1FlexGrid
             Dim changedSel As Boolean = range.r1 <> m_Selection.r1 OrElse range.c1 <> m_Selection.c1 _
                                         OrElse range.r2 <> m_Selection.r2 OrElse range.c2 <> m_Selection.c2
             m_Selection = GetCellRange(range.r1, range.c1, range.r2, range.c2)
-            If show Then ShowRow(range.r1)
-            Invalidate()
+            If show Then m_ShowRow = range.r1
+            Changed()
             If changedSel Then OnSelChange(EventArgs.Empty)
         End Sub
 

@@ -6,6 +6,8 @@ Namespace FlexCell
 
         Private m_VScroll As VScrollBar
         Private m_HScroll As HScrollBar
+        Private m_VShown As Boolean       ' the scroll bars are in use (Visible reads False until the form shows)
+        Private m_HShown As Boolean
         Private m_Editor As TextBox
         Private m_EditRow As Integer = -1
         Private m_EditCol As Integer
@@ -94,8 +96,8 @@ Namespace FlexCell
         ' ---- layout ---------------------------------------------------------------------------
 
         Private Function ContentRect() As Rectangle
-            Dim w As Integer = ClientSize.Width - 2 - If(m_VScroll.Visible, m_VScroll.Width, 0)
-            Dim h As Integer = ClientSize.Height - 2 - If(m_HScroll.Visible, m_HScroll.Height, 0)
+            Dim w As Integer = ClientSize.Width - 2 - If(m_VShown, m_VScroll.Width, 0)
+            Dim h As Integer = ClientSize.Height - 2 - If(m_HShown, m_HScroll.Height, 0)
             Return New Rectangle(1, 1, Math.Max(w, 0), Math.Max(h, 0))
         End Function
 
@@ -147,6 +149,8 @@ Namespace FlexCell
                 needV = True
                 availW -= m_VScroll.Width
             End If
+            m_VShown = needV
+            m_HShown = needH
             SetupBar(m_VScroll, needV, m_FixedRows, m_Rows.Count, Function(i) If(m_Rows(i).Visible, m_Rows(i).Height, 0), availH)
             SetupBar(m_HScroll, needH, m_FixedCols, m_Cols.Count, Function(i) If(m_Cols(i).Visible, m_Cols(i).Width, 0), availW)
             m_VScroll.SetBounds(ClientSize.Width - 1 - m_VScroll.Width, 1, m_VScroll.Width, Math.Max(availH, 0))
@@ -192,7 +196,7 @@ Namespace FlexCell
         ''' <summary>Scrolls so that the cell is on screen.</summary>
         Private Sub EnsureVisible(ByVal row As Integer, ByVal col As Integer)
             Dim area As Rectangle = ContentRect()
-            If m_VScroll.Visible AndAlso row >= m_FixedRows Then
+            If m_VShown AndAlso row >= m_FixedRows Then
                 Dim v As Integer = Math.Min(m_VScroll.Value, row - m_FixedRows)
                 Dim y(m_Rows.Count - 1) As Integer, h(m_Rows.Count - 1) As Integer
                 m_TopRow = m_FixedRows + v
@@ -204,7 +208,7 @@ Namespace FlexCell
                 End While
                 m_VScroll.Value = v
             End If
-            If m_HScroll.Visible AndAlso col >= m_FixedCols Then
+            If m_HShown AndAlso col >= m_FixedCols Then
                 Dim v As Integer = Math.Min(m_HScroll.Value, col - m_FixedCols)
                 Dim x(m_Cols.Count - 1) As Integer, w(m_Cols.Count - 1) As Integer
                 m_LeftCol = m_FixedCols + v
@@ -445,7 +449,7 @@ Namespace FlexCell
         End Sub
 
         Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
-            If m_VScroll.Visible Then
+            If m_VShown Then
                 Dim v As Integer = m_VScroll.Value - Math.Sign(e.Delta) * 3
                 m_VScroll.Value = Math.Max(0, Math.Min(v, m_VScroll.Maximum - m_VScroll.LargeChange + 1))
             End If
