@@ -84,8 +84,8 @@ Public Class DatabaseTests
             Assert.NotEmpty(PriraRia.basDatabase.PopulateNOSLevelArrayList())
             Assert.NotEmpty(PriraRia.basDatabase.PopulateArrayListRelatedPartyDisclosure())
             Assert.NotEmpty(PriraRia.basDatabase.PopulateArrayListTransactionType())
-            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In {
-                    New Action(Of System.Windows.Forms.ComboBox)(AddressOf PriraRia.basDatabase.PopulateElectricPowerFactorComboBox),
+            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In New Action(Of System.Windows.Forms.ComboBox)() {
+                    AddressOf PriraRia.basDatabase.PopulateElectricPowerFactorComboBox,
                     AddressOf PriraRia.basDatabase.PopulateS6TypeComboBox, AddressOf PriraRia.basDatabase.PopulateCertifierQualificationsComboBox,
                     AddressOf PriraRia.basDatabase.PopulateNOSLevelComboBox, AddressOf PriraRia.basDatabase.PopulateComboCertifierKeys,
                     AddressOf PriraRia.basDatabase.PopulateRestrictedAccessXMLCombo, AddressOf PriraRia.basDatabase.PopulateS6RenewableMainCombo,
@@ -125,8 +125,8 @@ Public Class DatabaseTests
                           "T5 Fluorescent - triphosphor-coated - high frequency ballast", "Compact fluorescent"}, Fill(AddressOf PriraRia.basDatabase.PopulateLightTypeCombo))
             Assert.DoesNotContain("Demand control based on occupancy density", Fill(Sub(c) PriraRia.basDatabase.PopulateZoneDemandContVentTypeCombo(c, True)))
             Assert.Contains("Demand control based on occupancy density", Fill(Sub(c) PriraRia.basDatabase.PopulateZoneDemandContVentTypeCombo(c, False)))
-            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In {
-                    New Action(Of System.Windows.Forms.ComboBox)(AddressOf PriraRia.basDatabase.PopulateOccupancySensingTypeCombo),
+            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In New Action(Of System.Windows.Forms.ComboBox)() {
+                    AddressOf PriraRia.basDatabase.PopulateOccupancySensingTypeCombo,
                     AddressOf PriraRia.basDatabase.PopulateTimeSwitchingTypeCombo, AddressOf PriraRia.basDatabase.PopulateZoneDemandContVentFlowRegTypeCombo,
                     AddressOf PriraRia.basDatabase.PopulateMechExchangeTypeCombo}
                 Assert.NotEmpty(Fill(oPopulate))
@@ -176,8 +176,8 @@ Public Class DatabaseTests
             PriraRia.basDatabase.GetGlazingValuesInference(sGlazingDate, sPanes, sCoating, sFrameMaterial, fU, fSolar, fLight)
             Assert.True(fU > 0 AndAlso fSolar > 0 AndAlso fLight > 0)
             Assert.True(PriraRia.basDatabase.GlassType_Inference_IsCoatingStillDefined(sGlazingDate, sPanes, sCoating))
-            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In {
-                    New Action(Of System.Windows.Forms.ComboBox)(AddressOf PriraRia.basDatabase.PopulateDoorTypeComboBox),
+            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In New Action(Of System.Windows.Forms.ComboBox)() {
+                    AddressOf PriraRia.basDatabase.PopulateDoorTypeComboBox,
                     AddressOf PriraRia.basDatabase.PopulateShadingColourComboBox, AddressOf PriraRia.basDatabase.PopulateShadingPositionComboBox,
                     AddressOf PriraRia.basDatabase.PopulateShadingTransluencyComboBox}
                 Assert.NotEmpty(Fill(oPopulate))
@@ -245,8 +245,8 @@ Public Class DatabaseTests
             Assert.Equal("Fan coil systems --- Heating and Cooling", PriraRia.basDatabase.GetHVACTypeFromDatabase("Fan coil systems", bGeneral, bSEER, bEER))
             Assert.True(bGeneral AndAlso bSEER AndAlso bEER)
             Assert.NotEqual("", PriraRia.basDatabase.Get_HVAC_Notes_HVAC_vent_text("Fan coil systems"))
-            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In {
-                    New Action(Of System.Windows.Forms.ComboBox)(AddressOf PriraRia.basDatabase.PopulateDuctworkCombo),
+            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In New Action(Of System.Windows.Forms.ComboBox)() {
+                    AddressOf PriraRia.basDatabase.PopulateDuctworkCombo,
                     AddressOf PriraRia.basDatabase.PopulateAHUCombo, AddressOf PriraRia.basDatabase.PopulateHVACVariableSpeedPumpTypeCombo,
                     AddressOf PriraRia.basDatabase.PopulateHVACBivalentHeatSourceCombo, AddressOf PriraRia.basDatabase.PopulateHVACBivalentFuelTypeCombo}
                 Assert.NotEmpty(Fill(oPopulate))
@@ -267,8 +267,8 @@ Public Class DatabaseTests
             Assert.True(PriraRia.basDatabase.Is1998AvailableDatabase("Dedicated hot water boiler"))
             Assert.Equal(0.7F, PriraRia.basDatabase.GetDefaultDHWEfficiency("Dedicated hot water boiler", True))
             Assert.Equal(40.0F, PriraRia.basDatabase.GetSolarCollectorDesignAirFlowValue("Standard operation"))
-            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In {
-                    New Action(Of System.Windows.Forms.ComboBox)(AddressOf PriraRia.basDatabase.PopulateDHWBivalentHeatGeneratorTypeCombo),
+            For Each oPopulate As Action(Of System.Windows.Forms.ComboBox) In New Action(Of System.Windows.Forms.ComboBox)() {
+                    AddressOf PriraRia.basDatabase.PopulateDHWBivalentHeatGeneratorTypeCombo,
                     AddressOf PriraRia.basDatabase.PopulateDHWBivalentFuelTypeCombo, AddressOf PriraRia.basDatabase.PopulateComboDHW_SES_InsulationType,
                     AddressOf PriraRia.basDatabase.PopulateComboSESCollectorType, AddressOf PriraRia.basDatabase.PopulateComboSESPreHeatType,
                     AddressOf PriraRia.basDatabase.PopulateComboSES_CircSystem, AddressOf PriraRia.basDatabase.PopulateSESOrientation,
