@@ -48,7 +48,6 @@ Partial Class ctlNumericUpDown
         '
         '_errProviderError
         '
-        Me._errProviderError.BlinkRate = 0
         Me._errProviderError.BlinkStyle = System.Windows.Forms.ErrorBlinkStyle.NeverBlink
         Me._errProviderError.ContainerControl = Me
         '
@@ -103,7 +102,6 @@ Partial Class ctlNumericUpDown
         '
         '_errProviderWarning
         '
-        Me._errProviderWarning.BlinkRate = 0
         Me._errProviderWarning.BlinkStyle = System.Windows.Forms.ErrorBlinkStyle.NeverBlink
         Me._errProviderWarning.ContainerControl = Me
         Me._errProviderWarning.Icon = CType(resources.GetObject("_errProviderWarning.Icon"), System.Drawing.Icon)

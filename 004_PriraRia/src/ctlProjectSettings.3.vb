@@ -499,7 +499,6 @@ Partial Public Class ctlProjectSettings
          .SetError(txtCertifierRegistrationNumber, "")
          .SetIconAlignment(txtCertifierRegistrationNumber, ErrorIconAlignment.MiddleRight)
          .SetIconPadding(txtCertifierRegistrationNumber, 24)
-         .BlinkRate = 0
          .BlinkStyle = ErrorBlinkStyle.NeverBlink
       End With
 
@@ -568,7 +567,6 @@ Partial Public Class ctlProjectSettings
 
       '--- Remove existing error-labels
       With Me.errorProviderCertifierAccreditationScheme
-         .BlinkRate = 0
          .BlinkStyle = ErrorBlinkStyle.NeverBlink
 
          .SetError(Me.ctlCboCertifierAccreditationScheme, "")   '--- Clear error message

@@ -74,12 +74,10 @@ Partial Class gGlobalValidatedTextBoxCntrl
         '
         '_errProviderError
         '
-        Me._errProviderError.BlinkRate = 0
         Me._errProviderError.BlinkStyle = System.Windows.Forms.ErrorBlinkStyle.NeverBlink
         '
         '_errProviderWarning
         '
-        Me._errProviderWarning.BlinkRate = 0
         Me._errProviderWarning.BlinkStyle = System.Windows.Forms.ErrorBlinkStyle.NeverBlink
         Me._errProviderWarning.Icon = CType(resources.GetObject("_errProviderWarning.Icon"), System.Drawing.Icon)
         '
