@@ -296,7 +296,7 @@ Module basMain
         Dim sPath As String
         Dim nPos As Int32
         sPath = System.Reflection.Assembly.GetExecutingAssembly.Location()
-        nPos = InStrRev(sPath, "\")
+        nPos = InStrRev(sPath, System.IO.Path.DirectorySeparatorChar)
         sPath = Left(sPath, nPos - 1)
         GetAppPath = sPath
     End Function

@@ -947,7 +947,7 @@ Module basGlobal
         appname = System.Reflection.Assembly.GetExecutingAssembly.Location
         ' The path is cut at the last backslash, so the result is the assembly's folder without a
         ' trailing separator.
-        x = InStrRev(appname, "\")
+        x = InStrRev(appname, System.IO.Path.DirectorySeparatorChar)
         appname = Left(appname, x - 1)
         GetAppPath = appname
     End Function

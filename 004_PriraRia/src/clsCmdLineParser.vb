@@ -38,7 +38,7 @@ Public Class clsCmdLineParser
     Private Sub AddParam(ByVal pWord As String)
         If pWord Is Nothing Then Exit Sub
         If pWord = "" Then Exit Sub
-        If VB.Left(pWord, 1) = cSwitchMinus Or VB.Left(pWord, 1) = cSwitchSlash Then
+        If (VB.Left(pWord, 1) = cSwitchMinus Or VB.Left(pWord, 1) = cSwitchSlash) And Not System.IO.File.Exists(pWord) Then
             If VB.Len(pWord) > 1 Then
                 Dim P As New clsCmdLineParameter(True, pWord.Substring(1), _params.Count)
                 _params.Add(P)

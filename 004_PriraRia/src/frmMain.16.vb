@@ -457,7 +457,7 @@ Public Sub GetScreenWidthAndHeightInMetres(ByRef ScreenWidthInMetres As Single, 
 
 #Region "Keyboard"
 
-    Private Sub frmMain_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmMain_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         Try
             ' C or Return finishes a freehand zone only when one is under construction and no
             ' drawing stroke is in progress.

@@ -53,7 +53,7 @@ Partial Friend Class frmMain
     End Try
   End Sub
 
-  Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
     Try
       ResizeControls()
     Catch ex As Exception
