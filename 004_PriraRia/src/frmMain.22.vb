@@ -154,6 +154,49 @@ Partial Friend Class frmMain
 
 #End Region
 
+#Region "Tree View Display"
+
+    ''' <summary>
+    ''' How far the building tree is opened: down to the zones, or down to their surfaces.
+    ''' </summary>
+    Private Enum eTreeViewOptions
+        ShowZones = 0
+        ShowSurfaces = 1
+    End Enum
+
+    Private g_eTreeViewOptions As eTreeViewOptions = eTreeViewOptions.ShowZones
+
+    ''' <summary>
+    ''' Redisplays the zone nodes: their merge icons, and the nodes under their surfaces, with or
+    ''' without the placeholders for adjacencies not yet calculated.
+    ''' </summary>
+    Private Sub DisplayZoneNodes(ByVal pShowMergedZones As Boolean, ByVal pRefreshSurfaceNodes As Boolean, ByVal pAddNoAdjacencyNodes As Boolean)
+        If tvBuilding.Nodes.Count = 0 Then Exit Sub
+        If pShowMergedZones Then ShowMergedZonesOnTreeView()
+        If pRefreshSurfaceNodes Then TreeView_RefreshSurfaceChildNodes(pAddNoAdjacencyNodes, True)
+    End Sub
+
+    ''' <summary>
+    ''' Opens every layer node, and with ShowSurfaces every zone node too; nodes the user opened
+    ''' stay open.
+    ''' </summary>
+    Private Sub SetTreeViewOption(ByVal pTreeViewOption As eTreeViewOptions)
+        g_eTreeViewOptions = pTreeViewOption
+        If tvBuilding.Nodes.Count = 0 Then Exit Sub
+
+        TreeView_GetProjectNode().Expand()
+        For Each nodeLayer As TreeNode In TreeView_GetProjectNode().Nodes
+            nodeLayer.Expand()
+            If pTreeViewOption = eTreeViewOptions.ShowSurfaces Then
+                For Each nodeZone As TreeNode In nodeLayer.Nodes
+                    nodeZone.Expand()
+                Next
+            End If
+        Next
+    End Sub
+
+#End Region
+
 #Region "Toolbar"
 
     ''' <summary>
