@@ -293,9 +293,9 @@ Partial Friend Class frmMain
 	Public WithEvents mnuCADTextOn As System.Windows.Forms.MenuItem
     Public WithEvents mnuPasteZoneMain As System.Windows.Forms.MenuItem
     Private WithEvents MenuItem24 As System.Windows.Forms.MenuItem
-    Private WithEvents pnlProgressBar As System.Windows.Forms.Panel
-    Private WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
-    Private WithEvents lblProgressBarText As System.Windows.Forms.Label
+    Public WithEvents pnlProgressBar As System.Windows.Forms.Panel
+    Public WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Public WithEvents lblProgressBarText As System.Windows.Forms.Label
     Public WithEvents tmrProgress As System.Windows.Forms.Timer
     Public WithEvents mnuConfigureZones As System.Windows.Forms.MenuItem
     Public WithEvents btnConfigZones As System.Windows.Forms.Button
@@ -364,9 +364,9 @@ Partial Friend Class frmMain
     Private WithEvents mnuctxZoneSep2 As MenuItem
     Private WithEvents mnuZoneSurfacesPerimeterLengthToDefault As MenuItem
     Private WithEvents MenuItem32 As MenuItem
-    Private WithEvents mnuZoneSurfacesPerimeterLengthToDefaultMain As MenuItem
+    Public WithEvents mnuZoneSurfacesPerimeterLengthToDefaultMain As MenuItem
     Private WithEvents mnuSurfacePerimeterLengthToDefault As MenuItem
-    Private WithEvents mnuSurfacePerimeterLengthToDefaultMain As MenuItem
+    Public WithEvents mnuSurfacePerimeterLengthToDefaultMain As MenuItem
     Private WithEvents mnuSurfacePartPerimeterLengthToDefault As MenuItem
     Public WithEvents mnuItemLandMarkMaintenance As MenuItem
     Private WithEvents MenuItem34 As MenuItem
