@@ -40,7 +40,7 @@ INSERT INTO BR_EPBD_Light_Case VALUES (1, 1, 'Lighting efficacy'), (2, 5, 'Light
 CREATE TABLE [AS] (ID INT PRIMARY KEY, AS_name TEXT COLLATE NOCASE, AS_SECURITY_DEF INT,
  EN_W BOOLEAN, RoI BOOLEAN, NI BOOLEAN, Scotland BOOLEAN);
 INSERT INTO [AS] VALUES
- (1, 'Not accredited', 1, 0, 0, 0, 0),
+ (1, 'Not accredited', 1, 1, 1, 1, 1),
  (2, 'Energy Assessors Register North', 2, 1, 0, 1, 0),
  (3, 'Building Energy Accreditation South', 1, 1, 0, 0, 0),
  (4, 'Island Energy Assessors', 2, 0, 1, 0, 0),
@@ -52,10 +52,12 @@ CREATE TABLE project_complexity (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO project_complexity VALUES (1, 'Level 3'), (2, 'Level 4'), (3, 'Level 5');
 CREATE TABLE project_related_party_disclosure (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO project_related_party_disclosure VALUES
+ (0, '<Choose one of the following options>'),
  (1, 'No related party'), (2, 'Relative of homeowner or of occupier of the property'),
  (3, 'Financial interest in the property'), (4, 'Not related to the owner');
 CREATE TABLE project_transaction_type (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO project_transaction_type VALUES
+ (0, '<Choose one of the following options>'),
  (1, 'Mandatory issue (Marketed sale)'), (2, 'Mandatory issue (Non-marketed sale)'),
  (3, 'Mandatory issue (Property on construction)'), (4, 'Mandatory issue (Property to let)'),
  (5, 'Voluntary re-issue'), (6, 'None of the above');
