@@ -233,13 +233,10 @@ Namespace CADImport
             Next
         End Sub
 
+        ' In grey mode the whole drawing is one grey, which stands back behind the zones.
         Private Function FigureColour(index As Integer) As Color
-            Dim c = If(index >= 1 AndAlso index <= IndexColours.Length, IndexColours(index - 1), DefaultColor)
-            If DrawMode = CADDrawMode.Gray Then
-                Dim level = CInt(c.R * 0.3 + c.G * 0.59 + c.B * 0.11)
-                c = Color.FromArgb(level, level, level)
-            End If
-            Return c
+            If DrawMode = CADDrawMode.Gray Then Return Color.Gray
+            Return If(index >= 1 AndAlso index <= IndexColours.Length, IndexColours(index - 1), DefaultColor)
         End Function
 
     End Class

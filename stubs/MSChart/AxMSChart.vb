@@ -120,11 +120,14 @@ Namespace AxMSChart20Lib
             Dim titleShown = Not String.IsNullOrEmpty(Title.Text)
             pane.Title.Text = If(Title.Text, "")
             pane.Title.FontSpec = font
-            pane.Title.IsVisible = titleShown AndAlso Title.Location.LocationType = MSChart20Lib.VtChLocationType.VtChLocationTypeTop
-            If titleShown AndAlso Not pane.Title.IsVisible Then
+            pane.Title.IsVisible = titleShown
+            If titleShown AndAlso Title.Location.LocationType = MSChart20Lib.VtChLocationType.VtChLocationTypeTopLeft Then
+                ' ZedGraph centres its title: this one keeps the room, unseen, and the text goes left.
                 Dim text As New ZedGraph.TextObj(Title.Text, 0.01, 0.01, ZedGraph.CoordType.PaneFraction, ZedGraph.AlignH.Left, ZedGraph.AlignV.Top)
                 text.FontSpec = font.Clone()
                 pane.GraphObjList.Add(text)
+                pane.Title.FontSpec = font.Clone()
+                pane.Title.FontSpec.FontColor = Color.Transparent
             End If
 
             Dim rows = m_Values.GetLength(0)
