@@ -2,7 +2,9 @@
 ' WGL and so only on Windows. This one is OpenTK's GLControl (Debian libopentk1.1-cil), which makes
 ' the context through GLX: InitializeContexts creates it and makes it current, and each Paint makes
 ' it current first and swaps the buffers after, as the Auto... properties say. The program's own
-' drawing goes through the real Tao.OpenGl, which draws into whatever context is current.
+' drawing goes through the real Tao.OpenGl, which draws into whatever context is current. Since no
+' window picture can be copied here, DrawToBitmap (the program's saved and copied images) gets the
+' last frame read back from GL.
 Namespace Tao.Platform.Windows
 
     Public Class SimpleOpenGlControl
@@ -42,7 +44,24 @@ Namespace Tao.Platform.Windows
             End If
         End Sub
 
+        Private m_InWindowPaint As Boolean
+
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            Const WM_PAINT As Integer = &HF
+            Dim outer = m_InWindowPaint
+            m_InWindowPaint = (m.Msg = WM_PAINT)
+            MyBase.WndProc(m)
+            m_InWindowPaint = outer
+        End Sub
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            If Not m_InWindowPaint AndAlso IsHandleCreated Then
+                ' A paint into something else (DrawToBitmap): it gets the picture GL shows.
+                Using picture = ReadPicture()
+                    e.Graphics.DrawImage(picture, 0, 0)
+                End Using
+                Return
+            End If
             If AutoMakeCurrent Then MakeCurrent()
             MyBase.OnPaint(e)
             If AutoFinish Then OpenTK.Graphics.OpenGL.GL.Finish()
@@ -52,6 +71,19 @@ Namespace Tao.Platform.Windows
             End If
             If AutoSwapBuffers Then SwapBuffers()
         End Sub
+
+        ' The last frame drawn: the swap copies it to the window, and Mesa keeps it in the back buffer.
+        Private Function ReadPicture() As Drawing.Bitmap
+            MakeCurrent()
+            OpenTK.Graphics.OpenGL.GL.ReadBuffer(OpenTK.Graphics.OpenGL.ReadBufferMode.Back)
+            Dim picture As New Drawing.Bitmap(Math.Max(ClientSize.Width, 1), Math.Max(ClientSize.Height, 1), Drawing.Imaging.PixelFormat.Format32bppRgb)
+            Dim data = picture.LockBits(New Drawing.Rectangle(Drawing.Point.Empty, picture.Size), Drawing.Imaging.ImageLockMode.WriteOnly, picture.PixelFormat)
+            OpenTK.Graphics.OpenGL.GL.ReadPixels(0, 0, picture.Width, picture.Height, OpenTK.Graphics.OpenGL.PixelFormat.Bgra, OpenTK.Graphics.OpenGL.PixelType.UnsignedByte, data.Scan0)
+            picture.UnlockBits(data)
+            ' GL's rows run bottom to top.
+            picture.RotateFlip(Drawing.RotateFlipType.RotateNoneFlipY)
+            Return picture
+        End Function
 
     End Class
 
