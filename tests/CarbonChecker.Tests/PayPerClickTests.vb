@@ -146,14 +146,14 @@ Public Class PayPerClickTests
         Return seen
     End Function
 
-    ' Runs pAction, closing each message box it shows; gives the texts the boxes held.
+    ' Runs pAction, closing each message box it shows on this thread; gives the texts the boxes held.
     Private Shared Function AnswerMessageBoxes(ByVal pAction As Action) As System.Collections.Generic.List(Of String)
         Dim texts As New System.Collections.Generic.List(Of String)
         Using timer As New System.Windows.Forms.Timer()
             timer.Interval = 200
             AddHandler timer.Tick, Sub()
                                        For Each box In System.Linq.Enumerable.ToList(System.Linq.Enumerable.Cast(Of System.Windows.Forms.Form)(System.Windows.Forms.Application.OpenForms))
-                                           If box.GetType().Name.Contains("MessageBox") Then
+                                           If box.GetType().Name.Contains("MessageBox") AndAlso Not box.InvokeRequired Then
                                                texts.Add(String.Join(vbLf, StringFields(box)))
                                                box.Close()
                                            End If
