@@ -3,6 +3,7 @@
 ' token kept for a decrement that could not reach the service, and the back door's password.
 ' The registry values the tests change (the service address, the Carbon Checker Code and the
 ' stored token) are put back afterwards.
+<Collection("UI")>
 Public Class PayPerClickTests
     Implements IDisposable
 
@@ -96,32 +97,29 @@ Public Class PayPerClickTests
 
     <Fact>
     Public Sub BackDoorRefusesAWrongPassword()
-        Dim parser As New PriraRia.clsCmdLineParser()
-        parser.Parse("/PAYperCLICKmaintenance")
-        Assert.True(parser.IsPayPerClickMaintenanceMode)
-
-        PriraRia.g_PayPerClickMaintenanceMode = True
-        Try
-            Dim state As String = ""
-            Using form As New PriraRia.frmPayPerClickBackDoor()
-                AddHandler form.Shown, Sub()
-                                           form.chkPayPerClickBackdoorEnabled.Checked = True
-                                           form.txtPayPerClickPassword.Text = "not the password"
-                                           state = form.lblState.Text
-                                           form.btnOK.PerformClick()
-                                       End Sub
-                form.Display(Nothing)
-            End Using
-
-            Assert.Contains("DISABLED", state)
-            Assert.True(PriraRia.g_PayPerClickBackdoorEnabled)
-            Assert.False(PriraRia.IsPayPerClickBackdoorEnabled())
-        Finally
-            PriraRia.g_PayPerClickMaintenanceMode = False
-            PriraRia.g_PayPerClickBackdoorEnabled = False
-            PriraRia.g_PayPerClickBackdoorPasswordEntered = ""
-        End Try
+        Dim r = UiDriver.RunScenario("PayPerClickBackDoorWrongPassword", UiDriver.NewHome(), Nothing, "/PAYperCLICKmaintenance")
+        Assert.True(r.Passed, r.Output)
     End Sub
+
+    ' Run in the child process (see UiDriver): the program started with /PAYperCLICKmaintenance.
+    Friend Shared Sub Scenario_PayPerClickBackDoorWrongPassword(ByVal s As UiScript)
+        StartTests.CancelStartDialog(s)
+        s.Do("PAY_PER_CLICK_MAINTENANCE > PAY_PER_CLICK_BACK_DOOR", Sub() StartTests.Main.mnuItemPayPerClickMaintenancePayPerClickBackDoor.PerformClick())
+        s.WaitFor("the back door form", Function() BackDoor() IsNot Nothing)
+        s.Do("tick the back door and type a wrong password", Sub()
+                                                                 BackDoor().chkPayPerClickBackdoorEnabled.Checked = True
+                                                                 BackDoor().txtPayPerClickPassword.Text = "not the password"
+                                                             End Sub)
+        s.Check("the form says the back door stays disabled", Function() BackDoor().lblState.Text.Contains("DISABLED"))
+        s.Do("OK", Sub() BackDoor().btnOK.PerformClick())
+        s.WaitFor("the form closed", Function() BackDoor() Is Nothing)
+        s.Check("ticked, but the back door is not enabled", Function() PriraRia.basGlobal.g_PayPerClickBackdoorEnabled AndAlso Not PriraRia.basGlobal.IsPayPerClickBackdoorEnabled())
+        StartTests.CloseMain(s)
+    End Sub
+
+    Private Shared Function BackDoor() As PriraRia.frmPayPerClickBackDoor
+        Return UiDriver.FindForm(Of PriraRia.frmPayPerClickBackDoor)()
+    End Function
 
     Private Class CreditsDialogSeen
         Public Result As PriraRia.ePayPerClickGenerateQuestionResult
