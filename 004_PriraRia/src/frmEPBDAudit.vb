@@ -30,6 +30,8 @@ Friend Class frmEPBDAudit
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         m_OK = True
+        ' Mono re-enables the owner of a modal dialog only when the dialog closes, not when it is hidden.
+        Me.DialogResult = DialogResult.OK
         Call Hide()
     End Sub
 
