@@ -907,11 +907,20 @@ Module basGlobal
 
 #Region "Show dialog"
     Public Sub ShowDialogWithDoEventsAfterwards(ByVal frm As System.Windows.Forms.Form, Optional ByVal oParent As Object = Nothing)
+        ' Mono disables the open forms while a modal dialog runs, and enables them again only when the
+        ' dialog closes, not when it is hidden: the forms enabled before are enabled again afterwards.
+        Dim lstEnabledForms As New List(Of System.Windows.Forms.Form)
+        For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+            If f.Enabled Then lstEnabledForms.Add(f)
+        Next
         If Not oParent Is Nothing Then
             frm.ShowDialog(CType(oParent, System.Windows.Forms.IWin32Window))
         Else
             frm.ShowDialog()
         End If
+        For Each f As System.Windows.Forms.Form In lstEnabledForms
+            If Not f.IsDisposed Then f.Enabled = True
+        Next
         ' DoEvents after the dialog closes lets pending repaints of the forms underneath run
         ' before the caller continues.
         Application.DoEvents()

@@ -22,8 +22,6 @@ Public Class frmProjectSettings
             Me.Tag = "OK"
             Me.ctlProjectSettings1.PopulateGlobalsFromProjectSettingsControl()
 
-            ' Mono re-enables the owner of a modal dialog only when the dialog closes, not when it is hidden.
-            Me.DialogResult = DialogResult.OK
             Call Me.Hide()
 
         Catch ex As Exception

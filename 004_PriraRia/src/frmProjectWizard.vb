@@ -153,8 +153,6 @@ Public Class frmProjectWizard
 
                     ' The last page hides the form instead of advancing, so the step never goes
                     ' past NUMBER_OF_WIZARD_STEPS.
-                    ' Mono re-enables the owner of a modal dialog only when the dialog closes, not when it is hidden.
-                    Me.DialogResult = DialogResult.OK
                     Me.Hide()
                     Exit Sub
 
@@ -389,7 +387,6 @@ Public Class frmProjectWizard
 
             End If
 
-            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
 
         Catch ex As Exception
@@ -397,7 +394,6 @@ Public Class frmProjectWizard
             ReportError(ex, Nothing, basDialogs.eReportErrorKind.MessageBox_Default)
             ' The form is hidden even after an error, so a failure cannot trap the user in the
             ' wizard.
-            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
 
         End Try
