@@ -907,11 +907,20 @@ Module basGlobal
 
 #Region "Show dialog"
     Public Sub ShowDialogWithDoEventsAfterwards(ByVal frm As System.Windows.Forms.Form, Optional ByVal oParent As Object = Nothing)
+        ' Mono enables the forms that a modal dialog disabled only when the dialog is closed, not
+        ' when it is hidden as these dialogs are; the forms enabled before are enabled again below.
+        Dim lstEnabledForms As New List(Of System.Windows.Forms.Form)
+        For Each f As System.Windows.Forms.Form In Application.OpenForms
+            If f.Enabled Then lstEnabledForms.Add(f)
+        Next
         If Not oParent Is Nothing Then
             frm.ShowDialog(CType(oParent, System.Windows.Forms.IWin32Window))
         Else
             frm.ShowDialog()
         End If
+        For Each f As System.Windows.Forms.Form In lstEnabledForms
+            If Not f.IsDisposed Then f.Enabled = True
+        Next
         ' DoEvents after the dialog closes lets pending repaints of the forms underneath run
         ' before the caller continues.
         Application.DoEvents()

@@ -312,18 +312,27 @@ Public Class PlanViewTests
         s.Do("edit surface", Sub() UiDriver.ClickToolbar(Main.btnEditSurface))
         s.WaitFor("no surface node", Function() UiDriver.AnswerMessageBox("No Surface Node Selected", "OK"))
         s.Do("run SBEM", Sub() UiDriver.ClickToolbar(Main.btnCalculate))
-        s.WaitFor("asks to save first", Function() UiDriver.AnswerMessageBox("has to be saved", "No"))
+        s.WaitFor("asks for a saved project first", Function() UiDriver.AnswerMessageBox("you need to save your current Carbon Checker project", "OK"))
         s.Do("historic results", Sub() UiDriver.ClickToolbar(Main.btnShowResults))
         s.WaitFor("none yet", Function() UiDriver.AnswerMessageBox("No Historic Results Found", "OK"))
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
 
-    Private Shared Function CloseForm(Of T As System.Windows.Forms.Form)(ByVal pButton As String) As Boolean
-        Dim f = UiDriver.FindForm(Of T)()
-        If f Is Nothing Then Return False
-        Return UiDriver.ClickButton(f, pButton)
-    End Function
+    ''' <summary>
+    ''' Waits for the dialog, clicks its button once the dialog can take the click, and waits until
+    ''' it is gone.
+    ''' </summary>
+    Private Shared Sub CloseDialog(Of T As System.Windows.Forms.Form)(ByVal s As UiScript, ByVal pDescription As String, ByVal pButton As Func(Of T, System.Windows.Forms.Button))
+        Dim bSeen As Boolean = False
+        s.WaitFor(pDescription, Function()
+                                    Dim f = UiDriver.FindForm(Of T)()
+                                    If f Is Nothing Then Return bSeen
+                                    bSeen = True
+                                    If pButton(f).CanSelect Then pButton(f).PerformClick()
+                                    Return False
+                                End Function)
+    End Sub
 
     Private Shared Function CloseFileDialog(ByVal pTitle As String) As Boolean
         Dim f = System.Linq.Enumerable.FirstOrDefault(UiDriver.Forms(), Function(x) x.Text = pTitle)
@@ -335,6 +344,11 @@ Public Class PlanViewTests
     ''' The buttons that open a dialog: each opens the dialog its menu item opens.
     ''' </summary>
     Private Shared Sub Scenario_ToolbarDialogs(ByVal s As UiScript)
+        ' Mono's ErrorProvider refuses the project settings' blink rate of 0 when it shows an
+        ' error; the dialog opens after that message, which is not this test's subject.
+        s.AlwaysAnswer("'0' is not a valid value for Interval", "OK")
+        ' The licence stand-in refuses every licence, which About reports.
+        s.AlwaysAnswer("License is in invalid state", "OK")
         NewPlan(s)
         s.Do("save", Sub() UiDriver.ClickToolbar(Main.btnSave))
         s.WaitFor("save dialog", Function() CloseFileDialog("Save Carbon Checker Project"))
@@ -348,13 +362,13 @@ Public Class PlanViewTests
         s.Do("picture", Sub() UiDriver.ClickToolbar(Main.btnPicture))
         s.WaitFor("attach picture dialog", Function() CloseFileDialog("Attach Picture"))
         s.Do("project settings", Sub() UiDriver.ClickToolbar(Main.btnProjectSettings))
-        s.WaitFor("project settings dialog", Function() CloseForm(Of PriraRia.frmProjectSettings)("Cancel"))
+        CloseDialog(Of PriraRia.frmProjectSettings)(s, "project settings dialog", Function(f) f.btnCancel)
         s.Do("compass", Sub() UiDriver.ClickToolbar(Main.btnCompass))
-        s.WaitFor("compass dialog", Function() CloseForm(Of PriraRia.frmCompass)("Cancel"))
+        CloseDialog(Of PriraRia.frmCompass)(s, "compass dialog", Function(f) f.btnCancel)
         s.Do("about", Sub() UiDriver.ClickToolbar(Main.btnAbout))
-        s.WaitFor("about dialog", Function() CloseForm(Of PriraRia.frmAbout)("OK"))
+        CloseDialog(Of PriraRia.frmAbout)(s, "about dialog", Function(f) f.btnOK)
         s.Do("3D view", Sub() UiDriver.ClickToolbar(Main.btn3DView))
-        s.WaitFor("3D view", Function() CloseForm(Of PriraRia.frm3DView)("OK"))
+        CloseDialog(Of PriraRia.frm3DView)(s, "3D view", Function(f) f.btnOK)
         s.Do("new", Sub() UiDriver.ClickToolbar(Main.btnNew))
         s.WaitFor("project wizard offered", Function() UiDriver.AnswerMessageBox("Project Wizard", "No"))
         StartTests.CloseMain(s)

@@ -142,6 +142,13 @@ Public Class StartTests
             AndAlso nodes(0).Nodes(0).Text = "Layer 1" AndAlso PriraRia.basGlobalSettings.Layers.Count = 1
     End Function
 
+    ''' <summary>
+    ''' Opening a file may show the log of what was repaired on loading; it is acknowledged.
+    ''' </summary>
+    Friend Shared Sub AcknowledgeRepairLog(ByVal s As UiScript)
+        s.AlwaysClick("frmReportInformation", "OK")
+    End Sub
+
     Friend Shared Function TitleShowsFile() As Boolean
         Return Main IsNot Nothing AndAlso Main.Visible AndAlso Main.pnlMain.Visible AndAlso Main.Text.Contains(System.IO.Path.GetFileName(File))
     End Function
@@ -172,6 +179,7 @@ Public Class StartTests
     End Sub
 
     Friend Shared Sub Scenario_StartOpenExisting(ByVal s As UiScript)
+        AcknowledgeRepairLog(s)
         s.WaitFor("start dialog", Function() StartDialog() IsNot Nothing)
         s.Do("choose Open Existing", Sub()
                                          StartDialog().optOpenExisting.Checked = True
@@ -190,6 +198,7 @@ Public Class StartTests
     End Sub
 
     Friend Shared Sub Scenario_StartOpenRecent(ByVal s As UiScript)
+        AcknowledgeRepairLog(s)
         s.WaitFor("start dialog", Function() StartDialog() IsNot Nothing)
         s.Check("the recent file is offered", Function() StartDialog().optOpenRecent.Checked AndAlso StartDialog().cboRecentFiles.Text = File)
         s.Do("open it", Sub() StartDialog().btnOK.PerformClick())
@@ -198,6 +207,7 @@ Public Class StartTests
     End Sub
 
     Friend Shared Sub Scenario_OpenFromCommandLine(ByVal s As UiScript)
+        AcknowledgeRepairLog(s)
         s.WaitFor("project opened without the start dialog", Function() TitleShowsFile())
         s.Check("its building", Function() HasNewBuilding())
         CloseMain(s)

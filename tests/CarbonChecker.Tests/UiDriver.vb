@@ -64,6 +64,8 @@ Public Module UiDriver
             Environment.Exit(3)
         End If
 
+        ' WMI, from which the licence code reads the system's serial, is not available under Mono.
+        oScript.AlwaysAnswer("Failed to check licence information", "OK")
         oMethod.Invoke(Nothing, New Object() {oScript})
         oScript.Start()
         PriraRia.basMain.Main()
@@ -136,7 +138,11 @@ Public Module UiDriver
         Throw New MissingMethodException(pObject.GetType().Name, pMethod)
     End Sub
 
+    ''' <summary>
+    ''' As a click on the toolbar does, a toggle button changes its state before ButtonClick.
+    ''' </summary>
     Public Sub ClickToolbar(ByVal pButton As System.Windows.Forms.ToolBarButton)
+        If pButton.Style = System.Windows.Forms.ToolBarButtonStyle.ToggleButton Then pButton.Pushed = Not pButton.Pushed
         CallProtected(pButton.Parent, "OnButtonClick", New System.Windows.Forms.ToolBarButtonClickEventArgs(pButton))
     End Sub
 
@@ -173,6 +179,22 @@ Public Class UiScript
     Private m_Poster As System.Windows.Forms.Control
     Private ReadOnly m_Failures As New System.Collections.Generic.List(Of String)
     Private m_Finished As Boolean
+    Private ReadOnly m_StandingAnswers As New System.Collections.Generic.Dictionary(Of String, String)
+    Private ReadOnly m_StandingClicks As New System.Collections.Generic.Dictionary(Of String, String)
+
+    ''' <summary>
+    ''' A message box showing this text is answered whenever it appears, whatever step runs.
+    ''' </summary>
+    Public Sub AlwaysAnswer(ByVal pTextPart As String, ByVal pButton As String)
+        m_StandingAnswers(pTextPart) = pButton
+    End Sub
+
+    ''' <summary>
+    ''' A form of this type is closed with that button whenever it appears.
+    ''' </summary>
+    Public Sub AlwaysClick(ByVal pFormTypeName As String, ByVal pButton As String)
+        m_StandingClicks(pFormTypeName) = pButton
+    End Sub
 
     Public Sub WaitFor(ByVal pDescription As String, ByVal pCondition As Func(Of Boolean))
         m_Steps.Add(New UiStep With {.Kind = "wait", .Description = pDescription, .Condition = pCondition})
@@ -212,7 +234,20 @@ Public Class UiScript
     End Sub
 
     Private Sub m_Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
-        If m_Finished OrElse m_Index >= m_Steps.Count Then Exit Sub
+        If m_Finished Then Exit Sub
+        For Each kv In m_StandingAnswers
+            UiDriver.AnswerMessageBox(kv.Key, kv.Value)
+        Next
+        For Each f In UiDriver.Forms()
+            If m_StandingClicks.ContainsKey(f.GetType().Name) Then UiDriver.ClickButton(f, m_StandingClicks(f.GetType().Name))
+        Next
+        If m_Index >= m_Steps.Count Then
+            If (DateTime.Now - m_StepStart).TotalSeconds > 30 Then
+                m_Failures.Add("the program did not end after the last step" & OpenFormsText())
+                Report()
+            End If
+            Exit Sub
+        End If
         Dim s As UiStep = m_Steps(m_Index)
         Try
             Select Case s.Kind
@@ -245,6 +280,7 @@ Public Class UiScript
     End Sub
 
     Private Sub NextStep()
+        Console.WriteLine("step done: " & m_Steps(m_Index).Description)
         m_Index += 1
         m_StepStart = DateTime.Now
     End Sub
