@@ -907,14 +907,11 @@ Module basGlobal
 
 #Region "Show dialog"
     Public Sub ShowDialogWithDoEventsAfterwards(ByVal frm As System.Windows.Forms.Form, Optional ByVal oParent As Object = Nothing)
-        ' Mono re-enables the forms a dialog disabled only when it closes, not when it hides.
-        Dim lEnabledForms As New List(Of Form)(Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Enabled))
         If Not oParent Is Nothing Then
             frm.ShowDialog(CType(oParent, System.Windows.Forms.IWin32Window))
         Else
             frm.ShowDialog()
         End If
-        lEnabledForms.ForEach(Sub(f) f.Enabled = True)
         ' DoEvents after the dialog closes lets pending repaints of the forms underneath run
         ' before the caller continues.
         Application.DoEvents()
