@@ -1,6 +1,23 @@
 Partial Friend Class frmMain
     Inherits System.Windows.Forms.Form
 
+#Region "Declarations"
+
+    ''' <summary>
+    ''' A project file is either the compressed .ccz or the older uncompressed .ccp.
+    ''' </summary>
+    Private Enum eLoadFromFile
+        ProjectFileUnzipped
+        ProjectFileZipped
+    End Enum
+
+    ''' <summary>
+    ''' Set when the main window is made; AboutBox reads the reference tables through it.
+    ''' </summary>
+    Friend Shared mobjInfoChecker As clsInfoChecker
+
+#End Region
+
 #Region "Windows Form Designer generated code "
 
     ''' <summary>
@@ -20,6 +37,7 @@ Partial Friend Class frmMain
         m_InCalculateComplianceCalculation = New clsCounter("CalculateCompliance")
         m_InUpdateAdjacenciesCalculation = New clsCounter("UpdateAdjacencies")
         m_UseRuler = True
+        mobjInfoChecker = New clsInfoChecker
         m_Cursor = System.Windows.Forms.Cursors.Default
 
         'This call is required by the Windows Form Designer.
