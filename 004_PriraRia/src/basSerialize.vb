@@ -323,6 +323,7 @@ Module basSerialize
         formatter.Serialize(stream, g_GlobalNumberID_OPENING)
 
         'Save project tree info
+        UseTreeNodeSurrogateOnMono(formatter)
         formatter.Serialize(stream, RootNode)
         If SelectedNode Is Nothing Then
             SelectedNode = RootNode
@@ -624,6 +625,7 @@ Module basSerialize
         g_GlobalNumberID_OPENING = UNIQUEID_REPAIR_GetNextUniqueIDOnLoad_OPENING(basGlobalSettings.Layers)
 
         'Load project tree info
+        UseTreeNodeSurrogateOnMono(formatter)
         pRootNode = DirectCast(formatter.Deserialize(stream), TreeNode)
         pSelectedNode = DirectCast(formatter.Deserialize(stream), TreeNode)
 
@@ -1723,5 +1725,63 @@ Module basSerialize
         Return sExeVersionNumber
 
     End Function
+
+#Region "TreeNode on Mono"
+
+    ''' <summary>
+    ''' Mono's TreeNode writes its children, check state and tag under other names than it reads
+    ''' them back with (and than .NET writes them), so the tree came back without its nodes. On
+    ''' Mono the tree nodes go through this surrogate instead, in .NET's names, so the file stays
+    ''' the same on both.
+    ''' </summary>
+    Private Sub UseTreeNodeSurrogateOnMono(ByVal formatter As BinaryFormatter)
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse formatter.SurrogateSelector IsNot Nothing Then Exit Sub
+        Dim selector As New System.Runtime.Serialization.SurrogateSelector()
+        selector.AddSurrogate(GetType(TreeNode), New System.Runtime.Serialization.StreamingContext(System.Runtime.Serialization.StreamingContextStates.All), New clsTreeNodeSurrogate())
+        formatter.SurrogateSelector = selector
+    End Sub
+
+    Private Class clsTreeNodeSurrogate
+        Implements System.Runtime.Serialization.ISerializationSurrogate
+
+        Public Sub GetObjectData(ByVal obj As Object, ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext) Implements System.Runtime.Serialization.ISerializationSurrogate.GetObjectData
+            Dim node As TreeNode = DirectCast(obj, TreeNode)
+            info.AddValue("Text", node.Text)
+            info.AddValue("ToolTipText", node.ToolTipText)
+            info.AddValue("Name", node.Name)
+            info.AddValue("IsChecked", node.Checked)
+            info.AddValue("ImageIndex", node.ImageIndex)
+            info.AddValue("ImageKey", node.ImageKey)
+            info.AddValue("SelectedImageIndex", node.SelectedImageIndex)
+            info.AddValue("SelectedImageKey", node.SelectedImageKey)
+            info.AddValue("ChildCount", node.Nodes.Count)
+            For i As Integer = 0 To node.Nodes.Count - 1
+                info.AddValue("children" & i, node.Nodes(i), GetType(TreeNode))
+            Next
+            If node.Tag IsNot Nothing AndAlso node.Tag.GetType().IsSerializable Then info.AddValue("UserData", node.Tag, node.Tag.GetType())
+        End Sub
+
+        ''' <summary>
+        ''' The children are read before their parent, so the new node takes them as they are.
+        ''' </summary>
+        Public Function SetObjectData(ByVal obj As Object, ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext, ByVal selector As System.Runtime.Serialization.ISurrogateSelector) As Object Implements System.Runtime.Serialization.ISerializationSurrogate.SetObjectData
+            Dim node As New TreeNode(info.GetString("Text"))
+            node.Name = info.GetString("Name")
+            node.ToolTipText = info.GetString("ToolTipText")
+            node.Checked = info.GetBoolean("IsChecked")
+            node.ImageIndex = info.GetInt32("ImageIndex")
+            node.SelectedImageIndex = info.GetInt32("SelectedImageIndex")
+            For Each entry As System.Runtime.Serialization.SerializationEntry In info
+                If entry.Name = "UserData" Then node.Tag = entry.Value
+            Next
+            For i As Integer = 0 To info.GetInt32("ChildCount") - 1
+                node.Nodes.Add(DirectCast(info.GetValue("children" & i, GetType(TreeNode)), TreeNode))
+            Next
+            Return node
+        End Function
+
+    End Class
+
+#End Region
 
 End Module
