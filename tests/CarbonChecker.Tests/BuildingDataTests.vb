@@ -24,6 +24,24 @@ Public Class BuildingDataTests
         Assert.True(r.Passed, r.Output)
     End Sub
 
+    <Fact>
+    Public Sub HVACSystem_GetsItsDefaultEfficiencyFromTheDatabase()
+        Dim r = UiDriver.RunScenario("HVACSystem", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
+    Public Sub DHWSystem_IsAddedWithItsDefaultEfficiency()
+        Dim r = UiDriver.RunScenario("DHWSystem", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
+    Public Sub CHP_SettingsAreStoredInTheProject()
+        Dim r = UiDriver.RunScenario("CHP", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
 #End Region
 
 #Region "Scenarios (run in the child process)"
@@ -164,6 +182,113 @@ Public Class BuildingDataTests
                      Function(g) g.DataEntryMode = PriraRia.eConstructionOrGlassEntry.Inference AndAlso g.GlazingDate = "2002 onwards" _
                          AndAlso g.Panes = "Double" AndAlso g.Coating = "Low-e coating" AndAlso g.Material = "PVC-U" _
                          AndAlso Math.Abs(g.UValue - WindowUValue(1.8, 1.6)) < 0.001 AndAlso g.TotSolarTrans = 0.63F AndAlso g.VisSolarTrans = 0.78F)
+    End Sub
+
+    Private Shared Function Items(ByVal pCombo As System.Windows.Forms.ComboBox) As String
+        Return String.Join("|", System.Linq.Enumerable.Cast(Of Object)(pCombo.Items))
+    End Function
+
+    ''' <summary>
+    ''' Building > Configure HVAC Types, Add: a wet heating system with an LTHW boiler on natural
+    ''' gas, its seasonal efficiency the database's default.
+    ''' </summary>
+    Private Shared Sub AddHVACSystem(ByVal s As UiScript, ByVal pName As String)
+        s.Do("Building > Configure HVAC Types", Sub() Main.mnuEditHVACTypes.PerformClick())
+        OnForm(Of PriraRia.frmHVACTypes)(s, "HVAC types dialog, Add", Sub(f) f.btnAdd.PerformClick())
+        OnForm(Of PriraRia.frmHVACSettings)(s, "HVAC system: type, heat source, fuel, ECA, default efficiency", Sub(f)
+                                                                                                                   f.txtName.Text = pName
+                                                                                                                   f.cboHVACType.SelectedItem = "Central heating using water: radiators --- Heating"
+                                                                                                                   f.cboHeatSource.SelectedItem = "LTHW boiler"
+                                                                                                                   f.cboFuelType.SelectedItem = "Natural Gas"
+                                                                                                                   f.cboHeatingECAs.SelectedItem = "ECA list (after 2004)"
+                                                                                                                   f.btnGetHeatingDefault.PerformClick()
+                                                                                                               End Sub)
+        s.Check("the default efficiency is shown", Function() UiDriver.FindForm(Of PriraRia.frmHVACSettings)().lblHeatingSEDefault.Text <> "")
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmHVACSettings)().btnOK.PerformClick())
+        s.WaitFor("back in the HVAC types dialog with the new name", Function() UiDriver.FindForm(Of PriraRia.frmHVACSettings)() Is Nothing _
+                      AndAlso UiDriver.FindForm(Of PriraRia.frmHVACTypes)().cboHVACTypeName.Text = pName)
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmHVACTypes)().btnOK.PerformClick())
+        s.WaitFor("the project changed", Function() UiDriver.FindForm(Of PriraRia.frmHVACTypes)() Is Nothing AndAlso Main.Text.EndsWith("(Unsaved)"))
+    End Sub
+
+    Private Shared Function HVACSystem(ByVal pName As String) As PriraRia.clsHVACType
+        For Each h As PriraRia.clsHVACType In PriraRia.basGlobalSettings.HVACTypes.HVACTypes
+            If h.Name = pName Then Return h
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Sub Scenario_HVACSystem(ByVal s As UiScript)
+        StartTests.StartWithNewProject(s)
+        AddHVACSystem(s, "My HVAC")
+        s.Check("the system with the database's default efficiency of an ECA-listed LTHW boiler", Function()
+                                                                                                     Dim h = HVACSystem("My HVAC")
+                                                                                                     Return h IsNot Nothing AndAlso h.HVACType = "Central heating using water: radiators" _
+                                                                                                         AndAlso h.HeatSource = "LTHW boiler" AndAlso h.FuelType = "Natural Gas" _
+                                                                                                         AndAlso h.HEAT_GEN_SEFF_UseDefault AndAlso h.HEAT_GEN_SEFF_Default = "0.87"
+                                                                                                 End Function)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    ''' <summary>
+    ''' Side button DHW, Add: a dedicated boiler on natural gas with a 200 litre store, installed
+    ''' after 1998, its efficiency the database's default.
+    ''' </summary>
+    Private Shared Sub Scenario_DHWSystem(ByVal s As UiScript)
+        StartTests.StartWithNewProject(s)
+        s.Do("side button DHW", Sub() Main.btnConfigureDHWTypes.PerformClick())
+        OnForm(Of PriraRia.frmDHWTypes)(s, "DHW types dialog, Add", Sub(f) f.btnAdd.PerformClick())
+        OnForm(Of PriraRia.frmDHWSettings)(s, "DHW system filled", Sub(f)
+                                                                      f.txtName.Text = "My DHW"
+                                                                      f.cboHeatGenType.SelectedItem = "Dedicated hot water boiler"
+                                                                      f.cboFuelType.SelectedItem = "Natural Gas"
+                                                                      f.chkPost1998.Checked = True
+                                                                      f.chkStorageSystem.Checked = True
+                                                                      f.optStoreVolume.Checked = True
+                                                                      f.ctlnudStorageVolume.Text = "200"
+                                                                      f.btnGetEfficiencyDefault.PerformClick()
+                                                                      f.optUseDefault.Checked = True
+                                                                      f.btnOK.PerformClick()
+                                                                  End Sub)
+        s.WaitFor("back in the DHW types dialog with the new name", Function() UiDriver.FindForm(Of PriraRia.frmDHWSettings)() Is Nothing _
+                      AndAlso UiDriver.FindForm(Of PriraRia.frmDHWTypes)().cboDHWTypeName.Text = "My DHW")
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmDHWTypes)().btnOK.PerformClick())
+        s.WaitFor("the project changed", Function() UiDriver.FindForm(Of PriraRia.frmDHWTypes)() Is Nothing AndAlso Main.Text.EndsWith("(Unsaved)"))
+        s.Check("the DHW system with the database's post-1998 efficiency", Function()
+                                                                              For Each d As PriraRia.clsDHWType In PriraRia.basGlobalSettings.DHWTypes.DHWTypes
+                                                                                  If d.Name = "My DHW" Then
+                                                                                      Return d.HeatGenType = "Dedicated hot water boiler" AndAlso d.FuelType = "Natural Gas" AndAlso d.HeatGenPost98 _
+                                                                                          AndAlso d.StoreSystem AndAlso d.StoreVol = 200 AndAlso d.UseDefaultEfficiency AndAlso CSng(d.DefaultEfficiency) = 0.7F
+                                                                                  End If
+                                                                              Next
+                                                                              Return False
+                                                                          End Function)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    ''' <summary>
+    ''' Building > Configure CHP: a gas CHP covering 60 % of the space heating.
+    ''' </summary>
+    Private Shared Sub Scenario_CHP(ByVal s As UiScript)
+        StartTests.StartWithNewProject(s)
+        s.Do("Building > Configure CHP", Sub() Main.mnuEditCHP.PerformClick())
+        OnForm(Of PriraRia.frmCHP)(s, "CHP filled", Sub(f)
+                                                       f.cboFuelType.SelectedItem = "Natural Gas"
+                                                       f.nudHeatSSEER.Value = 0.45D
+                                                       f.nudBuildCHPSHeat.Value = 60
+                                                       f.nudBuildCHPDHeat.Value = 30
+                                                       f.nudHeatPowerRatio.Value = 150
+                                                       f.btnOK.PerformClick()
+                                                   End Sub)
+        s.WaitFor("the project changed", Function() UiDriver.FindForm(Of PriraRia.frmCHP)() Is Nothing AndAlso Main.Text.EndsWith("(Unsaved)"))
+        s.Check("the CHP settings", Function()
+                                        Dim c = PriraRia.basGlobalSettings.CHP
+                                        Return c.FuelType = "Natural Gas" AndAlso c.HeatSSEER = 0.45F AndAlso c.BuildCHPSHeat = 60 AndAlso c.BuildCHPDHeat = 30 AndAlso c.HeatPowerRatio = 150
+                                    End Function)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
 
 #End Region
