@@ -42,6 +42,24 @@ Public Class BuildingDataTests
         Assert.True(r.Passed, r.Output)
     End Sub
 
+    <Fact>
+    Public Sub Renewables_OneOfEachKindIsAdded()
+        Dim r = UiDriver.RunScenario("Renewables", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
+    Public Sub ZoneSettings_ActivityAndLightingAreSetOnTheZone()
+        Dim r = UiDriver.RunScenario("ZoneSettings", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
+    Public Sub ZoneConfiguration_EditsAZoneAndPastesItsAttributesToTheOthers()
+        Dim r = UiDriver.RunScenario("ZoneConfiguration", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
 #End Region
 
 #Region "Scenarios (run in the child process)"
@@ -287,6 +305,192 @@ Public Class BuildingDataTests
                                         Dim c = PriraRia.basGlobalSettings.CHP
                                         Return c.FuelType = "Natural Gas" AndAlso c.HeatSSEER = 0.45F AndAlso c.BuildCHPSHeat = 60 AndAlso c.BuildCHPDHeat = 30 AndAlso c.HeatPowerRatio = 150
                                     End Function)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    ''' <summary>
+    ''' In the renewables list dialog that is open, Add, then pFill in the system's dialog of type
+    ''' T, which ends with OK; then OK in the list.
+    ''' </summary>
+    Private Shared Sub AddRenewable(Of T As System.Windows.Forms.Form)(ByVal s As UiScript, ByVal pName As String, ByVal pFill As Action(Of T))
+        OnForm(Of PriraRia.frmRenewableTypes)(s, "renewables list, Add", Sub(f) f.btnAdd.PerformClick())
+        OnForm(Of T)(s, pName & " filled", pFill)
+        s.WaitFor(pName & " listed", Function() UiDriver.FindForm(Of T)() Is Nothing AndAlso UiDriver.FindForm(Of PriraRia.frmRenewableTypes)().cboRenewableTypeName.Text = pName)
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmRenewableTypes)().btnOK.PerformClick())
+        s.WaitFor("list closed", Function() UiDriver.FindForm(Of PriraRia.frmRenewableTypes)() Is Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Solar hot water and photovoltaics through the side button Renewables, the wind turbine and
+    ''' the solar collector through the Renewables menu.
+    ''' </summary>
+    Private Shared Sub Scenario_Renewables(ByVal s As UiScript)
+        StartTests.StartWithNewProject(s)
+        s.Do("side button Renewables", Sub() Main.btnConfigureRenewables.PerformClick())
+        OnForm(Of PriraRia.frmRenewables)(s, "renewables dialog, Solar Hot Water", Sub(f) f.CtlRenewables1.btnConfigureSES.PerformClick())
+        AddRenewable(Of PriraRia.frmSES)(s, "My SES", Sub(f)
+                                                          f.txtName.Text = "My SES"
+                                                          f.cboDHWGen.SelectedIndex = f.cboDHWGen.Items.Count - 1
+                                                          f.cboOrientation.SelectedItem = "S"
+                                                          f.cboInclination.SelectedItem = "30"
+                                                          f.nudArea.Value = 4
+                                                          f.btnOK.PerformClick()
+                                                      End Sub)
+        OnForm(Of PriraRia.frmRenewables)(s, "renewables dialog, Photovoltaics", Sub(f) f.CtlRenewables1.btnConfigurePVS.PerformClick())
+        AddRenewable(Of PriraRia.frmPVS)(s, "My PV", Sub(f)
+                                                         f.txtName.Text = "My PV"
+                                                         f.optPeakPowerKnownNo.Checked = True
+                                                         f.cboWattPeakType.SelectedItem = "Polycrystalline silicon"
+                                                         f.cboOrientation.SelectedItem = "SE"
+                                                         f.cboInclination.SelectedItem = "45"
+                                                         f.nudArea.Value = 10
+                                                         f.cboOvershading.SelectedItem = "Modest (20-60%)"
+                                                         f.cboVentilationStrategy.SelectedItem = "Moderately ventilated modules"
+                                                         f.btnOK.PerformClick()
+                                                     End Sub)
+        OnForm(Of PriraRia.frmRenewables)(s, "renewables dialog closed", Sub(f) f.btnOK.PerformClick())
+        s.Do("Renewables > Wind Turbines", Sub() Main.mnuConfigureWindGen.PerformClick())
+        AddRenewable(Of PriraRia.frmWindGen)(s, "My turbine", Sub(f)
+                                                                  f.txtName.Text = "My turbine"
+                                                                  f.cboTerrainType.SelectedItem = "Suburban"
+                                                                  f.nudDiameter.Value = 5
+                                                                  f.nudHubHeight.Value = 12
+                                                                  f.nudPower.Value = 6
+                                                                  f.btnOK.PerformClick()
+                                                              End Sub)
+        s.Do("Renewables > Solar Collectors", Sub() Main.mnuConfigureSolarCollectors.PerformClick())
+        OnForm(Of PriraRia.frmTSCs)(s, "solar collectors, Add", Sub(f) f.btnAdd.PerformClick())
+        OnForm(Of PriraRia.frmTSC)(s, "solar collector filled", Sub(f)
+                                                                   f.txtName.Text = "My collector"
+                                                                   f.cboCollectorType.SelectedItem = "Transpired"
+                                                                   f.cboType.SelectedItem = "Standard operation"
+                                                                   f.cboAbsorptivity.SelectedItem = "Good"
+                                                                   f.btnOK.PerformClick()
+                                                               End Sub)
+        s.WaitFor("collector listed", Function() UiDriver.FindForm(Of PriraRia.frmTSC)() Is Nothing AndAlso UiDriver.FindForm(Of PriraRia.frmTSCs)().cboTSCType.Text = "My collector")
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmTSCs)().btnOK.PerformClick())
+        s.WaitFor("the project changed", Function() UiDriver.FindForm(Of PriraRia.frmTSCs)() Is Nothing AndAlso Main.Text.EndsWith("(Unsaved)"))
+        s.Check("one system of each kind in the project", Function()
+                                                             Dim ses As PriraRia.clsSES = PriraRia.basGlobalSettings.SESs(0)
+                                                             Dim pv As PriraRia.clsPVS = PriraRia.basGlobalSettings.PVSs(0)
+                                                             Dim wg As PriraRia.clsWindGen = PriraRia.basGlobalSettings.WindGens(0)
+                                                             Dim sc As PriraRia.clsTSC = PriraRia.basGlobalSettings.TSCs.TSCs(0)
+                                                             Return ses.Name = "My SES" AndAlso ses.DHWGen <> "<Unassigned>" AndAlso ses.Orientation = "S" AndAlso ses.Inclination = "30" AndAlso ses.Area = 4 _
+                                                                 AndAlso pv.Name = "My PV" AndAlso Not pv.PeakPowerKnown AndAlso pv.WattPeakType = "Polycrystalline silicon" AndAlso pv.Area = 10 AndAlso pv.Overshading = "Modest (20-60%)" _
+                                                                 AndAlso wg.Name = "My turbine" AndAlso wg.TerrainType = "Suburban" AndAlso wg.Diameter = 5 AndAlso wg.HubHeight = 12 AndAlso wg.Power = 6 _
+                                                                 AndAlso sc.Name = "My collector" AndAlso sc.CollectorType = "Transpired" AndAlso sc.Type = "Standard operation"
+                                                         End Function)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    Private Shared ReadOnly Property Zones As System.Collections.ArrayList
+        Get
+            Return PriraRia.basGeometry.CurrentLayer.Zones
+        End Get
+    End Property
+
+    Private Shared Function Zone(ByVal i As Integer) As PriraRia.clsZone
+        Return CType(Zones(i), PriraRia.clsZone)
+    End Function
+
+    ''' <summary>
+    ''' A new project with one rectangular zone drawn on the plan per point pair (grid and snapping
+    ''' off, the depth dialog answered OK).
+    ''' </summary>
+    Private Shared Sub NewProjectWithZones(ByVal s As UiScript, ByVal ParamArray pCorners() As System.Drawing.Point)
+        StartTests.StartWithNewProject(s)
+        s.Do("grid and snapping off", Sub()
+                                           Main.Grid.UseGrid = False
+                                           PriraRia.clsSettings.IntellisnapOn = False
+                                       End Sub)
+        For i As Integer = 0 To pCorners.Length - 1 Step 2
+            Dim p1 As System.Drawing.Point = pCorners(i), p2 As System.Drawing.Point = pCorners(i + 1), iZones As Integer = i \ 2
+            s.Do("draw a rectangle", Sub()
+                                         UiDriver.ClickToolbar(Main.btnRectangularZone)
+                                         UiDriver.Mouse(Main.pnlLayer, "Down", System.Windows.Forms.MouseButtons.Left, p1.X, p1.Y)
+                                         UiDriver.Mouse(Main.pnlLayer, "Move", System.Windows.Forms.MouseButtons.Left, p2.X, p2.Y)
+                                         UiDriver.Mouse(Main.pnlLayer, "Up", System.Windows.Forms.MouseButtons.Left, p2.X, p2.Y)
+                                     End Sub)
+            OnForm(Of PriraRia.frmZoneSettings)(s, "depth dialog, OK", Sub(f) f.cmdOK.PerformClick())
+            s.WaitFor("zone added", Function() Zones.Count = iZones + 1)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Zone > Edit Zone Settings on the drawn zone: an office, lit by LEDs of a chosen wattage.
+    ''' </summary>
+    Private Shared Sub Scenario_ZoneSettings(ByVal s As UiScript)
+        NewProjectWithZones(s, New System.Drawing.Point(100, 100), New System.Drawing.Point(220, 180))
+        s.Do("Zone > Edit Zone Settings", Sub() Main.mnuEditZoneMain.PerformClick())
+        OnForm(Of PriraRia.frmZone)(s, "zone settings: activity and lighting", Sub(f)
+                                                                                  f.cboBuildingType.SelectedItem = "B1 Offices and Workshop businesses"
+                                                                                  f.cboZoneActivity.SelectedItem = "Generic Office Area"
+                                                                                  f.optLightingChosen.Checked = True
+                                                                                  f.cboLightType.SelectedItem = "LED"
+                                                                                  f.btnOK.PerformClick()
+                                                                              End Sub)
+        s.WaitFor("the project changed", Function() UiDriver.FindForm(Of PriraRia.frmZone)() Is Nothing AndAlso Main.Text.EndsWith("(Unsaved)"))
+        s.Check("the zone's activity and lighting", Function()
+                                                       Dim z = Zone(0)
+                                                       Return z.ZoneBuildingType = "B1 Offices and Workshop businesses" AndAlso z.ZoneActivity = "Generic Office Area" _
+                                                           AndAlso z.ZoneActivityNumber = 1005 AndAlso z.LightCase = "CHOSEN" AndAlso z.LightType = "LED"
+                                                   End Function)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    ''' <summary>
+    ''' The project settings that Configure Zones needs (set in the Project Settings dialog, which
+    ''' is not under test here).
+    ''' </summary>
+    Private Shared Sub SetProjectSettings(ByVal s As UiScript)
+        s.Do("project settings", Sub()
+                                     PriraRia.basProjectVariables.g_sProjectName = "Office block"
+                                     PriraRia.basProjectVariables.g_sTypeOfAnalysis = "EPC England"
+                                     PriraRia.basProjectVariables.g_sBuildingType = "B1 Offices and Workshop businesses"
+                                     PriraRia.basProjectVariables.g_sWeatherZone = "London"
+                                     PriraRia.basProjectVariables.g_sElectricPowerFactor = "0.9-0.95"
+                                 End Sub)
+    End Sub
+
+    Private Shared Function ZoneConfigButton(ByVal pPrefix As String, ByVal pZone As PriraRia.clsZone) As System.Windows.Forms.Button
+        Return CType(UiDriver.FindForm(Of PriraRia.frmZoneConfig)().CtlZoneConfig1.Controls(pPrefix & "__" & pZone.ZoneGUID.ToString()), System.Windows.Forms.Button)
+    End Function
+
+    ''' <summary>
+    ''' Side button Configure Zones with two zones: the first zone's settings button (..) names it
+    ''' and makes it an office; its attributes are copied and pasted to every zone ticked.
+    ''' </summary>
+    Private Shared Sub Scenario_ZoneConfiguration(ByVal s As UiScript)
+        NewProjectWithZones(s, New System.Drawing.Point(100, 100), New System.Drawing.Point(220, 180), New System.Drawing.Point(220, 100), New System.Drawing.Point(300, 180))
+        AddHVACSystem(s, "My HVAC")
+        SetProjectSettings(s)
+        s.Do("side button Configure Zones", Sub() Main.btnConfigZones.PerformClick())
+        OnForm(Of PriraRia.frmZoneConfig)(s, "first zone's settings", Sub(f) ZoneConfigButton("btnProp", Zone(0)).PerformClick())
+        OnForm(Of PriraRia.frmZone)(s, "zone settings: name and activity", Sub(f)
+                                                                              f.txtZoneName.Text = "Office"
+                                                                              f.cboBuildingType.SelectedItem = "B1 Offices and Workshop businesses"
+                                                                              f.cboZoneActivity.SelectedItem = "Generic Office Area"
+                                                                              f.cboLightType.SelectedItem = "LED"
+                                                                              f.btnOK.PerformClick()
+                                                                          End Sub)
+        s.WaitFor("the grid shows the new name", Function() UiDriver.FindForm(Of PriraRia.frmZone)() Is Nothing _
+                      AndAlso UiDriver.FindForm(Of PriraRia.frmZoneConfig)().CtlZoneConfig1.Controls("txtZone__" & Zone(0).ZoneGUID.ToString()).Text = "Office")
+        s.Do("copy the office's attributes, tick all, paste", Sub()
+                                                                  Dim f = UiDriver.FindForm(Of PriraRia.frmZoneConfig)()
+                                                                  ZoneConfigButton("btnCopy", Zone(0)).PerformClick()
+                                                                  f.chkSelectAll.Checked = True
+                                                                  f.btnPasteZoneAttributes.PerformClick()
+                                                              End Sub)
+        s.Do("close", Sub() UiDriver.FindForm(Of PriraRia.frmZoneConfig)().btnClose.PerformClick())
+        s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmZoneConfig)() Is Nothing)
+        s.Check("the second zone is an office too, under its own name", Function()
+                                                                            Return Zone(0).Name = "Office" AndAlso Zone(1).Name <> "Office" _
+                                                                                AndAlso Zone(1).ZoneBuildingType = "B1 Offices and Workshop businesses" AndAlso Zone(1).ZoneActivity = "Generic Office Area" _
+                                                                                AndAlso Zone(1).LightType = "LED" AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes(0).Text = "Office"
+                                                                        End Function)
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
