@@ -60,6 +60,24 @@ Public Class BuildingDataTests
         Assert.True(r.Passed, r.Output)
     End Sub
 
+    <Fact>
+    Public Sub DeletingAConstructionInUse_AsksFirst_ThenItsSurfacesFallBackToTheDefault()
+        Dim r = UiDriver.RunScenario("DeleteConstructionInUse", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
+    Public Sub RenamingAnHVACSystem_RenamesItInTheZonesThatUseIt()
+        Dim r = UiDriver.RunScenario("RenameHVACSystem", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
+    Public Sub HVACFuelList_FollowsTheHeatSource()
+        Dim r = UiDriver.RunScenario("HVACFuelFollowsHeatSource", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
 #End Region
 
 #Region "Scenarios (run in the child process)"
@@ -491,6 +509,104 @@ Public Class BuildingDataTests
                                                                                 AndAlso Zone(1).ZoneBuildingType = "B1 Offices and Workshop businesses" AndAlso Zone(1).ZoneActivity = "Generic Office Area" _
                                                                                 AndAlso Zone(1).LightType = "LED" AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes(0).Text = "Office"
                                                                         End Function)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    Private Shared Function WallSurfaces(ByVal pZone As PriraRia.clsZone) As System.Collections.Generic.List(Of PriraRia.clsSurface)
+        Dim lst As New System.Collections.Generic.List(Of PriraRia.clsSurface)
+        For i As Integer = 0 To pZone.Surfaces.Count - 1
+            If CType(pZone.Polyhedron.Faces(i), PriraRia.clsFace).FaceType = PriraRia.eFaceType.Wall Then lst.Add(CType(pZone.Surfaces(i), PriraRia.clsSurface))
+        Next
+        Return lst
+    End Function
+
+    ''' <summary>
+    ''' The zone's walls are built of "My wall" (set on the surfaces, as the surface construction
+    ''' dialog does). Deleting it asks first: No keeps it, Yes deletes it and the walls fall back to
+    ''' the default construction.
+    ''' </summary>
+    Private Shared Sub Scenario_DeleteConstructionInUse(ByVal s As UiScript)
+        NewProjectWithZones(s, New System.Drawing.Point(100, 100), New System.Drawing.Point(220, 180))
+        AddExternalWall(s, Sub(f) f.optEnterManually.Checked = True)
+        s.Do("the zone's walls are built of My wall", Sub()
+                                                          For Each w In WallSurfaces(Zone(0))
+                                                              w.ExternalConstructionName = "My wall"
+                                                          Next
+                                                      End Sub)
+        s.Do("side button Wall Constructions", Sub() Main.btnConfigureWallConstructions.PerformClick())
+        OnForm(Of PriraRia.frmConstructions)(s, "delete My wall", Sub(f)
+                                                                     f.cboExternalConstructionName.SelectedItem = "My wall"
+                                                                     f.btnDeleteExternal.PerformClick()
+                                                                 End Sub)
+        s.WaitFor("warned, answered No", Function() UiDriver.AnswerMessageBox("Any items that use this type will be set to use the default", "No"))
+        s.Check("kept, and still used", Function() UiDriver.FindForm(Of PriraRia.frmConstructions)().cboExternalConstructionName.Items.Contains("My wall") _
+                    AndAlso System.Linq.Enumerable.All(WallSurfaces(Zone(0)), Function(w) w.ExternalConstructionName = "My wall"))
+        s.Do("delete again", Sub() UiDriver.FindForm(Of PriraRia.frmConstructions)().btnDeleteExternal.PerformClick())
+        s.WaitFor("warned, answered Yes", Function() UiDriver.AnswerMessageBox("Any items that use this type will be set to use the default", "Yes"))
+        s.WaitFor("gone from the list", Function() Not UiDriver.FindForm(Of PriraRia.frmConstructions)().cboExternalConstructionName.Items.Contains("My wall"))
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmConstructions)().btnOK.PerformClick())
+        s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmConstructions)() Is Nothing)
+        s.Check("deleted from the project; the walls use the default", Function() ExternalWall("My wall") Is Nothing _
+                    AndAlso System.Linq.Enumerable.All(WallSurfaces(Zone(0)), Function(w) w.ExternalConstructionName = ""))
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    ''' <summary>
+    ''' The zone uses "My HVAC" (chosen on the zone's HVAC tab); Building > Configure HVAC Types,
+    ''' Edit, renames it.
+    ''' </summary>
+    Private Shared Sub Scenario_RenameHVACSystem(ByVal s As UiScript)
+        NewProjectWithZones(s, New System.Drawing.Point(100, 100), New System.Drawing.Point(220, 180))
+        AddHVACSystem(s, "Second HVAC")
+        AddHVACSystem(s, "My HVAC")
+        s.Do("Zone > Edit Zone Settings", Sub() Main.mnuEditZoneMain.PerformClick())
+        OnForm(Of PriraRia.frmZone)(s, "zone uses My HVAC", Sub(f)
+                                                               f.chkHVACUseDefault.Checked = False
+                                                               f.cboHVACType.SelectedItem = "My HVAC"
+                                                               f.cboLightType.SelectedItem = "LED"
+                                                               f.btnOK.PerformClick()
+                                                           End Sub)
+        s.WaitFor("the zone uses My HVAC", Function() UiDriver.FindForm(Of PriraRia.frmZone)() Is Nothing AndAlso Zone(0).HVACTypeName = "My HVAC")
+        s.Do("Building > Configure HVAC Types", Sub() Main.mnuEditHVACTypes.PerformClick())
+        OnForm(Of PriraRia.frmHVACTypes)(s, "edit My HVAC", Sub(f)
+                                                               f.cboHVACTypeName.SelectedItem = "My HVAC"
+                                                               f.btnEdit.PerformClick()
+                                                           End Sub)
+        OnForm(Of PriraRia.frmHVACSettings)(s, "rename it", Sub(f)
+                                                               f.txtName.Text = "Main HVAC"
+                                                               f.btnOK.PerformClick()
+                                                           End Sub)
+        s.WaitFor("renamed in the list", Function() UiDriver.FindForm(Of PriraRia.frmHVACSettings)() Is Nothing _
+                      AndAlso UiDriver.FindForm(Of PriraRia.frmHVACTypes)().cboHVACTypeName.Items.Contains("Main HVAC"))
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmHVACTypes)().btnOK.PerformClick())
+        s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmHVACTypes)() Is Nothing)
+        s.Check("the zone uses Main HVAC", Function() Zone(0).HVACTypeName = "Main HVAC" AndAlso HVACSystem("Main HVAC") IsNot Nothing AndAlso HVACSystem("My HVAC") Is Nothing)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    ''' <summary>
+    ''' In a new HVAC system of a wet type, the fuels offered are those the database allows for
+    ''' the heat source chosen.
+    ''' </summary>
+    Private Shared Sub Scenario_HVACFuelFollowsHeatSource(ByVal s As UiScript)
+        StartTests.StartWithNewProject(s)
+        s.Do("Building > Configure HVAC Types", Sub() Main.mnuEditHVACTypes.PerformClick())
+        OnForm(Of PriraRia.frmHVACTypes)(s, "HVAC types dialog, Add", Sub(f) f.btnAdd.PerformClick())
+        s.WaitFor("HVAC settings", Function() UiDriver.FindForm(Of PriraRia.frmHVACSettings)() IsNot Nothing)
+        s.Check("an LTHW boiler burns gas, LPG, biogas, oil or biomass; an electric heat pump runs on electricity", Function()
+                                                                                                                       Dim f = UiDriver.FindForm(Of PriraRia.frmHVACSettings)()
+                                                                                                                       f.cboHVACType.SelectedItem = "Central heating using water: radiators --- Heating"
+                                                                                                                       f.cboHeatSource.SelectedItem = "LTHW boiler"
+                                                                                                                       Dim sBoiler As String = Items(f.cboFuelType)
+                                                                                                                       f.cboHeatSource.SelectedItem = "Heat pump (electric): air source"
+                                                                                                                       Dim sHeatPump As String = Items(f.cboFuelType)
+                                                                                                                       Return sBoiler = "Natural Gas|LPG|Biogas|Oil|Biomass" AndAlso sHeatPump = "Grid Supplied Electricity"
+                                                                                                                   End Function)
+        s.Do("Cancel", Sub() UiDriver.FindForm(Of PriraRia.frmHVACSettings)().btnCancel.PerformClick())
+        OnForm(Of PriraRia.frmHVACTypes)(s, "OK", Sub(f) f.btnOK.PerformClick())
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
