@@ -150,7 +150,7 @@ Partial Friend Class frmCheckCredits
 
         End If
 
-        Me.ShowDialog(pOwner)
+        Call ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
         Display = _result
 
