@@ -150,7 +150,7 @@ Partial Friend Class frmCheckCredits
 
         End If
 
-        Me.ShowDialog(pOwner)
+        ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
         Display = _result
 

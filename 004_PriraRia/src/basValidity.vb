@@ -856,7 +856,7 @@ Module basValidity
                         "Do you wish to continue with the calculation anyway?"
 
                     lWarningForm.lblWarningMessage.Text = sErrorString
-                    lWarningForm.ShowDialog()
+                    ShowDialogWithDoEventsAfterwards(lWarningForm)
 
                     ' Once "don't show again" is ticked, later calls return True without a dialog,
                     ' even with warnings.

@@ -12,7 +12,7 @@ Friend Class frmLANSettings
         Me.ctlHttpProxy.Init()
         Me.ctlHttpProxy.TransferFromSettings()
 
-        Me.ShowDialog(pMainForm)
+        ShowDialogWithDoEventsAfterwards(Me, pMainForm)
 
         If Not mvarCancel Then
             ' transfer from controls

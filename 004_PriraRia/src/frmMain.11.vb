@@ -181,7 +181,7 @@ Partial Friend Class frmMain
 
                 If AdjacencyWarningIgnored(Me) Then
                     Using frm As frmPasteDepthChange = New frmPasteDepthChange
-                        frm.ShowDialog()
+                        ShowDialogWithDoEventsAfterwards(frm)
                         ' A depth of 0 leaves the pasted vertices unchanged. Any other value is
                         ' applied to every pasted zone.
                         AdjustDepth = frm.nudDepth.Value

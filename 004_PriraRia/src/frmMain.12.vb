@@ -503,7 +503,7 @@ Partial Friend Class frmMain
 
                                 objShowWarning.lblWarningMessage.Text = "PDF file is now open, you may need to zoom in or out to view it."
                                 objShowWarning.Initialise(True)
-                                objShowWarning.ShowDialog(Me)
+                                ShowDialogWithDoEventsAfterwards(objShowWarning, Me)
 
                                 If objShowWarning.chkDontShowAgain.CheckState = System.Windows.Forms.CheckState.Checked Then
                                     clsSettings.WARNING_ENABLED_ShowPDFWarning = False
@@ -634,7 +634,7 @@ Partial Friend Class frmMain
 
                                 objShowWarning.lblWarningMessage.Text = "Picture file is now open, you may need to zoom in or out to view it."
                                 objShowWarning.Initialise(True)
-                                objShowWarning.ShowDialog(Me)
+                                ShowDialogWithDoEventsAfterwards(objShowWarning, Me)
 
                                 If objShowWarning.chkDontShowAgain.CheckState = System.Windows.Forms.CheckState.Checked Then
                                     clsSettings.WARNING_ENABLED_ShowPictureWarning = False
@@ -757,7 +757,7 @@ Partial Friend Class frmMain
                         Using objShowWarning As New frmShowWarning(False)
                             objShowWarning.lblWarningMessage.Text = "CAD file is now open, you may need to zoom in or out to view it."
                             objShowWarning.Initialise(True)
-                            objShowWarning.ShowDialog(Me)
+                            ShowDialogWithDoEventsAfterwards(objShowWarning, Me)
                             If objShowWarning.chkDontShowAgain.CheckState = System.Windows.Forms.CheckState.Checked Then
                                 SetRegistryValue(Registry.LocalMachine, "Software\PrireRel\PrireRel Carbon Checker Version 1.8.1\Options", "ShowCADWarning", "False")
                             Else

@@ -509,7 +509,7 @@ Partial Friend Class frmMain
             Try
                 g_b3DViewFormOpen = True
                 frmView3D.InitialiseSettings()
-                frmView3D.ShowDialog()
+                ShowDialogWithDoEventsAfterwards(frmView3D)
             Catch ex As Exception
                 ReportError(ex)
             Finally

@@ -107,7 +107,7 @@ Public Class frmPDFOptions
             UpdateToolbarAndDisplay()
 
             'display form as modal
-            Me.ShowDialog(pOwner)
+            ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
             If Not mvarCancelPressed Then
                 'set image resolution, create the image and the scale factor

@@ -45,7 +45,7 @@ Public Class frmPayPerClickBackDoor
     Call UpdateDisplay()
 
     'display the form as a modal dialog.
-    Me.ShowDialog(pOwner)
+    ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
     If (m_DialogResult = DialogResult.OK) Then
       'Transfer from the form to the underlying global storage.

@@ -53,7 +53,7 @@ Friend Class frmRecommendation
             Case eOBJECT_OPERATION.DEL
         End Select
 
-        Me.ShowDialog()
+        ShowDialogWithDoEventsAfterwards(Me)
 
         If lOK = False Then
             pRec_cpy.CopyFrom(pRec)

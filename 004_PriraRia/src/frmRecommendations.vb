@@ -82,7 +82,7 @@ Friend Class frmRecommendations
         ' restore below undoes them.
         ctlRecommendations.Init(basGlobalSettings.Recommendations)
 
-        Me.ShowDialog(pOwner)
+        ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
         ' CopyFrom is called on the existing global instance, so the reference stays the same and
         ' holders of it see the restored contents.

@@ -81,7 +81,7 @@ Public Class frmSurfaceSepLinePos
         ResumeLayout()
         ' The return value of ShowDialog is not used; only the OK button changes m_DialogResult,
         ' so Cancel or Escape leaves it Cancel.
-        MyBase.ShowDialog()
+        ShowDialogWithDoEventsAfterwards(Me)
 
         ' The line is changed only on OK.
         If m_DialogResult = Windows.Forms.DialogResult.OK Then

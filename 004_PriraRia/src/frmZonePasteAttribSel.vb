@@ -20,7 +20,7 @@ Public Class frmZonePasteAttribSel
 		pOutPasteZoneAttribSel = clsZone.eZonePasteAttribSel.NONE
 		' Every attribute starts selected each time the dialog opens.
 		Me.ctlZonePasteAttribSel.ZoneAttribSelAll()
-		Me.ShowDialog()
+		ShowDialogWithDoEventsAfterwards(Me)
 		If m_DialogResult = Windows.Forms.DialogResult.OK Then
 			pOutPasteZoneAttribSel = Me.ctlZonePasteAttribSel.GetZonePasteAttribSel()
 		End If
