@@ -51,20 +51,20 @@ Public Module basConst
     Public ReadOnly RULER_LINE_COLOUR As Color = Color.Black
     Public ReadOnly RULER_TEXT_COLOUR As Color = Color.Black
 
-    ' Compass: the small one in the corner of the plan, the large one of frmCompass
+    ' Compass: the small one in the corner of the plan (drawn on black), the large one of frmCompass (on white)
     Public Const SMALL_COMPASS_SIZE As Integer = 30
     Public Const COMPASS_SMALL_TEXT_SIZE As Integer = 8
     Public Const COMPASS_SMALL_THICKNESS As Integer = 1
-    Public ReadOnly SMALL_COMPASS_COLOUR As Color = Color.Black
-    Public ReadOnly COMPASS_SMALL_TEXT_COLOUR As Color = Color.Black
+    Public ReadOnly SMALL_COMPASS_COLOUR As Color = Color.White
+    Public ReadOnly COMPASS_SMALL_TEXT_COLOUR As Color = Color.White
     Public Const COMPASS_LARGE_TEXT_SIZE As Integer = 12
     Public Const COMPASS_LARGE_THICKNESS As Integer = 2
     Public ReadOnly LARGE_COMPASS_COLOUR As Color = Color.Black
     Public ReadOnly COMPASS_LARGE_TEXT_COLOUR As Color = Color.Black
 
-    ' Colours of the objects drawn
-    Public ReadOnly OBJECT_COLOUR As Color = Color.Black
-    Public ReadOnly ZONE_COLOUR As Color = Color.Black
+    ' Colours of the objects drawn (the plan and the surface view are cleared to black)
+    Public ReadOnly OBJECT_COLOUR As Color = Color.White
+    Public ReadOnly ZONE_COLOUR As Color = Color.White
     Public ReadOnly WINDOW_COLOUR As Color = Color.Blue
     Public ReadOnly DOOR_COLOUR As Color = Color.SaddleBrown
     Public ReadOnly HOLE_COLOUR As Color = Color.DimGray
