@@ -150,7 +150,7 @@ Partial Friend Class frmCheckCredits
 
         End If
 
-        Call ShowDialogWithDoEventsAfterwards(Me, pOwner)
+        ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
         Display = _result
 
