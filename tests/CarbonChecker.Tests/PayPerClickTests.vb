@@ -132,13 +132,17 @@ Public Class PayPerClickTests
     ' Opens the credits dialog as CalculateCompliance does, notes what it offers and presses a button.
     Private Shared Function ShowCreditsDialog(ByVal pButton As Func(Of PriraRia.frmCheckCredits, System.Windows.Forms.Button)) As CreditsDialogSeen
         Dim seen As New CreditsDialogSeen()
-        Using form As New PriraRia.frmCheckCredits()
-            AddHandler form.Shown, Sub()
+        Using form As New PriraRia.frmCheckCredits(), timer As New System.Windows.Forms.Timer()
+            timer.Interval = 200
+            AddHandler timer.Tick, Sub()
+                                       If Not form.Visible Then Exit Sub
+                                       timer.Stop()
                                        seen.UnofficialEnabled = form.btnGenerateEPCwatermarked.Enabled
                                        seen.OfficialEnabled = form.btnGenerateEPCunwatermarked.Enabled
                                        seen.Text = form.lblText.Text
                                        pButton(form).PerformClick()
                                    End Sub
+            timer.Start()
             seen.Result = form.Display(Nothing, seen.ChargedPerCalculation)
         End Using
         Return seen
@@ -147,12 +151,13 @@ Public Class PayPerClickTests
     ' Runs pAction, closing each message box it shows on this thread; gives the texts the boxes held.
     Private Shared Function AnswerMessageBoxes(ByVal pAction As Action) As System.Collections.Generic.List(Of String)
         Dim texts As New System.Collections.Generic.List(Of String)
+        Dim answered As New System.Collections.Generic.HashSet(Of System.Windows.Forms.Form)
         Using timer As New System.Windows.Forms.Timer()
             timer.Interval = 200
             AddHandler timer.Tick, Sub()
-                                       For Each box In System.Linq.Enumerable.ToList(System.Linq.Enumerable.Cast(Of System.Windows.Forms.Form)(System.Windows.Forms.Application.OpenForms))
-                                           If box.GetType().Name.Contains("MessageBox") AndAlso Not box.InvokeRequired Then
-                                               texts.Add(String.Join(vbLf, StringFields(box)))
+                                       For Each box In UiDriver.Forms()
+                                           If box.GetType().Name = "MessageBoxForm" AndAlso Not box.InvokeRequired AndAlso answered.Add(box) Then
+                                               texts.Add(CStr(UiDriver.GetField(box, "msgbox_text")))
                                                box.Close()
                                            End If
                                        Next
@@ -161,17 +166,6 @@ Public Class PayPerClickTests
             pAction()
         End Using
         Return texts
-    End Function
-
-    ' The message box form of Mono's Windows Forms keeps its message in a field of its own.
-    Private Shared Function StringFields(ByVal pBox As Object) As System.Collections.Generic.List(Of String)
-        Dim values As New System.Collections.Generic.List(Of String)
-        For Each field In pBox.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
-            If field.FieldType Is GetType(String) AndAlso field.GetValue(pBox) IsNot Nothing Then
-                values.Add(CStr(field.GetValue(pBox)))
-            End If
-        Next
-        Return values
     End Function
 
     Private Function StartService(Optional ByVal pPort As Integer = 0) As PayPerClickService.BillingService
