@@ -153,6 +153,9 @@ Public Class ctlNumericUpDown
         ' For content area textbox is 1
         ' 0 is for Up-/Down-Button
         _textbox = DirectCast(Controls(1), TextBox)
+        ' Mono docks the text box to fill the whole control, under the buttons; docked after them it
+        ' keeps clear of them, so right-aligned values stay readable.
+        Controls.SetChildIndex(_textbox, 0)
 
         ' Get hover icon when error has to be displayed
         ' Give it the hight priority.

@@ -12,7 +12,8 @@ Friend Class frmLANSettings
         Me.ctlHttpProxy.Init()
         Me.ctlHttpProxy.TransferFromSettings()
 
-        Me.ShowDialog(pMainForm)
+        ' The program's own dialog call: under Mono it enables the main form again after Hide.
+        ShowDialogWithDoEventsAfterwards(Me, pMainForm)
 
         If Not mvarCancel Then
             ' transfer from controls
