@@ -206,12 +206,31 @@ Public Class ProjectFileTests
                             End Function)
     End Sub
 
+    ''' <summary>
+    ''' What frmConstructions and frmSurface add: an external wall construction, and a window on the
+    ''' first zone's first wall, shown in the tree.
+    ''' </summary>
+    Private Shared Sub AddConstructionAndWindow()
+        Dim oZone = CType(PriraRia.basGeometry.CurrentLayer.Zones(0), PriraRia.clsZone)
+        Dim oSurface = CType(oZone.Surfaces(2), PriraRia.clsSurface)
+        PriraRia.basGlobalSettings.WallExternalConstructions.Constructions.Add(New PriraRia.clsConstruction(PriraRia.basGlobalSettings.WallExternalConstructions.ConstructionsVariant) With {.Name = "Brick"})
+        Dim oWindow As New PriraRia.clsOpening(Main.Transforms, oSurface.CenterX - 10, oSurface.CenterY - 10, 20, 20, PriraRia.eFaceType.Wall)
+        oSurface.AddOpening(oWindow)
+        oWindow.Enclose()
+        oSurface.DistributeOpeningsToParts(oZone, CType(oZone.Polyhedron.Faces(2), PriraRia.clsFace), 2)
+        PriraRia.basTreeView.TreeView_RefreshSurfaceChildNodes(True)
+        Main.SetDirty(True, "Add Opening")
+    End Sub
+
     Private Shared Sub Scenario_SaveCloseOpenRecent(ByVal s As UiScript)
         Dim sBuilding As String = ""
         StartNew(s)
         DrawRectangle(s, 100, 100, 220, 180)
         DrawRectangle(s, 220, 100, 300, 180)
-        s.Do("note the building", Sub() sBuilding = Building())
+        s.Do("a wall construction and a window, as their dialogs add them", Sub()
+                                                                                AddConstructionAndWindow()
+                                                                                sBuilding = Building()
+                                                                            End Sub)
         SaveAs(s, File)
         CloseProject(s)
         s.Check("the recent list shows the file first", Function() Main.mnuRecent1.Visible AndAlso Main.mnuRecent1.Text = "&1 " & File)
