@@ -35,7 +35,8 @@ Public Class ProjectFileTests
     <Fact>
     Public Sub RecentList_KeepsTheLastEightNewestFirst()
         Const KEY As String = "Software\PrireRel\PrireRel Carbon Checker Version 1.8.1\RecentFileList"
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(KEY, False)
+        ' An empty list of this user's own, so none is taken over from the machine's key.
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KEY).SetValue("NumberOfFiles", "0")
         Dim oList As New PriraRia.clsRecentFileList()
         For i As Integer = 1 To 10
             oList.AddFile("p" & i & ".ccz")
