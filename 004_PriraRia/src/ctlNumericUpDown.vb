@@ -153,6 +153,9 @@ Public Class ctlNumericUpDown
         ' For content area textbox is 1
         ' 0 is for Up-/Down-Button
         _textbox = DirectCast(Controls(1), TextBox)
+        ' Mono docks the text box over the whole width, under the Up-/Down-Button; docked behind
+        ' the button, it keeps to the space left of it and its right-aligned digits show.
+        Controls(0).SendToBack()
 
         ' Get hover icon when error has to be displayed
         ' Give it the hight priority.
