@@ -570,7 +570,8 @@ Partial Class frmZone
         '
         Me.lblDesignIlluminanceDefault.Location = New System.Drawing.Point(198, 25)
         Me.lblDesignIlluminanceDefault.Name = "lblDesignIlluminanceDefault"
-        Me.lblDesignIlluminanceDefault.Size = New System.Drawing.Size(57, 13)
+        ' 17 pixels high, as the labels beside it: Mono draws no text in a label lower than a line.
+        Me.lblDesignIlluminanceDefault.Size = New System.Drawing.Size(57, 17)
         Me.lblDesignIlluminanceDefault.TabIndex = 1
         Me.lblDesignIlluminanceDefault.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
