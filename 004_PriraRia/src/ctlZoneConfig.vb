@@ -183,7 +183,8 @@ Public Class ctlZoneConfig
         Dim cZone As clsZone
         Dim cLayer As clsLayer
         Dim sngX As Single
-        Dim BackSpaceHeight As Single = 20
+        ' 22 pixels: Mono draws no caption on a button lower than that.
+        Dim BackSpaceHeight As Single = 22
         Dim ButtonWidth As Single = 70
         Dim TextBoxHeight As Single = 20
         Dim TextBoxWidth As Single = 210
