@@ -106,7 +106,7 @@ Public Class BuildingDataTests
 
     ''' <summary>
     ''' Side button Wall Constructions, Add on the external side: pFill fills the construction
-    ''' dialog, pCheck checks its values before OK.
+    ''' dialog named "My wall"; both dialogs are closed with OK.
     ''' </summary>
     Private Shared Sub AddExternalWall(ByVal s As UiScript, ByVal pFill As Action(Of PriraRia.frmConstruction))
         s.Do("side button Wall Constructions", Sub() Main.btnConfigureWallConstructions.PerformClick())
