@@ -1,0 +1,223 @@
+''' <summary>
+''' Geometry: zone editing, the zone clipboard, merging, adjacencies, surfaces and openings, the
+''' validity report, the compass, the 3D view and the tracing backgrounds. The jobs run as UI
+''' scenarios through basMain.Main on zones drawn on the plan (see UiDriver and PlanViewTests).
+''' </summary>
+<Collection("UI")>
+Partial Public Class GeometryTests
+
+#Region "Tests"
+
+    <Theory>
+    <InlineData("EditZoneDimensions")>
+    <InlineData("EditZoneIn3D")>
+    <InlineData("CopyPasteWithDepth")>
+    <InlineData("RotateMoveDelete")>
+    Public Sub ZoneJob_Works(ByVal pScenario As String)
+        Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+#End Region
+
+#Region "Scenarios (run in the child process)"
+
+    Private Shared ReadOnly Property Main As PriraRia.frmMain
+        Get
+            Return PriraRia.basMain.g_MainForm
+        End Get
+    End Property
+
+    Private Shared ReadOnly Property Zones As System.Collections.ArrayList
+        Get
+            Return PriraRia.basGeometry.CurrentLayer.Zones
+        End Get
+    End Property
+
+    Private Shared Function Zone(ByVal i As Integer) As PriraRia.clsZone
+        Return CType(Zones(i), PriraRia.clsZone)
+    End Function
+
+    Private Shared Function Metres(ByVal pPixels As Single) As Single
+        Return Main.Transforms.ConvertTransformAbstractToMetres(pPixels)
+    End Function
+
+    Private Shared Sub Mouse(ByVal pKind As String, ByVal x As Integer, ByVal y As Integer)
+        UiDriver.Mouse(Main.pnlLayer, pKind, System.Windows.Forms.MouseButtons.Left, x, y)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the first open dialog of type T: pAction fills it in and clicks its button.
+    ''' </summary>
+    Private Shared Sub Answer(Of T As System.Windows.Forms.Form)(ByVal s As UiScript, ByVal pDescription As String, ByVal pAction As Action(Of T))
+        s.WaitFor(pDescription, Function() UiDriver.FindForm(Of T)() IsNot Nothing)
+        s.Do(pDescription, Sub() pAction(UiDriver.FindForm(Of T)()))
+    End Sub
+
+    Private Shared Sub SetValue(ByVal pNud As System.Windows.Forms.NumericUpDown, ByVal pValue As Decimal)
+        pNud.Value = pValue
+        pNud.Text = pValue.ToString()
+    End Sub
+
+    ''' <summary>
+    ''' A new project and a rectangle zone of 120 x 80 pixels at (x, y), 3 m deep.
+    ''' </summary>
+    Private Shared Sub NewPlan(ByVal s As UiScript)
+        StartTests.StartWithNewProject(s)
+        s.Do("grid and snapping off", Sub()
+                                           Main.Grid.UseGrid = False
+                                           PriraRia.clsSettings.IntellisnapOn = False
+                                       End Sub)
+    End Sub
+
+    Private Shared Sub DrawZone(ByVal s As UiScript, ByVal x As Integer, ByVal y As Integer)
+        Dim iZones As Integer
+        s.Do("rectangle mode, drag a rectangle", Sub()
+                                                     iZones = Zones.Count
+                                                     UiDriver.ClickToolbar(Main.btnRectangularZone)
+                                                     Mouse("Down", x, y)
+                                                     Mouse("Move", x + 120, y + 80)
+                                                     Mouse("Up", x + 120, y + 80)
+                                                 End Sub)
+        Answer(Of PriraRia.frmZoneSettings)(s, "depth 3 m", Sub(f)
+                                                             SetValue(f.nudDepth, 3)
+                                                             f.cmdOK.PerformClick()
+                                                         End Sub)
+        s.WaitFor("zone added", Function() Zones.Count = iZones + 1)
+    End Sub
+
+    ''' <summary>
+    ''' Selects the zone under (x, y) in selection mode, as a click does.
+    ''' </summary>
+    Private Shared Sub SelectAt(ByVal s As UiScript, ByVal x As Integer, ByVal y As Integer, Optional ByVal pAdd As Boolean = False)
+        s.Do("click the zone at " & x & "," & y, Sub()
+                                                      UiDriver.ClickToolbar(Main.btnSelect)
+                                                      If Not pAdd Then PriraRia.basGeometry.DeSelectAllZones()
+                                                      Mouse("Down", x, y)
+                                                      Mouse("Up", x, y)
+                                                  End Sub)
+    End Sub
+
+    Private Shared Sub CloseUnsaved(ByVal s As UiScript)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    Private Shared Sub Scenario_EditZoneDimensions(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        SelectAt(s, 150, 140)
+        s.Do("Zone > Edit Zone Dimensions", Sub() Main.mnuEditZoneViaDimensionsMain.PerformClick())
+        Answer(Of PriraRia.frmZoneSettings)(s, "width 10 m, height 5 m", Sub(f)
+                                                                            SetValue(f.nudWidth, 10)
+                                                                            SetValue(f.nudHeight, 5)
+                                                                            f.cmdOK.PerformClick()
+                                                                        End Sub)
+        Answer(Of PriraRia.frmShowWarning)(s, "openings will be removed: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
+        s.WaitFor("the zone is 10 x 5 m, 150 m3", Function() Math.Abs(Zone(0).GetFloorAreaInMetres() - 50) < 0.01 AndAlso Math.Abs(Zone(0).GetVolumeInMetres() - 150) < 0.1)
+        Shots(s, "edit-dimensions")
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_EditZoneIn3D(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        SelectAt(s, 150, 140)
+        s.Do("Zone > Edit Zone in 3D", Sub() Main.mnuEditZoneIn3DMain.PerformClick())
+        Dim dVolume As Single
+        Answer(Of PriraRia.frm3DZone)(s, "tick the top vertices' z, adjust by 1 m, OK", Sub(f)
+                                                                                          dVolume = Zone(0).GetVolumeInMetres()
+                                                                                          For iRow As Integer = 1 To f.Grid1.Rows - 1
+                                                                                              If PriraRia.basMain.SafeCSng(f.Grid1.Cell(iRow, 6).Text) > 2.9 Then f.Grid1.Cell(iRow, 5).Text = "1"
+                                                                                          Next
+                                                                                          SetValue(f.nudAdjust, 1)
+                                                                                          f.btnAdjustSelected.PerformClick()
+                                                                                          Shots(Nothing, "edit-3d")
+                                                                                          f.btnOK.PerformClick()
+                                                                                      End Sub)
+        Answer(Of PriraRia.frmShowWarning)(s, "no longer edited by dimensions: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
+        s.WaitFor("the zone is 4 m high", Function() Math.Abs(Zone(0).GetVolumeInMetres() - dVolume * 4 / 3) < 0.1 AndAlso Zone(0).ZoneEditedIn3D)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Function BoundingBox(ByVal pZone As PriraRia.clsZone) As PriraRia.cls3DCoord()
+        Dim bbMin As PriraRia.cls3DCoord = Nothing
+        Dim bbMax As PriraRia.cls3DCoord = Nothing
+        PriraRia.basGraphics.GetBoundingBox(pZone.Polyhedron.Vertices, bbMin, bbMax)
+        Return New PriraRia.cls3DCoord() {bbMin, bbMax}
+    End Function
+
+    Private Shared Function InMetres(ByVal pAbstract As Single) As Single
+        Return PriraRia.basGeometry.ConvertAbstractToMetres(pAbstract)
+    End Function
+
+    Private Shared Sub Scenario_CopyPasteWithDepth(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        SelectAt(s, 150, 140)
+        s.Do("Zone > Copy, Zone > Paste", Sub()
+                                              Main.mnuCopyZoneMain.PerformClick()
+                                              Main.mnuPasteZoneMain.PerformClick()
+                                          End Sub)
+        Answer(Of PriraRia.frmPasteDepthChange)(s, "depth change 2 m", Sub(f)
+                                                                           SetValue(f.nudDepth, 2)
+                                                                           f.cmdOK.PerformClick()
+                                                                       End Sub)
+        s.WaitFor("a second zone of the same size, 2 m higher, selected and in the tree", Function() Zones.Count = 2 AndAlso Zone(1).Name <> Zone(0).Name _
+                      AndAlso Math.Abs(Zone(1).GetVolumeInMetres() - Zone(0).GetVolumeInMetres()) < 0.001 _
+                      AndAlso Math.Abs(InMetres(BoundingBox(Zone(1))(0).Z - BoundingBox(Zone(0))(0).Z) - 2) < 0.001 _
+                      AndAlso PriraRia.basGlobalSettings.g_ZonesSelected.Contains(Zone(1)) AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 2)
+        Shots(s, "paste")
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_RotateMoveDelete(ByVal s As UiScript)
+        Dim bb() As PriraRia.cls3DCoord = Nothing
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        DrawZone(s, 300, 100)
+        SelectAt(s, 150, 140)
+        s.Do("Zone > Rotate", Sub()
+                                  bb = BoundingBox(Zone(0))
+                                  Main.mnuRotateZoneMain.PerformClick()
+                              End Sub)
+        Answer(Of PriraRia.frmRotate)(s, "90 degrees", Sub(f)
+                                                           SetValue(f.nudRotate, 90)
+                                                           f.btnOK.PerformClick()
+                                                       End Sub)
+        s.WaitFor("width and depth swapped", Function()
+                                                 Dim bbNow = BoundingBox(Zone(0))
+                                                 Return Math.Abs((bbNow(1).X - bbNow(0).X) - (bb(1).Y - bb(0).Y)) < 0.01 AndAlso Math.Abs((bbNow(1).Y - bbNow(0).Y) - (bb(1).X - bb(0).X)) < 0.01
+                                             End Function)
+        s.Do("Zone > Move Zones Precisely", Sub()
+                                                bb = BoundingBox(Zone(0))
+                                                Main.mnuMoveZonesMain.PerformClick()
+                                            End Sub)
+        Answer(Of PriraRia.frmMoveZonesPrecisely)(s, "by (1, 2, 3) m", Sub(f)
+                                                                          SetValue(f.nudXCoordinateShift, 1)
+                                                                          SetValue(f.nudYCoordinateShift, 2)
+                                                                          SetValue(f.nudZCoordinateShift, 3)
+                                                                          f.btnOK.PerformClick()
+                                                                      End Sub)
+        s.WaitFor("moved by (1, -2, 3) m in the model's axes", Function()
+                                                                   Dim bbNow = BoundingBox(Zone(0))
+                                                                   Return Math.Abs(InMetres(bbNow(0).X - bb(0).X) - 1) < 0.001 AndAlso Math.Abs(InMetres(bbNow(0).Y - bb(0).Y) + 2) < 0.001 _
+                                                                       AndAlso Math.Abs(InMetres(bbNow(0).Z - bb(0).Z) - 3) < 0.001
+                                                               End Function)
+        SelectAt(s, 350, 140)
+        s.Do("Zone > Delete", Sub() Main.mnuDeleteZoneMain.PerformClick())
+        s.WaitFor("delete confirmed", Function() UiDriver.AnswerMessageBox("", "Yes") OrElse (Zones.Count = 1))
+        s.WaitFor("one zone left, the first, one node", Function() Zones.Count = 1 AndAlso Zone(0).Name = "New Zone" AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 1)
+        Shots(s, "rotate-move-delete")
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' A screenshot for looking at a job by hand (scratch code outside the repository implements it).
+    ''' </summary>
+    Partial Private Shared Sub Shots(ByVal s As UiScript, ByVal pName As String)
+    End Sub
+
+#End Region
+
+End Class
