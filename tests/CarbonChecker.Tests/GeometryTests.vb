@@ -13,6 +13,7 @@ Partial Public Class GeometryTests
     <InlineData("EditZoneIn3D")>
     <InlineData("CopyPasteWithDepth")>
     <InlineData("RotateMoveDelete")>
+    <InlineData("ZoneAttributesAndMerge")>
     Public Sub ZoneJob_Works(ByVal pScenario As String)
         Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -209,6 +210,45 @@ Partial Public Class GeometryTests
         s.WaitFor("delete confirmed", Function() UiDriver.AnswerMessageBox("", "Yes") OrElse (Zones.Count = 1))
         s.WaitFor("one zone left, the first, one node", Function() Zones.Count = 1 AndAlso Zone(0).Name = "New Zone" AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 1)
         Shots(s, "rotate-move-delete")
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' Two zones side by side: the first at (100, 100), the second sharing its right-hand wall.
+    ''' </summary>
+    Private Shared Sub TwoZones(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        DrawZone(s, 220, 100)
+    End Sub
+
+    Private Shared Sub Scenario_ZoneAttributesAndMerge(ByVal s As UiScript)
+        TwoZones(s)
+        SelectAt(s, 150, 140)
+        s.Do("copy the first zone's attributes", Sub()
+                                                     Zone(0).MechanicalExhaust = True
+                                                     Zone(0).HepaFilters = True
+                                                     Main.mnuCopyZoneAttributesMain.PerformClick()
+                                                 End Sub)
+        SelectAt(s, 280, 140)
+        s.Do("paste them on the second", Sub() Main.mnuPasteZoneAttributesMain.PerformClick())
+        Answer(Of PriraRia.frmZonePasteAttribSel)(s, "ventilation and exhaust only", Sub(f)
+                                                                                        f.ctlZonePasteAttribSel.ZoneAttribSelNone()
+                                                                                        f.ctlZonePasteAttribSel.chkZonePasteAttrib_Ventilation_Exhaust.Checked = True
+                                                                                        f.btnOK.PerformClick()
+                                                                                    End Sub)
+        s.WaitFor("the second zone has the first's exhaust and filters", Function() Zone(1).MechanicalExhaust AndAlso Zone(1).HepaFilters)
+        SelectAt(s, 150, 140)
+        s.Do("Zone > Merge Zone", Sub() Main.mnuMergeZoneMain.PerformClick())
+        Answer(Of PriraRia.frmMergeZone)(s, "tick the neighbour", Sub(f)
+                                                                      f.lstAdjacentZones.SetItemChecked(f.lstAdjacentZones.Items.IndexOf(Zone(1).Name), True)
+                                                                      f.btnOK.PerformClick()
+                                                                  End Sub)
+        s.WaitFor("the first is the master of the second", Function() Zone(0).ZoneType = PriraRia.eZoneType.MASTER AndAlso Zone(1).ZoneType = PriraRia.eZoneType.SLAVE AndAlso Zone(1).MasterZone = Zone(0).Name)
+        Shots(s, "merged")
+        SelectAt(s, 280, 140)
+        s.Do("Zone > Remove Merge on the second", Sub() Main.mnuRemoveMergeMain.PerformClick())
+        s.WaitFor("both unmerged", Function() Zone(0).ZoneType = PriraRia.eZoneType.NOTMERGED AndAlso Zone(1).ZoneType = PriraRia.eZoneType.NOTMERGED AndAlso Zone(1).MasterZone = "")
         CloseUnsaved(s)
     End Sub
 
