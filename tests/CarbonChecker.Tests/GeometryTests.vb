@@ -14,6 +14,7 @@ Partial Public Class GeometryTests
     <InlineData("CopyPasteWithDepth")>
     <InlineData("RotateMoveDelete")>
     <InlineData("ZoneAttributesAndMerge")>
+    <InlineData("Adjacencies")>
     Public Sub ZoneJob_Works(ByVal pScenario As String)
         Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -249,6 +250,51 @@ Partial Public Class GeometryTests
         SelectAt(s, 280, 140)
         s.Do("Zone > Remove Merge on the second", Sub() Main.mnuRemoveMergeMain.PerformClick())
         s.WaitFor("both unmerged", Function() Zone(0).ZoneType = PriraRia.eZoneType.NOTMERGED AndAlso Zone(1).ZoneType = PriraRia.eZoneType.NOTMERGED AndAlso Zone(1).MasterZone = "")
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Function Node(ByVal ParamArray pPath() As Integer) As System.Windows.Forms.TreeNode
+        Dim n As System.Windows.Forms.TreeNode = Main.tvBuilding.Nodes(0).Nodes(0)
+        For Each i In pPath
+            n = n.Nodes(i)
+        Next
+        Return n
+    End Function
+
+    Private Shared Function Adjacencies(ByVal pZone As PriraRia.clsZone) As System.Collections.Generic.List(Of PriraRia.clsAdjacency)
+        Return System.Linq.Enumerable.ToList(System.Linq.Enumerable.Cast(Of PriraRia.clsAdjacency)(pZone.Adjacencies))
+    End Function
+
+    Private Shared Sub Scenario_Adjacencies(ByVal s As UiScript)
+        Dim dWall As Single
+        TwoZones(s)
+        s.Do("Project > Calculate Adjacencies", Sub()
+                                                    dWall = Metres(80) * 3
+                                                    Main.mnuUpdateAdjacencies.PerformClick()
+                                                End Sub)
+        s.WaitFor("one adjacency each way, of the shared wall's area, under the east and west walls", Function() PriraRia.basGlobal.g_bAdjacenciesCalculated _
+                      AndAlso Adjacencies(Zone(0)).Count = 1 AndAlso Adjacencies(Zone(0))(0).AdjacentZoneName = Zone(1).Name AndAlso Math.Abs(Adjacencies(Zone(0))(0).AreaInMetres - dWall) < 0.01 _
+                      AndAlso Adjacencies(Zone(1)).Count = 1 AndAlso Adjacencies(Zone(1))(0).AdjacentZoneName = Zone(0).Name AndAlso Math.Abs(Adjacencies(Zone(1))(0).AreaInMetres - dWall) < 0.01 _
+                      AndAlso Node(0, 3).Text.Contains("(East)") AndAlso Node(0, 3).Nodes.Count = 1 AndAlso Node(1, 5).Nodes.Count = 1)
+        s.Do("Edit Adjacency on the east wall's adjacency node", Sub()
+                                                                     Main.tvBuilding.SelectedNode = Node(0, 3, 0)
+                                                                     Main.mnuEditAdjacency.PerformClick()
+                                                                 End Sub)
+        Answer(Of PriraRia.frmEditAdjacency)(s, "area 2 m2", Sub(f)
+                                                                 SetValue(f.nudAdjacencyArea, 2)
+                                                                 f.btnOK.PerformClick()
+                                                             End Sub)
+        s.WaitFor("the adjacency is 2 m2, marked as edited", Function() Math.Abs(Adjacencies(Zone(0))(0).AreaInMetres - 2) < 0.001 AndAlso Node(0, 3, 0).Text.Contains("2m") AndAlso PriraRia.basGlobal.g_bAdjacenciesEdited)
+        s.Do("Surface > Manually Define External Adjacency on the north wall", Sub()
+                                                                                   Main.tvBuilding.SelectedNode = Node(0, 2)
+                                                                                   Main.mnuManuallyDefineExternalAdjacencyMain.PerformClick()
+                                                                               End Sub)
+        Answer(Of PriraRia.frmEditManualSurfaceAdjacency)(s, "40% to the ground", Sub(f)
+                                                                                     SetValue(f.nudGroundPercentage, 40)
+                                                                                     f.btnOK.PerformClick()
+                                                                                 End Sub)
+        s.WaitFor("the north wall is 40% underground", Function() Math.Abs(CType(Zone(0).Surfaces(2), PriraRia.clsSurface).AdjacenciesForThisSurfaceFromZoneNotSavedExtra.UndergroundAdjacencyAreaInMetres - 0.4 * Metres(120) * 3) < 0.01)
+        Shots(s, "adjacencies")
         CloseUnsaved(s)
     End Sub
 
