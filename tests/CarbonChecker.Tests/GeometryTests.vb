@@ -15,6 +15,7 @@ Partial Public Class GeometryTests
     <InlineData("RotateMoveDelete")>
     <InlineData("ZoneAttributesAndMerge")>
     <InlineData("Adjacencies")>
+    <InlineData("OverlapInValidityReport")>
     Public Sub ZoneJob_Works(ByVal pScenario As String)
         Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -295,6 +296,22 @@ Partial Public Class GeometryTests
                                                                                  End Sub)
         s.WaitFor("the north wall is 40% underground", Function() Math.Abs(CType(Zone(0).Surfaces(2), PriraRia.clsSurface).AdjacenciesForThisSurfaceFromZoneNotSavedExtra.UndergroundAdjacencyAreaInMetres - 0.4 * Metres(120) * 3) < 0.01)
         Shots(s, "adjacencies")
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_OverlapInValidityReport(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        DrawZone(s, 160, 140)
+        s.Check("both zones marked as intersecting", Function() Zone(0).Intersect AndAlso Zone(1).Intersect)
+        s.Do("the side Geometry button", Sub() Main.btnBuildingGeometry.PerformClick())
+        Dim sLog As String = ""
+        Answer(Of PriraRia.frmReportInformation)(s, "the report", Sub(f)
+                                                                     sLog = f.txtLog.Text
+                                                                     Shots(Nothing, "validity")
+                                                                     f.btnOK.PerformClick()
+                                                                 End Sub)
+        s.WaitFor("names both zones as intersecting", Function() sLog.Contains("Zone New Zone on Layer 1 intersects with another zone.") AndAlso sLog.Contains("Zone New Zone(1) on Layer 1 intersects with another zone."))
         CloseUnsaved(s)
     End Sub
 
