@@ -16,6 +16,7 @@ Partial Public Class GeometryTests
     <InlineData("ZoneAttributesAndMerge")>
     <InlineData("Adjacencies")>
     <InlineData("OverlapInValidityReport")>
+    <InlineData("Compass")>
     Public Sub ZoneJob_Works(ByVal pScenario As String)
         Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -312,6 +313,38 @@ Partial Public Class GeometryTests
                                                                      f.btnOK.PerformClick()
                                                                  End Sub)
         s.WaitFor("names both zones as intersecting", Function() sLog.Contains("Zone New Zone on Layer 1 intersects with another zone.") AndAlso sLog.Contains("Zone New Zone(1) on Layer 1 intersects with another zone."))
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Function WallOrientations(ByVal pZone As PriraRia.clsZone) As System.Collections.Generic.List(Of Single)
+        Dim lst As New System.Collections.Generic.List(Of Single)
+        For Each f As PriraRia.clsFace In pZone.Polyhedron.Faces
+            If f.FaceType = PriraRia.eFaceType.Wall Then lst.Add(f.GetOrientationInDegrees())
+        Next
+        Return lst
+    End Function
+
+    Private Shared Sub Scenario_Compass(ByVal s As UiScript)
+        Dim lstBefore As System.Collections.Generic.List(Of Single) = Nothing
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("Tools > Compass", Sub()
+                                    lstBefore = WallOrientations(Zone(0))
+                                    Main.mnuItemCompass.PerformClick()
+                                End Sub)
+        Answer(Of PriraRia.frmCompass)(s, "north at 30 degrees", Sub(f)
+                                                                     SetValue(f.nudNorthDirectionInDegrees, 30)
+                                                                     f.btnSet.PerformClick()
+                                                                     Shots(Nothing, "compass")
+                                                                     f.btnOK.PerformClick()
+                                                                 End Sub)
+        s.WaitFor("each wall turned by 30 degrees, the tree too", Function()
+                                                                      Dim lstNow = WallOrientations(Zone(0))
+                                                                      For i As Integer = 0 To lstNow.Count - 1
+                                                                          If Math.Abs(lstNow(i) - (lstBefore(i) + 330) Mod 360) > 0.01 Then Return False
+                                                                      Next
+                                                                      Return lstNow.Count = 4 AndAlso Node(0, 2).Text.Contains("Degrees from North = 330 ")
+                                                                  End Function)
         CloseUnsaved(s)
     End Sub
 
