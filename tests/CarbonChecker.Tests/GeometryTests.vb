@@ -17,6 +17,7 @@ Partial Public Class GeometryTests
     <InlineData("Adjacencies")>
     <InlineData("OverlapInValidityReport")>
     <InlineData("Compass")>
+    <InlineData("View3D")>
     Public Sub ZoneJob_Works(ByVal pScenario As String)
         Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -345,6 +346,58 @@ Partial Public Class GeometryTests
                                                                       Next
                                                                       Return lstNow.Count = 4 AndAlso Node(0, 2).Text.Contains("Degrees from North = 330 ")
                                                                   End Function)
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the open file dialog (Mono's) with pFile: its second combo box holds the file name.
+    ''' </summary>
+    Private Shared Function AnswerFileDialog(ByVal pFile As String, ByVal pButton As String) As Boolean
+        Dim f = System.Linq.Enumerable.FirstOrDefault(UiDriver.Forms(), Function(x) x.GetType().FullName.Contains("CommonDialog"))
+        If f Is Nothing Then Return False
+        System.Linq.Enumerable.ElementAt(System.Linq.Enumerable.Where(System.Linq.Enumerable.OfType(Of System.Windows.Forms.ComboBox)(f.Controls), Function(c) c.GetType() Is GetType(System.Windows.Forms.ComboBox)), 1).Text = pFile
+        Return UiDriver.ClickButton(f, pButton)
+    End Function
+
+    ''' <summary>
+    ''' How many pixels (of every fourth) differ from the picture's corner, its background.
+    ''' </summary>
+    Private Shared Function DrawnPixels(ByVal pFile As String) As Integer
+        Dim n As Integer = 0
+        Using bm As New System.Drawing.Bitmap(pFile)
+            Dim cBack = bm.GetPixel(0, 0)
+            For x As Integer = 0 To bm.Width - 1 Step 2
+                For y As Integer = 0 To bm.Height - 1 Step 2
+                    If bm.GetPixel(x, y) <> cBack Then n += 1
+                Next
+            Next
+        End Using
+        Return n
+    End Function
+
+    Private Shared Sub Scenario_View3D(ByVal s As UiScript)
+        Dim sFile As String = System.IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "view3d.jpg")
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("Project > 3D View", Sub() Main.mnu3DView.PerformClick())
+        Answer(Of PriraRia.frm3DView)(s, "solid and translucent, isometric, save the image", Sub(f)
+                                                                                               f.chkSolid.Checked = True
+                                                                                               f.chkTranslucency.Checked = True
+                                                                                               f.btnResetPlanView.PerformClick()
+                                                                                               f.btnResetIsometricView.PerformClick()
+                                                                                               Shots(Nothing, "view3d")
+                                                                                               f.btnSaveImage.PerformClick()
+                                                                                           End Sub)
+        s.WaitFor("saved as a JPEG", Function() AnswerFileDialog(sFile, "Save"))
+        s.WaitFor("the image shows the zone", Function() System.IO.File.Exists(sFile) AndAlso DrawnPixels(sFile) > 100)
+        Answer(Of PriraRia.frm3DView)(s, "outline only, copy the image, OK", Sub(f)
+                                                                             f.chkSolid.Checked = False
+                                                                             f.chkOutline.Checked = True
+                                                                             f.btnCopyImage.PerformClick()
+                                                                             f.btnOK.PerformClick()
+                                                                         End Sub)
+        ' Mono's X11 clipboard takes no images, so the copy is only seen to end without an error.
+        s.WaitFor("closed without an error", Function() UiDriver.FindForm(Of PriraRia.frm3DView)() Is Nothing AndAlso UiDriver.MessageBoxForm() Is Nothing)
         CloseUnsaved(s)
     End Sub
 
