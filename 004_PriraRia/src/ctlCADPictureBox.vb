@@ -10,6 +10,19 @@ Public Class ctlCADPictureBox
 
     Private Shared PICTUREBOX_ORIGIN_COLOUR As Color = System.Drawing.Color.DimGray
 
+    Public Sub New()
+
+        ' The designer's first resize already reads the transforms.
+        _transforms = New clsPictureBoxTransforms
+        _inTransferToForm = New clsCounter
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        _currentMode = ectlCADPictureBoxMode.ZoomAndPan
+
+    End Sub
+
 #End Region
 
 #Region " Properties "

@@ -48,6 +48,32 @@ Public Class ctlPDFPictureBoxMeasure
     Private _measureCurrentPicPoint As PointF
     Private _measureDone As Boolean
 
+    Public Sub New()
+
+        ' The designer's first resize already reads the transforms.
+        _transforms = New clsPictureBoxTransforms
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        _currentMode = ectlPictureBoxCustomMode.ZoomAndPan
+
+        nudLengthMeasureUnitInMetres = New ctlNumericUpDown
+        nudLengthMeasureUnitInMetres.Maximum = 999999
+        nudLengthMeasureUnitInMetres.ValueNameFrom = ctlNumericUpDown.eValueNameFrom.String
+        nudLengthMeasureUnitInMetres.ValueNameString = "Length of measure unit in metres"
+        nudLengthMeasureUnitInMetres.AutoSize = False
+        nudLengthMeasureUnitInMetres.Size = New System.Drawing.Size(156, 22)
+        nudLengthMeasureUnitInMetres.DecimalPlaces = 5
+        nudLengthMeasureUnitInMetres.Value = 0
+
+        ' The length box sits in the toolbar to the right of its label.
+        tbNudLengthMeasureUnitInMetres = New ToolStripControlHost(nudLengthMeasureUnitInMetres)
+        tbNudLengthMeasureUnitInMetres.Name = "tbNudLengthMeasureUnitInMetres"
+        Me.ToolStrip1.Items.Add(tbNudLengthMeasureUnitInMetres)
+
+    End Sub
+
     Public Sub CleanUpCurrentPageImage()
 
         If Not _currentPageImage Is Nothing Then
@@ -421,7 +447,7 @@ Public Class ctlPDFPictureBoxMeasure
 
     End Property
 
-    Private Sub ctlPictureBoxCustom_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ctlPictureBoxCustom_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
 
         ResizeControls()
         Refresh()

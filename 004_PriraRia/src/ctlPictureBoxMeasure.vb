@@ -29,6 +29,32 @@ Public Class ctlPictureBoxMeasure
 
     Private _measureDone As Boolean
 
+    Public Sub New()
+
+        ' The designer's first resize already reads the transforms.
+        _transforms = New clsPictureBoxTransforms
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        _currentMode = ectlPictureBoxCustomMode.ZoomAndPan
+
+        nudLengthMeasureUnitInMetres = New ctlNumericUpDown
+        nudLengthMeasureUnitInMetres.Maximum = 999999
+        nudLengthMeasureUnitInMetres.ValueNameFrom = ctlNumericUpDown.eValueNameFrom.String
+        nudLengthMeasureUnitInMetres.ValueNameString = "Length of measure unit in metres"
+        nudLengthMeasureUnitInMetres.AutoSize = False
+        nudLengthMeasureUnitInMetres.Size = New System.Drawing.Size(156, 22)
+        nudLengthMeasureUnitInMetres.DecimalPlaces = 5
+        nudLengthMeasureUnitInMetres.Value = 0
+
+        ' The length box sits in the toolbar to the right of its label.
+        tbNudLengthMeasureUnitInMetres = New ToolStripControlHost(nudLengthMeasureUnitInMetres)
+        tbNudLengthMeasureUnitInMetres.Name = "tbNudLengthMeasureUnitInMetres"
+        Me.ToolStrip1.Items.Add(tbNudLengthMeasureUnitInMetres)
+
+    End Sub
+
 
     Public Sub CancelMeasure()
         ' Starting a line has already cleared _measureDone, so after cancelling no line is drawn
@@ -141,7 +167,7 @@ Public Class ctlPictureBoxMeasure
         End Get
     End Property
 
-    Private Sub ctlPictureBoxCustom_Resize(sender As Object, e As System.EventArgs)
+    Private Sub ctlPictureBoxCustom_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
         ResizeControls()
         Refresh()
     End Sub
