@@ -54,7 +54,7 @@ Public Class frmCADOptions
         CtlCADPictureBox1.ZoomExtents()
 
         'Show dialog
-        Me.ShowDialog()
+        ShowDialogWithDoEventsAfterwards(Me)
 
         'Make changes global, if user has not cancelled
         If m_CancelPressed = False Then

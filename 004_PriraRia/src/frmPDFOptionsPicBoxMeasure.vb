@@ -89,7 +89,7 @@ Public Class frmPDFOptionsPicBoxMeasure
 
                 ' Fit the page to the view before the dialog is shown.
                 ctlPDFPictureBoxMeasure.ZoomExtents()
-                Me.ShowDialog(pOwner)
+                ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
                 If mvarCancelPressed = False Then
                     'UPGRADE_NOTE: Object g_PDFDocumentSelectedPageImage may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'

@@ -69,7 +69,7 @@ Public Class frmPictureOptions
         Me.ctlPictureBoxMeasure.ZoomExtents()
 
         ' Blocks until Hide ends the modal loop; the form is hidden, not disposed.
-        Me.ShowDialog(pOwner)
+        ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
         If Not Me.mvarCancelPressed Then
             mvarMeasureLength = Me.ctlPictureBoxMeasure.MeasureLengthInMetres
