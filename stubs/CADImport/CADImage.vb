@@ -210,11 +210,11 @@ Namespace CADImport
         End Sub
 
         ''' <summary>
-        ''' Draws the drawing's extents into the rectangle, Y up. A negative height flips the drawing
-        ''' (Y down) inside the rectangle of the same size below its top.
+        ''' Draws the drawing's extents into the rectangle, Y up. A negative height (the plan passes one,
+        ''' its own Y running down) takes the rectangle of the same size below its top, still Y up, so the
+        ''' plan shows the drawing as the CAD options preview does.
         ''' </summary>
         Public Sub Draw(g As Graphics, r As RectangleF)
-            Dim flip = r.Height < 0
             Dim h = Math.Abs(r.Height)
             Dim sx = If(m_Extents.Width > 0, r.Width / m_Extents.Width, 0.0)
             Dim sy = If(m_Extents.Height > 0, h / m_Extents.Height, 0.0)
@@ -224,7 +224,7 @@ Namespace CADImport
                 Dim pts(f.Points.Count - 1) As PointF
                 For i = 0 To pts.Length - 1
                     Dim p = f.Points(i)
-                    Dim dy = If(flip, p.Y - m_Extents.BottomRight.Y, m_Extents.TopLeft.Y - p.Y)
+                    Dim dy = m_Extents.TopLeft.Y - p.Y
                     pts(i) = New PointF(CSng(r.X + (p.X - m_Extents.TopLeft.X) * sx), CSng(r.Y + dy * sy))
                 Next
                 Using pen As New Pen(FigureColour(f.ColourIndex), 1)
