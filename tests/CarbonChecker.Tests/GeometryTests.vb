@@ -18,6 +18,9 @@ Partial Public Class GeometryTests
     <InlineData("OverlapInValidityReport")>
     <InlineData("Compass")>
     <InlineData("View3D")>
+    <InlineData("CADBackground")>
+    <InlineData("PictureBackground")>
+    <InlineData("PDFBackground")>
     Public Sub ZoneJob_Works(ByVal pScenario As String)
         Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -399,6 +402,143 @@ Partial Public Class GeometryTests
         ' Mono's X11 clipboard takes no images, so the copy is only seen to end without an error.
         s.WaitFor("closed without an error", Function() UiDriver.FindForm(Of PriraRia.frm3DView)() Is Nothing AndAlso UiDriver.MessageBoxForm() Is Nothing)
         CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' A DXF drawing 10000 x 5000 units: its outline and a diagonal up to the right.
+    ''' </summary>
+    Private Shared Function WriteDxf() As String
+        Dim sFile As String = System.IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "plan.dxf")
+        System.IO.File.WriteAllText(sFile, String.Join(vbLf, New String() {"0", "SECTION", "2", "ENTITIES",
+            "0", "LWPOLYLINE", "8", "0", "70", "1", "10", "0", "20", "0", "10", "10000", "20", "0", "10", "10000", "20", "5000", "10", "0", "20", "5000",
+            "0", "LINE", "8", "0", "10", "0", "20", "0", "11", "2000", "21", "5000",
+            "0", "ENDSEC", "0", "EOF"}) & vbLf)
+        Return sFile
+    End Function
+
+    Private Shared Sub Scenario_CADBackground(ByVal s As UiScript)
+        Dim sFile As String = Nothing
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("CAD Import > Attach CAD File", Sub()
+                                                 sFile = WriteDxf()
+                                                 Main.mnuItemAttachCAD.PerformClick()
+                                             End Sub)
+        s.WaitFor("the DXF chosen", Function() AnswerFileDialog(sFile, "Open"))
+        Answer(Of PriraRia.frmCADOptions)(s, "in millimetres", Sub(f)
+                                                                   f.optMillimetres.Checked = True
+                                                                   Shots(Nothing, "cad-options")
+                                                                   f.btnOK.PerformClick()
+                                                               End Sub)
+        Answer(Of PriraRia.frmShowWarning)(s, "you may need to zoom: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
+        s.WaitFor("attached and shown, 10 x 5 m", Function() PriraRia.basGlobal.g_CADImage IsNot Nothing AndAlso Main.mnuItemViewCADFile.Checked _
+                      AndAlso Math.Abs(CSng(UiDriver.GetField(Main, "m_CADWorldWidthInMetres")) - 10) < 0.001 AndAlso Math.Abs(CSng(UiDriver.GetField(Main, "m_CADWorldHeightInMetres")) - 5) < 0.001)
+        Shots(s, "cad-plan")
+        s.Do("CAD Import > CAD Options", Sub() Main.mnuCADOptions.PerformClick())
+        Answer(Of PriraRia.frmCADOptions)(s, "a scale of 1:500 of metres", Sub(f)
+                                                                                f.optUserDefined.Checked = True
+                                                                                SetValue(f.nudUserDefined, 0.0005D)
+                                                                                f.btnOK.PerformClick()
+                                                                            End Sub)
+        s.WaitFor("the user defined scale confirmed", Function() UiDriver.AnswerMessageBox("user defined scale", "Yes"))
+        s.WaitFor("5 x 2.5 m", Function() Math.Abs(CSng(UiDriver.GetField(Main, "m_CADWorldWidthInMetres")) - 5) < 0.001 AndAlso Math.Abs(CSng(UiDriver.GetField(Main, "m_CADWorldHeightInMetres")) - 2.5) < 0.001)
+        s.Do("CAD Import > View CAD File off, then Detach", Sub()
+                                                                 Main.mnuItemViewCADFile.PerformClick()
+                                                                 Main.mnuItemDetachCAD.PerformClick()
+                                                             End Sub)
+        s.WaitFor("detached", Function() PriraRia.basGlobal.g_CADImage Is Nothing AndAlso Not Main.mnuItemDetachCAD.Enabled)
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' Measures a line on a tracing background's picture: two clicks 200 pixels apart in measuring
+    ''' mode, then its length, 1.5 m. Returns the line's length in picture units.
+    ''' </summary>
+    Private Shared Function MeasureUnitOfMetres(ByVal pPanel As System.Windows.Forms.Control, ByVal pAddMeasureUnit As System.Windows.Forms.ToolStripButton, ByVal pControl As Object) As Double
+        pAddMeasureUnit.PerformClick()
+        For Each x In New Integer() {100, 300}
+            UiDriver.Mouse(pPanel, "Down", System.Windows.Forms.MouseButtons.Left, x, 120)
+            UiDriver.Mouse(pPanel, "Up", System.Windows.Forms.MouseButtons.Left, x, 120)
+        Next
+        pControl.MeasureLengthInMetres = 1.5
+        Return 200 / CType(UiDriver.GetField(pControl, "_transforms"), PriraRia.clsPictureBoxTransforms).ZoomValue
+    End Function
+
+    Private Shared Sub Scenario_PictureBackground(ByVal s As UiScript)
+        Dim sFile As String = System.IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "plan.png")
+        Dim dLine As Double
+        NewPlan(s)
+        s.Do("CAD Import > Attach Picture", Sub()
+                                                Using bm As New System.Drawing.Bitmap(400, 200)
+                                                    Using g = System.Drawing.Graphics.FromImage(bm)
+                                                        g.Clear(System.Drawing.Color.White)
+                                                        g.DrawRectangle(System.Drawing.Pens.Blue, 20, 20, 360, 160)
+                                                    End Using
+                                                    bm.Save(sFile, System.Drawing.Imaging.ImageFormat.Png)
+                                                End Using
+                                                Main.mnuItemAttachPicture.PerformClick()
+                                            End Sub)
+        s.WaitFor("the picture chosen", Function() AnswerFileDialog(sFile, "Open"))
+        Answer(Of PriraRia.frmPictureOptions)(s, "a measure unit of 1.5 m", Sub(f)
+                                                                              dLine = MeasureUnitOfMetres(f.ctlPictureBoxMeasure.pnlPictureBox, f.ctlPictureBoxMeasure.tbBtnAddMeasureUnit, f.ctlPictureBoxMeasure)
+                                                                              Shots(Nothing, "picture-options")
+                                                                              f.cmdOK.PerformClick()
+                                                                          End Sub)
+        Answer(Of PriraRia.frmShowWarning)(s, "you may need to zoom: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
+        s.WaitFor("attached and shown, 1.5 m to the line", Function() PriraRia.basGlobal.g_Picture IsNot Nothing AndAlso Main.mnuItemViewPicture.Checked AndAlso Main.Enabled _
+                      AndAlso Math.Abs(PriraRia.basGlobal.g_PictureScaleFactor * dLine - 1.5) < 0.001)
+        Shots(s, "picture-plan")
+        s.Do("CAD Import > Detach Picture", Sub() Main.mnuItemDetachPicture.PerformClick())
+        s.WaitFor("detached", Function() PriraRia.basGlobal.g_Picture Is Nothing AndAlso Not Main.mnuItemDetachPicture.Enabled)
+        StartTests.CloseMain(s)
+    End Sub
+
+    ''' <summary>
+    ''' A PDF of one page, 400 x 200 points, with a frame.
+    ''' </summary>
+    Private Shared Function WritePdf() As String
+        Dim sFile As String = System.IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "plan.pdf")
+        Dim sContent As String = "0 0 1 RG 20 20 360 160 re S"
+        Dim objs() As String = {"<</Type/Catalog/Pages 2 0 R>>", "<</Type/Pages/Kids[3 0 R]/Count 1>>",
+            "<</Type/Page/Parent 2 0 R/MediaBox[0 0 400 200]/Contents 4 0 R>>",
+            "<</Length " & sContent.Length & ">>" & vbLf & "stream" & vbLf & sContent & vbLf & "endstream"}
+        Dim sb As New System.Text.StringBuilder("%PDF-1.4" & vbLf)
+        Dim offsets As New System.Collections.Generic.List(Of Integer)
+        For i As Integer = 0 To objs.Length - 1
+            offsets.Add(sb.Length)
+            sb.Append((i + 1) & " 0 obj" & vbLf & objs(i) & vbLf & "endobj" & vbLf)
+        Next
+        Dim iXref As Integer = sb.Length
+        sb.Append("xref" & vbLf & "0 " & (objs.Length + 1) & vbLf & "0000000000 65535 f " & vbLf)
+        For Each o In offsets
+            sb.Append(o.ToString("0000000000") & " 00000 n " & vbLf)
+        Next
+        sb.Append("trailer" & vbLf & "<</Size " & (objs.Length + 1) & "/Root 1 0 R>>" & vbLf & "startxref" & vbLf & iXref & vbLf & "%%EOF" & vbLf)
+        System.IO.File.WriteAllText(sFile, sb.ToString(), System.Text.Encoding.ASCII)
+        Return sFile
+    End Function
+
+    Private Shared Sub Scenario_PDFBackground(ByVal s As UiScript)
+        Dim sFile As String = Nothing
+        Dim dLine As Double
+        NewPlan(s)
+        s.Do("CAD Import > Attach PDF File", Sub()
+                                                 sFile = WritePdf()
+                                                 Main.mnuItemAttachPDF.PerformClick()
+                                             End Sub)
+        s.WaitFor("the PDF chosen", Function() AnswerFileDialog(sFile, "Open"))
+        Answer(Of PriraRia.frmPDFOptionsPicBoxMeasure)(s, "a measure unit of 1.5 m", Sub(f)
+                                                                                       dLine = MeasureUnitOfMetres(f.ctlPDFPictureBoxMeasure.pnlPictureBox, f.ctlPDFPictureBoxMeasure.tbBtnAddMeasureUnit, f.ctlPDFPictureBoxMeasure)
+                                                                                       Shots(Nothing, "pdf-options")
+                                                                                       f.cmdOK.PerformClick()
+                                                                                   End Sub)
+        Answer(Of PriraRia.frmShowWarning)(s, "you may need to zoom: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
+        s.WaitFor("attached and shown", Function() PriraRia.basGlobal.g_PDFDocumentSelectedPageImage IsNot Nothing AndAlso Main.mnuItemViewPDFFile.Checked AndAlso Main.Enabled _
+                      AndAlso PriraRia.basGlobal.g_PDFDocumentMeasureDone AndAlso Math.Abs(PriraRia.basGlobal.g_PDFDocumentMeasureUnitLengthInMetres - 1.5) < 0.001)
+        Shots(s, "pdf-plan")
+        s.Do("CAD Import > Detach PDF File", Sub() Main.mnuItemDetachPDF.PerformClick())
+        s.WaitFor("detached", Function() PriraRia.basGlobal.g_PDFDocumentSelectedPageImage Is Nothing AndAlso Not Main.mnuItemDetachPDF.Enabled)
+        StartTests.CloseMain(s)
     End Sub
 
     ''' <summary>
