@@ -21,6 +21,7 @@ Partial Public Class GeometryTests
     <InlineData("CADBackground")>
     <InlineData("PictureBackground")>
     <InlineData("PDFBackground")>
+    <InlineData("WindowOnWall")>
     Public Sub ZoneJob_Works(ByVal pScenario As String)
         Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -539,6 +540,53 @@ Partial Public Class GeometryTests
         s.Do("CAD Import > Detach PDF File", Sub() Main.mnuItemDetachPDF.PerformClick())
         s.WaitFor("detached", Function() PriraRia.basGlobal.g_PDFDocumentSelectedPageImage Is Nothing AndAlso Not Main.mnuItemDetachPDF.Enabled)
         StartTests.CloseMain(s)
+    End Sub
+
+    Private Shared Function Wall(ByVal pZone As PriraRia.clsZone, ByVal pIndex As Integer) As PriraRia.clsSurface
+        Return CType(pZone.Surfaces(pIndex), PriraRia.clsSurface)
+    End Function
+
+    ''' <summary>
+    ''' The opaque area of a zone's surface: its area less its windows'.
+    ''' </summary>
+    Private Shared Function OpaqueArea(ByVal pZone As PriraRia.clsZone, ByVal pIndex As Integer) As Single
+        Dim oFace = CType(pZone.Polyhedron.Faces(pIndex), PriraRia.clsFace)
+        Return oFace.GetAreaInMetres(pZone.Polyhedron) * (1 - Wall(pZone, pIndex).GetCurrentGlazingFraction(oFace, pZone.Polyhedron))
+    End Function
+
+    Private Shared Sub Scenario_WindowOnWall(ByVal s As UiScript)
+        Dim dOpaque As Single
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("Surface > Edit Surface on the north wall", Sub()
+                                                             dOpaque = OpaqueArea(Zone(0), 2)
+                                                             Main.tvBuilding.SelectedNode = Node(0, 2)
+                                                             Main.mnuEditSurfaceMain.PerformClick()
+                                                         End Sub)
+        Answer(Of PriraRia.frmSurface)(s, "rectangular window mode, drag a rectangle", Sub(f)
+                                                                                            Dim p = f.pnlSurface
+                                                                                            Dim rWall = CType(UiDriver.GetField(f, "m_PolygonSurface"), PriraRia.clsPolygonSurface).GraphicsPathWorld.GetBounds()
+                                                                                            Dim x = CInt(rWall.X + rWall.Width / 2), y = CInt(rWall.Y + rWall.Height / 2)
+                                                                                            UiDriver.ClickToolbar(f.btnRectangularWindow)
+                                                                                            UiDriver.Mouse(p, "Down", System.Windows.Forms.MouseButtons.Left, x - 10, y - 10)
+                                                                                            UiDriver.Mouse(p, "Move", System.Windows.Forms.MouseButtons.Left, x + 10, y + 10)
+                                                                                            UiDriver.Mouse(p, "Up", System.Windows.Forms.MouseButtons.Left, x + 10, y + 10)
+                                                                                        End Sub)
+        Answer(Of PriraRia.frmOpeningSettings)(s, "0.5 x 0.5 m", Sub(f)
+                                                                    SetValue(f.nudWidth, 0.5D)
+                                                                    SetValue(f.nudHeight, 0.5D)
+                                                                    f.cmdOK.PerformClick()
+                                                                End Sub)
+        s.WaitFor("the window in the editor", Function() UiDriver.FindForm(Of PriraRia.frmSurface)() IsNot Nothing AndAlso UiDriver.FindForm(Of PriraRia.frmOpeningSettings)() Is Nothing)
+        Answer(Of PriraRia.frmSurface)(s, "OK", Sub(f)
+                                                    Shots(Nothing, "surface-window")
+                                                    f.btnOK.PerformClick()
+                                                End Sub)
+        s.WaitFor("the wall's opaque area less by 0.25 m2, the window in the tree", Function() UiDriver.FindForm(Of PriraRia.frmSurface)() Is Nothing _
+                      AndAlso Math.Abs(OpaqueArea(Zone(0), 2) - (dOpaque - 0.25)) < 0.001 _
+                      AndAlso System.Linq.Enumerable.Any(System.Linq.Enumerable.Cast(Of System.Windows.Forms.TreeNode)(Node(0, 2).Nodes), Function(n) n.Text.Contains("Window")))
+        Shots(s, "window-tree")
+        CloseUnsaved(s)
     End Sub
 
     ''' <summary>
