@@ -598,3 +598,71 @@ Partial Public Class GeometryTests
 #End Region
 
 End Class
+
+''' <summary>
+''' Rules of the geometry the jobs rest on, in-process: orientation sectors, the areas of an
+''' adjacency taken through the polygon wrapper, and when an adjacency counts as edited.
+''' </summary>
+Public Class GeometryRulesTests
+
+    <Theory>
+    <InlineData(0.0F, "North")>
+    <InlineData(22.49F, "North")>
+    <InlineData(22.5F, "North_East")>
+    <InlineData(112.5F, "South_East")>
+    <InlineData(202.5F, "South_West")>
+    <InlineData(337.49F, "North_West")>
+    <InlineData(337.5F, "North")>
+    <InlineData(-1.0F, "Horizontal")>
+    Public Sub Orientation_FallsInTheSectorCentredOnItsCompassPoint(ByVal pDegrees As Single, ByVal pExpected As String)
+        Assert.Equal(pExpected, PriraRia.basGeometry.MapOrientationToOrientationSBEM(pDegrees).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub Orientation_NotANumber_IsRefused()
+        ' A degenerate face's normal gives no angle; it falls in no sector.
+        Assert.Throws(Of Exception)(Function() PriraRia.basGeometry.MapOrientationToOrientationSBEM(Single.NaN))
+    End Sub
+
+    ''' <summary>
+    ''' An adjacency of two side by side polygons, 2 x 1 m and 1 x 1 m, in abstract units.
+    ''' </summary>
+    Private Shared Function TwoPartAdjacency(ByVal pAdjacentZone As String) As PriraRia.clsAdjacency
+        Dim m As Single = PriraRia.basGeometry.ConvertMetresToAbstract(1)
+        Dim a As New PriraRia.clsAdjacency With {.ThisZoneName = "A", .AdjacentZoneName = pAdjacentZone, .AdjacentSurfaceNumber = 3}
+        a.AreaPolygons2D.Add(New System.Drawing.PointF() {New System.Drawing.PointF(0, 0), New System.Drawing.PointF(2 * m, 0), New System.Drawing.PointF(2 * m, m), New System.Drawing.PointF(0, m)})
+        a.AreaPolygons2D.Add(New System.Drawing.PointF() {New System.Drawing.PointF(2 * m, 0), New System.Drawing.PointF(3 * m, 0), New System.Drawing.PointF(3 * m, m), New System.Drawing.PointF(2 * m, m)})
+        Return a
+    End Function
+
+    <Fact>
+    Public Sub AdjacencyArea_IsTheSumOfItsPolygons_InMetres()
+        Dim a = TwoPartAdjacency("B")
+        Assert.Equal(3.0, a.GetAreaInMetresDefaultFromPolygons(), 3)
+        Assert.Equal(3.0, a.GetWidthInMetres(), 3)
+        Assert.Equal(1.0, a.GetHeightInMetres(), 3)
+    End Sub
+
+    <Fact>
+    Public Sub AdjacencyArea_OfAMaterialAdjacency_IsItsMaterialPolygons()
+        ' Without an adjacent zone the adjacency is one of material: its own polygon counts, not
+        ' the area polygons.
+        Dim a = TwoPartAdjacency("")
+        Dim m As Single = PriraRia.basGeometry.ConvertMetresToAbstract(1)
+        a.MaterialAdjacencyGpcPolygon.AddContour(New PriraRia.GpcWrapper.VertexList(New System.Drawing.PointF() {
+            New System.Drawing.PointF(0, 0), New System.Drawing.PointF(m, 0), New System.Drawing.PointF(m, 0.5F * m), New System.Drawing.PointF(0, 0.5F * m)}), False)
+        Assert.Equal(0.5, a.GetAreaInMetresDefaultFromPolygons(), 3)
+    End Sub
+
+    <Fact>
+    Public Sub Adjacency_CountsAsEdited_OnlyBeyondThreeDecimals()
+        Dim a = TwoPartAdjacency("B")
+        a.AreaInMetres = 3.0F
+        a.AreaInMetresSetOriginalToCalculated()
+        a.AreaInMetres = 3.0004F
+        Assert.False(a.IsEditedManually())
+        a.AreaInMetres = 2.0F
+        Assert.True(a.IsEditedManually())
+    End Sub
+
+End Class
