@@ -124,7 +124,6 @@ Partial Public Class GeometryTests
                                                                         End Sub)
         Answer(Of PriraRia.frmShowWarning)(s, "openings will be removed: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
         s.WaitFor("the zone is 10 x 5 m, 150 m3", Function() Math.Abs(Zone(0).GetFloorAreaInMetres() - 50) < 0.01 AndAlso Math.Abs(Zone(0).GetVolumeInMetres() - 150) < 0.1)
-        Shots(s, "edit-dimensions")
         CloseUnsaved(s)
     End Sub
 
@@ -141,7 +140,6 @@ Partial Public Class GeometryTests
                                                                                           Next
                                                                                           SetValue(f.nudAdjust, 1)
                                                                                           f.btnAdjustSelected.PerformClick()
-                                                                                          Shots(Nothing, "edit-3d")
                                                                                           f.btnOK.PerformClick()
                                                                                       End Sub)
         Answer(Of PriraRia.frmShowWarning)(s, "no longer edited by dimensions: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
@@ -176,7 +174,6 @@ Partial Public Class GeometryTests
                       AndAlso Math.Abs(Zone(1).GetVolumeInMetres() - Zone(0).GetVolumeInMetres()) < 0.001 _
                       AndAlso Math.Abs(InMetres(BoundingBox(Zone(1))(0).Z - BoundingBox(Zone(0))(0).Z) - 2) < 0.001 _
                       AndAlso PriraRia.basGlobalSettings.g_ZonesSelected.Contains(Zone(1)) AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 2)
-        Shots(s, "paste")
         CloseUnsaved(s)
     End Sub
 
@@ -217,7 +214,6 @@ Partial Public Class GeometryTests
         s.Do("Zone > Delete", Sub() Main.mnuDeleteZoneMain.PerformClick())
         s.WaitFor("delete confirmed", Function() UiDriver.AnswerMessageBox("", "Yes") OrElse (Zones.Count = 1))
         s.WaitFor("one zone left, the first, one node", Function() Zones.Count = 1 AndAlso Zone(0).Name = "New Zone" AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 1)
-        Shots(s, "rotate-move-delete")
         CloseUnsaved(s)
     End Sub
 
@@ -253,7 +249,6 @@ Partial Public Class GeometryTests
                                                                       f.btnOK.PerformClick()
                                                                   End Sub)
         s.WaitFor("the first is the master of the second", Function() Zone(0).ZoneType = PriraRia.eZoneType.MASTER AndAlso Zone(1).ZoneType = PriraRia.eZoneType.SLAVE AndAlso Zone(1).MasterZone = Zone(0).Name)
-        Shots(s, "merged")
         SelectAt(s, 280, 140)
         s.Do("Zone > Remove Merge on the second", Sub() Main.mnuRemoveMergeMain.PerformClick())
         s.WaitFor("both unmerged", Function() Zone(0).ZoneType = PriraRia.eZoneType.NOTMERGED AndAlso Zone(1).ZoneType = PriraRia.eZoneType.NOTMERGED AndAlso Zone(1).MasterZone = "")
@@ -301,7 +296,6 @@ Partial Public Class GeometryTests
                                                                                      f.btnOK.PerformClick()
                                                                                  End Sub)
         s.WaitFor("the north wall is 40% underground", Function() Math.Abs(CType(Zone(0).Surfaces(2), PriraRia.clsSurface).AdjacenciesForThisSurfaceFromZoneNotSavedExtra.UndergroundAdjacencyAreaInMetres - 0.4 * Metres(120) * 3) < 0.01)
-        Shots(s, "adjacencies")
         CloseUnsaved(s)
     End Sub
 
@@ -314,7 +308,6 @@ Partial Public Class GeometryTests
         Dim sLog As String = ""
         Answer(Of PriraRia.frmReportInformation)(s, "the report", Sub(f)
                                                                      sLog = f.txtLog.Text
-                                                                     Shots(Nothing, "validity")
                                                                      f.btnOK.PerformClick()
                                                                  End Sub)
         s.WaitFor("names both zones as intersecting", Function() sLog.Contains("Zone New Zone on Layer 1 intersects with another zone.") AndAlso sLog.Contains("Zone New Zone(1) on Layer 1 intersects with another zone."))
@@ -340,7 +333,6 @@ Partial Public Class GeometryTests
         Answer(Of PriraRia.frmCompass)(s, "north at 30 degrees", Sub(f)
                                                                      SetValue(f.nudNorthDirectionInDegrees, 30)
                                                                      f.btnSet.PerformClick()
-                                                                     Shots(Nothing, "compass")
                                                                      f.btnOK.PerformClick()
                                                                  End Sub)
         s.WaitFor("each wall turned by 30 degrees, the tree too", Function()
@@ -389,7 +381,6 @@ Partial Public Class GeometryTests
                                                                                                f.chkTranslucency.Checked = True
                                                                                                f.btnResetPlanView.PerformClick()
                                                                                                f.btnResetIsometricView.PerformClick()
-                                                                                               Shots(Nothing, "view3d")
                                                                                                f.btnSaveImage.PerformClick()
                                                                                            End Sub)
         s.WaitFor("saved as a JPEG", Function() AnswerFileDialog(sFile, "Save"))
@@ -428,13 +419,11 @@ Partial Public Class GeometryTests
         s.WaitFor("the DXF chosen", Function() AnswerFileDialog(sFile, "Open"))
         Answer(Of PriraRia.frmCADOptions)(s, "in millimetres", Sub(f)
                                                                    f.optMillimetres.Checked = True
-                                                                   Shots(Nothing, "cad-options")
                                                                    f.btnOK.PerformClick()
                                                                End Sub)
         Answer(Of PriraRia.frmShowWarning)(s, "you may need to zoom: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
         s.WaitFor("attached and shown, 10 x 5 m", Function() PriraRia.basGlobal.g_CADImage IsNot Nothing AndAlso Main.mnuItemViewCADFile.Checked _
                       AndAlso Math.Abs(CSng(UiDriver.GetField(Main, "m_CADWorldWidthInMetres")) - 10) < 0.001 AndAlso Math.Abs(CSng(UiDriver.GetField(Main, "m_CADWorldHeightInMetres")) - 5) < 0.001)
-        Shots(s, "cad-plan")
         s.Do("CAD Import > CAD Options", Sub() Main.mnuCADOptions.PerformClick())
         Answer(Of PriraRia.frmCADOptions)(s, "a scale of 1:500 of metres", Sub(f)
                                                                                 f.optUserDefined.Checked = True
@@ -482,13 +471,11 @@ Partial Public Class GeometryTests
         s.WaitFor("the picture chosen", Function() AnswerFileDialog(sFile, "Open"))
         Answer(Of PriraRia.frmPictureOptions)(s, "a measure unit of 1.5 m", Sub(f)
                                                                               dLine = MeasureUnitOfMetres(f.ctlPictureBoxMeasure.pnlPictureBox, f.ctlPictureBoxMeasure.tbBtnAddMeasureUnit, f.ctlPictureBoxMeasure)
-                                                                              Shots(Nothing, "picture-options")
                                                                               f.cmdOK.PerformClick()
                                                                           End Sub)
         Answer(Of PriraRia.frmShowWarning)(s, "you may need to zoom: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
         s.WaitFor("attached and shown, 1.5 m to the line", Function() PriraRia.basGlobal.g_Picture IsNot Nothing AndAlso Main.mnuItemViewPicture.Checked AndAlso Main.Enabled _
                       AndAlso Math.Abs(PriraRia.basGlobal.g_PictureScaleFactor * dLine - 1.5) < 0.001)
-        Shots(s, "picture-plan")
         s.Do("CAD Import > Detach Picture", Sub() Main.mnuItemDetachPicture.PerformClick())
         s.WaitFor("detached", Function() PriraRia.basGlobal.g_Picture Is Nothing AndAlso Not Main.mnuItemDetachPicture.Enabled)
         StartTests.CloseMain(s)
@@ -530,13 +517,11 @@ Partial Public Class GeometryTests
         s.WaitFor("the PDF chosen", Function() AnswerFileDialog(sFile, "Open"))
         Answer(Of PriraRia.frmPDFOptionsPicBoxMeasure)(s, "a measure unit of 1.5 m", Sub(f)
                                                                                        dLine = MeasureUnitOfMetres(f.ctlPDFPictureBoxMeasure.pnlPictureBox, f.ctlPDFPictureBoxMeasure.tbBtnAddMeasureUnit, f.ctlPDFPictureBoxMeasure)
-                                                                                       Shots(Nothing, "pdf-options")
                                                                                        f.cmdOK.PerformClick()
                                                                                    End Sub)
         Answer(Of PriraRia.frmShowWarning)(s, "you may need to zoom: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
         s.WaitFor("attached and shown", Function() PriraRia.basGlobal.g_PDFDocumentSelectedPageImage IsNot Nothing AndAlso Main.mnuItemViewPDFFile.Checked AndAlso Main.Enabled _
                       AndAlso PriraRia.basGlobal.g_PDFDocumentMeasureDone AndAlso Math.Abs(PriraRia.basGlobal.g_PDFDocumentMeasureUnitLengthInMetres - 1.5) < 0.001)
-        Shots(s, "pdf-plan")
         s.Do("CAD Import > Detach PDF File", Sub() Main.mnuItemDetachPDF.PerformClick())
         s.WaitFor("detached", Function() PriraRia.basGlobal.g_PDFDocumentSelectedPageImage Is Nothing AndAlso Not Main.mnuItemDetachPDF.Enabled)
         StartTests.CloseMain(s)
@@ -579,21 +564,14 @@ Partial Public Class GeometryTests
                                                                 End Sub)
         s.WaitFor("the window in the editor", Function() UiDriver.FindForm(Of PriraRia.frmSurface)() IsNot Nothing AndAlso UiDriver.FindForm(Of PriraRia.frmOpeningSettings)() Is Nothing)
         Answer(Of PriraRia.frmSurface)(s, "OK", Sub(f)
-                                                    Shots(Nothing, "surface-window")
                                                     f.btnOK.PerformClick()
                                                 End Sub)
         s.WaitFor("the wall's opaque area less by 0.25 m2, the window in the tree", Function() UiDriver.FindForm(Of PriraRia.frmSurface)() Is Nothing _
                       AndAlso Math.Abs(OpaqueArea(Zone(0), 2) - (dOpaque - 0.25)) < 0.001 _
                       AndAlso System.Linq.Enumerable.Any(System.Linq.Enumerable.Cast(Of System.Windows.Forms.TreeNode)(Node(0, 2).Nodes), Function(n) n.Text.Contains("Window")))
-        Shots(s, "window-tree")
         CloseUnsaved(s)
     End Sub
 
-    ''' <summary>
-    ''' A screenshot for looking at a job by hand (scratch code outside the repository implements it).
-    ''' </summary>
-    Partial Private Shared Sub Shots(ByVal s As UiScript, ByVal pName As String)
-    End Sub
 
 #End Region
 
