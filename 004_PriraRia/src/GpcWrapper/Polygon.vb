@@ -25,8 +25,9 @@ Namespace GpcWrapper
         Public Sub New()
         End Sub
 
-        ''' <summary>Each figure of the path (curves flattened) becomes one contour, not a hole.</summary>
+        ''' <summary>Each figure of the path (curves flattened) becomes one contour, not a hole; no path gives an empty polygon.</summary>
         Public Sub New(ByVal path As Drawing2D.GraphicsPath)
+            If path Is Nothing Then Exit Sub
             Using flat As Drawing2D.GraphicsPath = CType(path.Clone, Drawing2D.GraphicsPath)
                 flat.Flatten()
                 If flat.PointCount = 0 Then
