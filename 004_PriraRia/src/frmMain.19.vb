@@ -304,6 +304,7 @@ Partial Friend Class frmMain
           If TreeView_IsZoneNode(tvBuilding.SelectedNode) Then
             ' Zone nodes also get their tree settings recorded here on a right-click.
             TreeView_SetTreeviewSettings(tvBuilding.SelectedNode)
+            UpdateZoneMenuState()
           End If
         End If
       End If

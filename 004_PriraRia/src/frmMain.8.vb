@@ -1004,6 +1004,10 @@ Partial Friend Class frmMain
                 Exit Sub
             End If
 
+            ' As the tree does on entry: the wheel goes to the focused control, so the plan takes
+            ' the focus for mouse-wheel zoom.
+            Me.pnlLayer.Focus()
+
             ' The hover zone is reset before the redraw, so no stale highlight is painted when the
             ' pointer enters.
             ResetOverZone()

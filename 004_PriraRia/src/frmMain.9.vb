@@ -699,6 +699,7 @@ Partial Friend Class frmMain
         If bPasting = False Then
             ' Select just the current zone
             Call SelectOnlyThisZone(cZone)
+            Call UpdateZoneMenuState()
 
             ' Set layer to dirty mode
             Call SetLayerDirty("Add Zone " & cZone.Name)

@@ -36,6 +36,12 @@ Public Class PlanViewTests
     End Sub
 
     <Fact>
+    Public Sub ZoneChosenInTheTree_IsSelectedWithTheZoneMenu()
+        Dim r = UiDriver.RunScenario("TreeSelectsZone", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
     Public Sub Escape_CancelsADrawing()
         Dim r = UiDriver.RunScenario("EscapeCancels", UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -106,7 +112,7 @@ Public Class PlanViewTests
         NewPlan(s)
         DrawRectangle(s, 100, 100, 220, 180)
         s.Check("a zone of the dragged size, in the tree", Function() Math.Abs(Zone(0).GetFloorAreaInMetres() - Metres(120) * Metres(80)) < 0.01 _
-                    AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 1 AndAlso Main.Text.EndsWith("(Unsaved)"))
+                    AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 1 AndAlso Main.Text.EndsWith("(Unsaved)") AndAlso Main.mnuZone.Enabled)
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
@@ -186,6 +192,39 @@ Public Class PlanViewTests
                                                 End Function)
         s.Do("zoom out", Sub() Main.mnuZoomOut.PerformClick())
         s.WaitFor("back to the first zoom", Function() Math.Abs(Main.Transforms.ZoomValue - dZoom) < 0.000001)
+        s.Do("the wheel turned towards the user over the plan", Sub()
+                                                                  ' The pointer enters the plan; Mono sends the wheel to the focused control.
+                                                                  UiDriver.CallProtected(Main.pnlLayer, "OnMouseEnter", EventArgs.Empty)
+                                                                  Dim c As System.Windows.Forms.Control = FocusedControl(Main)
+                                                                  If c IsNot Nothing Then UiDriver.CallProtected(c, "OnMouseWheel", New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.None, 0, 100, 100, -120))
+                                                              End Sub)
+        s.WaitFor("zoomed in", Function() Main.Transforms.ZoomValue > dZoom)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    Private Shared Function FocusedControl(ByVal pParent As System.Windows.Forms.Control) As System.Windows.Forms.Control
+        For Each c As System.Windows.Forms.Control In pParent.Controls
+            If c.Focused Then Return c
+            Dim f = FocusedControl(c)
+            If f IsNot Nothing Then Return f
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Sub Scenario_TreeSelectsZone(ByVal s As UiScript)
+        NewPlan(s)
+        DrawRectangle(s, 100, 100, 220, 180)
+        s.Do("choose the zone node, then the layer node", Sub()
+                                                             Main.tvBuilding.SelectedNode = Main.tvBuilding.Nodes(0).Nodes(0).Nodes(0)
+                                                             Main.tvBuilding.SelectedNode = Main.tvBuilding.Nodes(0).Nodes(0)
+                                                         End Sub)
+        s.Check("no zone selected, no Zone menu", Function() PriraRia.basGlobalSettings.g_ZonesSelected.Count = 0 AndAlso Not Main.mnuZone.Enabled)
+        s.Do("right-click the zone node", Sub()
+                                              Dim n = Main.tvBuilding.Nodes(0).Nodes(0).Nodes(0)
+                                              UiDriver.Mouse(Main.tvBuilding, "Down", System.Windows.Forms.MouseButtons.Right, n.Bounds.X + 5, n.Bounds.Y + 5)
+                                          End Sub)
+        s.WaitFor("the zone selected, with the Zone menu", Function() PriraRia.basGlobalSettings.g_ZonesSelected.Count = 1 AndAlso Main.mnuZone.Enabled)
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
