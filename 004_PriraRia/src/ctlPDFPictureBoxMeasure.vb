@@ -64,6 +64,8 @@ Public Class ctlPDFPictureBoxMeasure
         nudLengthMeasureUnitInMetres.ValueNameString = "Length of measure unit in metres"
         nudLengthMeasureUnitInMetres.AutoSize = False
         nudLengthMeasureUnitInMetres.Size = New System.Drawing.Size(156, 22)
+        ' Mono's toolbar sizes an up-down box to its buttons alone, with no room for the value.
+        nudLengthMeasureUnitInMetres.MinimumSize = nudLengthMeasureUnitInMetres.Size
         nudLengthMeasureUnitInMetres.DecimalPlaces = 5
         nudLengthMeasureUnitInMetres.Value = 0
 
