@@ -907,10 +907,10 @@ Module basGlobal
 
 #Region "Show dialog"
     Public Sub ShowDialogWithDoEventsAfterwards(ByVal frm As System.Windows.Forms.Form, Optional ByVal oParent As Object = Nothing)
-        ' Mono disables the open forms while a modal dialog runs, and enables them again only when the
-        ' dialog closes, not when it is hidden: the forms enabled before are enabled again afterwards.
+        ' Mono enables the forms that a modal dialog disabled only when the dialog is closed, not
+        ' when it is hidden as these dialogs are; the forms enabled before are enabled again below.
         Dim lstEnabledForms As New List(Of System.Windows.Forms.Form)
-        For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+        For Each f As System.Windows.Forms.Form In Application.OpenForms
             If f.Enabled Then lstEnabledForms.Add(f)
         Next
         If Not oParent Is Nothing Then

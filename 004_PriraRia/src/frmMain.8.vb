@@ -547,7 +547,7 @@ Partial Friend Class frmMain
 
                         End If
                     End If
-                ElseIf m_CurrentMode = enumMode.modeFreehandZone Then
+                ElseIf m_CurrentMode = enumMode.modeFreehandZone And e.Clicks = 1 Then
                     'NB intellisnap calculated in World abstract coordinates
                     ptIntellisnap = Intellisnap(e.X, e.Y, m_ptend)
                     m_ptend.X = ptIntellisnap.X
@@ -1003,6 +1003,10 @@ Partial Friend Class frmMain
             If DisableCriticalEventsCalculationProgressBar("pnlLayer_MouseEnter") Then
                 Exit Sub
             End If
+
+            ' As the tree does on entry: the wheel goes to the focused control, so the plan takes
+            ' the focus for mouse-wheel zoom.
+            Me.pnlLayer.Focus()
 
             ' The hover zone is reset before the redraw, so no stale highlight is painted when the
             ' pointer enters.
