@@ -2203,7 +2203,9 @@ Partial Class frmMain
         'mnuEditSurfaceConstructionInformationMain
         '
         Me.mnuEditSurfaceConstructionInformationMain.Index = 2
-        Me.mnuEditSurfaceConstructionInformationMain.Shortcut = System.Windows.Forms.Shortcut.CtrlP
+        ' Ctrl+P opens Project Settings. Windows gives a key to the first menu item that names it, Mono to the last,
+        ' so this item, later in the menu bar, would take the key from Project Settings under Mono.
+        'Me.mnuEditSurfaceConstructionInformationMain.Shortcut = System.Windows.Forms.Shortcut.CtrlP
         Me.mnuEditSurfaceConstructionInformationMain.Text = "Edit Surface &Construction and Construction Parameters"
         '
         'mnuManuallyDefineExternalAdjacencyMain
