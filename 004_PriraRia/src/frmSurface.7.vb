@@ -53,6 +53,7 @@ Partial Public Class frmSurface
         opening.MoveAbsolute(Grid, Me.Transforms, m_PastingPanelPoint)
 
         AddNewOpening(opening, False, True)
+        RefreshSurfacePanel()
 
         ' Any opening type other than Window is labelled a door in the undo text.
         If opening.OpeningType = clsOpening.eOpeningType.Window Then

@@ -125,6 +125,10 @@ Public Class frmWindowAspectRatio
             ' Width keeps the designer value; height ends one gap below the buttons.
             Me.ClientSize = New System.Drawing.Size(Me.ClientSize.Width, lLastWindowAspectRatioCtlBottom)
 
+            Me.ResumeLayout()
+            ' Using .ShowDialog() gives WinXP style and not Win98 style
+            ShowDialogWithDoEventsAfterwards(Me, pParentForm)
+
             If m_DialogResult = System.Windows.Forms.DialogResult.OK Then
                 Dim lctlWindowAspectRatioIndex As Integer
                 For lctlWindowAspectRatioIndex = 0 To m_WindowAspectRatioControls.Count - 1
@@ -138,10 +142,6 @@ Public Class frmWindowAspectRatio
                     lctlWindowAspectRatio.RevertToBackup()
                 Next
             End If
-
-            Me.ResumeLayout()
-            ' Using .ShowDialog() gives WinXP style and not Win98 style
-            ShowDialogWithDoEventsAfterwards(Me, pParentForm)
         Else
             MsgBox("You can only edit the aspect ratio of the window only for the window, which is located on the whole surface and not on the surface part", MsgBoxStyle.Exclamation)
         End If

@@ -15,6 +15,17 @@ Partial Public Class GeometryTests
     <InlineData("SolarCollectorOnWall")>
     <InlineData("ThermalBridgeKept")>
     <InlineData("GlazingPercentage")>
+    <InlineData("WindowNodeSettings")>
+    <InlineData("DoorNodeSettings")>
+    <InlineData("WindowDeletedFromTree")>
+    <InlineData("PartConstructionFromTree")>
+    <InlineData("SurfaceThickness")>
+    <InlineData("FloorHole")>
+    <InlineData("PerimeterLength")>
+    <InlineData("GlobalWindows")>
+    <InlineData("CollectorNode")>
+    <InlineData("UndoRedoInEditor")>
+    <InlineData("CopyPasteOpening")>
     Public Sub SurfaceJob_Works(ByVal pScenario As String)
         Dim r = UiDriver.RunScenario(pScenario, UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -238,6 +249,279 @@ Partial Public Class GeometryTests
                                                 Console.WriteLine("ar " & Wall(Zone(0), 2).GetOverrideWindow().AspectRatioForCalc)
                                                 Return Math.Abs(OpaqueArea(Zone(0), 2) - 0.75 * FaceArea(2)) < 0.001
                                             End Function)
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' Draws an opening of pWidth x pHeight m on the north wall in the surface editor (the
+    ''' toolbar button's mode) and closes the editor with OK.
+    ''' </summary>
+    Private Shared Sub AddOpening(ByVal s As UiScript, ByVal pButton As Func(Of PriraRia.frmSurface, System.Windows.Forms.ToolBarButton), ByVal pWidth As Decimal, ByVal pHeight As Decimal)
+        OpenEditor(s, 2)
+        DragInEditor(s, "draw an opening", pButton)
+        Answer(Of PriraRia.frmOpeningSettings)(s, pWidth & " x " & pHeight & " m", Sub(f)
+                                                                                     SetValue(f.nudWidth, pWidth)
+                                                                                     SetValue(f.nudHeight, pHeight)
+                                                                                     f.cmdOK.PerformClick()
+                                                                                 End Sub)
+        EditorOK(s)
+    End Sub
+
+    Private Shared Function ChildNode(ByVal pNode As System.Windows.Forms.TreeNode, ByVal pText As String) As System.Windows.Forms.TreeNode
+        Return System.Linq.Enumerable.FirstOrDefault(System.Linq.Enumerable.Cast(Of System.Windows.Forms.TreeNode)(pNode.Nodes), Function(n) n.Text.StartsWith(pText))
+    End Function
+
+    Private Shared Function Opening(ByVal i As Integer) As PriraRia.clsOpening
+        Return CType(Wall(Zone(0), 2).Openings(i), PriraRia.clsOpening)
+    End Function
+
+    Private Shared Sub Scenario_WindowNodeSettings(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        AddOpening(s, Function(f) f.btnRectangularWindow, 1, 1)
+        s.Do("Window > Window Settings on the window's node", Sub()
+                                                                   Main.tvBuilding.SelectedNode = ChildNode(Node(0, 2), "Window 1")
+                                                                   Main.mnuEditWindowSettingsMain.PerformClick()
+                                                               End Sub)
+        Answer(Of PriraRia.frmWindow)(s, "frame factor 0.3, brise soleil", Sub(f)
+                                                                            SetValue(f.nudFrameFactor, 0.3D)
+                                                                            f.chkBriseSoleil.Checked = True
+                                                                            f.btnOK.PerformClick()
+                                                                        End Sub)
+        s.WaitFor("the window has them", Function() Math.Abs(Opening(0).FrameFactor - 0.3) < 0.0001 AndAlso Opening(0).BriseSoleil)
+        s.Do("Window > Window Aspect Ratio", Sub() Main.mnuEditWindowAspectRatioMain.PerformClick())
+        Answer(Of PriraRia.frmWindowAspectRatio)(s, "overridden: 2", Sub(f)
+                                                                       f.ctlWindowAspectRatioSurfaceWhole.chkAspectRatioOverride.Checked = True
+                                                                       SetValue(f.ctlWindowAspectRatioSurfaceWhole.nudAspectRatio, 2)
+                                                                       f.btnOK.PerformClick()
+                                                                   End Sub)
+        s.WaitFor("the calculation takes 2 for the window", Function() Not Opening(0).AspectRatioUseDefault AndAlso Math.Abs(Opening(0).AspectRatioForCalc - 2) < 0.0001)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_DoorNodeSettings(ByVal s As UiScript)
+        Dim sType As String = Nothing
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("a door construction", Sub() PriraRia.basGlobalSettings.DoorConstructions.Constructions.Add(New PriraRia.clsConstruction(PriraRia.clsConstruction.eConstructionVariant.Door) With {.Name = "Steel door"}))
+        AddOpening(s, Function(f) f.btnRectangularDoor, 1, 2)
+        s.Do("Door > Edit Door Construction on the door's node", Sub()
+                                                                       Main.tvBuilding.SelectedNode = ChildNode(Node(0, 2), "Door 1")
+                                                                       Main.mnuEditDoorConstructionMain.PerformClick()
+                                                                   End Sub)
+        Answer(Of PriraRia.frmEditTypeSingle)(s, "the steel door", Sub(f)
+                                                                      f.chkUseDefault.Checked = False
+                                                                      f.cboType.SelectedItem = "Steel door"
+                                                                      f.btnOK.PerformClick()
+                                                                  End Sub)
+        s.WaitFor("the door is of steel", Function() Opening(0).ConstructionOrGlassName = "Steel door")
+        s.Do("Door > Door Settings", Sub() Main.mnuEditDoorSettingsMain.PerformClick())
+        Answer(Of PriraRia.frmDoor)(s, "the last door type", Sub(f)
+                                                                f.cboDoorType.SelectedIndex = f.cboDoorType.Items.Count - 1
+                                                                sType = f.cboDoorType.Text
+                                                                f.btnOK.PerformClick()
+                                                            End Sub)
+        s.WaitFor("the door has that type", Function() sType <> "" AndAlso Opening(0).DoorType = sType)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_WindowDeletedFromTree(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        AddOpening(s, Function(f) f.btnRectangularWindow, 1, 1)
+        s.Do("Window > Delete Window on the window's node", Sub()
+                                                                 Main.tvBuilding.SelectedNode = ChildNode(Node(0, 2), "Window 1")
+                                                                 Main.mnuDeleteWindowsMain.PerformClick()
+                                                             End Sub)
+        s.WaitFor("no window on the wall nor in the tree, the wall opaque", Function() Wall(Zone(0), 2).Openings.Count = 0 AndAlso ChildNode(Node(0, 2), "Window") Is Nothing _
+                      AndAlso Math.Abs(OpaqueArea(Zone(0), 2) - FaceArea(2)) < 0.001)
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' Right-clicks the node in the tree, as a user opens its context menu.
+    ''' </summary>
+    Private Shared Sub RightClickNode(ByVal s As UiScript, ByVal pDescription As String, ByVal pNode As Func(Of System.Windows.Forms.TreeNode))
+        s.Do("right-click " & pDescription, Sub()
+                                                Dim n = pNode()
+                                                n.EnsureVisible()
+                                                Dim p = New System.Drawing.Point(n.Bounds.X + 5, n.Bounds.Y + n.Bounds.Height \ 2)
+                                                UiDriver.Mouse(Main.tvBuilding, "Down", System.Windows.Forms.MouseButtons.Right, p.X, p.Y)
+                                                UiDriver.Mouse(Main.tvBuilding, "Up", System.Windows.Forms.MouseButtons.Right, p.X, p.Y)
+                                            End Sub)
+    End Sub
+
+    Private Shared Sub Scenario_PartConstructionFromTree(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        AddWallConstruction(s, "Heavy wall")
+        OpenEditor(s, 2)
+        Answer(Of PriraRia.frmSurface)(s, "vertical parts", Sub(f) UiDriver.ClickToolbar(f.btnPartsVertical))
+        Answer(Of PriraRia.frmSurfaceSepLinePos)(s, "in the middle", Sub(f) f.btnOK.PerformClick())
+        EditorOK(s)
+        RightClickNode(s, "the second part's node", Function() ChildNode(Node(0, 2), "Part 2"))
+        ClickMenuItem(s, "Edit Surface Construction For Part 2", Function() Main.mnuEditSurfaceConstructionInformation_SurfacePart)
+        Answer(Of PriraRia.frmEditType)(s, "the heavy wall outside", Sub(f)
+                                                                        f.chkExternalUseDefault.Checked = False
+                                                                        f.cboExternalType.SelectedItem = "Heavy wall"
+                                                                        f.btnOK.PerformClick()
+                                                                    End Sub)
+        s.WaitFor("the second part is of the heavy wall, the first of the default", Function() Wall(Zone(0), 2).PartForPartNumber(2).ExternalConstructionName = "Heavy wall" _
+                      AndAlso Wall(Zone(0), 2).PartForPartNumber(1).ExternalConstructionName = "")
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_SurfaceThickness(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("Surface > Surface Thickness on the north wall", Sub()
+                                                                   Main.tvBuilding.SelectedNode = Node(0, 2)
+                                                                   Main.mnuEditSurfaceThicknessMain.PerformClick()
+                                                               End Sub)
+        Answer(Of PriraRia.frmEditSurfaceThickness)(s, "0.35 m", Sub(f)
+                                                                    SetValue(f.nudThickness, 0.35D)
+                                                                    f.btnOK.PerformClick()
+                                                                End Sub)
+        s.WaitFor("the wall is 0.35 m thick", Function() Math.Abs(InMetres(CType(Zone(0).Polyhedron.Faces(2), PriraRia.clsFace).SurfaceThickness) - 0.35) < 0.0001)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Function FloorIndex() As Integer
+        For i As Integer = 0 To Zone(0).Polyhedron.Faces.Count - 1
+            If CType(Zone(0).Polyhedron.Faces(i), PriraRia.clsFace).FaceType = PriraRia.eFaceType.Floor Then Return i
+        Next
+        Return -1
+    End Function
+
+    Private Shared Sub Scenario_FloorHole(ByVal s As UiScript)
+        Dim dFloor As Single
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("Surface > Edit Floor Hole on the floor", Sub()
+                                                         dFloor = Zone(0).GetFloorAreaInMetres()
+                                                         Main.tvBuilding.SelectedNode = Node(0, FloorIndex())
+                                                         Main.mnuEditFloorHoleAndUnusedAreaMain.PerformClick()
+                                                     End Sub)
+        Answer(Of PriraRia.frmRoofOpenings)(s, "a hole of 0.4 m2", Sub(f)
+                                                                      f.optHoleMetres.Checked = True
+                                                                      SetValue(f.nudHoleMetres, 0.4D)
+                                                                      f.btnOK.PerformClick()
+                                                                  End Sub)
+        s.WaitFor("the zone's floor area less 0.4 m2", Function()
+                                                           Console.WriteLine("floor " & dFloor & " -> " & Zone(0).GetFloorAreaInMetres())
+                                                           Return Math.Abs(Zone(0).GetFloorAreaInMetres() - (dFloor - 0.4)) < 0.001
+                                                       End Function)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_PerimeterLength(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("Surface > Edit Perimeter Length on the north wall", Sub()
+                                                                       Main.tvBuilding.SelectedNode = Node(0, 2)
+                                                                       Main.mnuEditPerimeterLengthMain.PerformClick()
+                                                                   End Sub)
+        Answer(Of PriraRia.frmPerimeterLength)(s, "exterior overridden: 4 m", Sub(f)
+                                                                                 Dim v = f.ctlPerimeterLength1.vwuPerimeterLengthExterior
+                                                                                 Console.WriteLine("enabled " & v.Enabled)
+                                                                                 v.chkOverride.Checked = True
+                                                                                 SetValue(v.nudValue, 4)
+                                                                                 f.btnOK.PerformClick()
+                                                                             End Sub)
+        s.WaitFor("the wall's exterior perimeter is 4 m", Function()
+                                                              Dim p = Wall(Zone(0), 2).AdjacenciesForThisSurfaceFromZoneNotSavedExtra.PerimeterLengthExterior
+                                                              Console.WriteLine("perim " & p.ValueUseDefault & " " & p.ValueUserInput & " " & p.ValueForCalcNoUpdate)
+                                                              Return Not p.ValueUseDefault AndAlso Math.Abs(p.ValueForCalcNoUpdate - 4) < 0.001
+                                                          End Function)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_GlobalWindows(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("Project > Global Windows Settings", Sub() Main.mnuGlobalWindowsSettings.PerformClick())
+        Answer(Of PriraRia.frmGlobalWindows)(s, "40% on the walls, close", Sub(f)
+                                                                              f.chkIncludeWalls.Checked = True
+                                                                              SetValue(f.nudGlazingAbsolute, 40)
+                                                                              f.btnSetAbsolute.PerformClick()
+                                                                              f.btnClose.PerformClick()
+                                                                          End Sub)
+        s.WaitFor("each wall 60% opaque", Function()
+                                              Dim n As Integer = 0
+                                              For i As Integer = 0 To Zone(0).Surfaces.Count - 1
+                                                  If CType(Zone(0).Polyhedron.Faces(i), PriraRia.clsFace).FaceType = PriraRia.eFaceType.Wall Then
+                                                      Console.WriteLine("wall " & i & " " & OpaqueArea(Zone(0), i) & " of " & FaceArea(i))
+                                                      If Math.Abs(OpaqueArea(Zone(0), i) - 0.6 * FaceArea(i)) < 0.001 Then n += 1
+                                                  End If
+                                              Next
+                                              Return n = 4
+                                          End Function)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_CollectorNode(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        OpenEditor(s, 2)
+        DragInEditor(s, "rectangular collector mode, drag a rectangle", Function(f) f.btnTSCRectangular)
+        Answer(Of PriraRia.frmTSCOnSurfaceSettings)(s, "1 x 1 m", Sub(f)
+                                                                     SetValue(f.nudWidth, 1)
+                                                                     SetValue(f.nudHeight, 1)
+                                                                     f.cmdOK.PerformClick()
+                                                                 End Sub)
+        EditorOK(s)
+        RightClickNode(s, "the collector's node", Function() ChildNode(Node(0, 2), "Solar"))
+        ClickMenuItem(s, "Delete Solar Collector", Function() Main.mnuctxTSCOnSurfaceDeleteTSCOnSurface)
+        s.WaitFor("no collector on the wall nor in the tree", Function() Wall(Zone(0), 2).TSCOnSurface Is Nothing AndAlso ChildNode(Node(0, 2), "Solar") Is Nothing)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Function EditedSurface() As PriraRia.clsSurface
+        Return CType(UiDriver.GetField(UiDriver.FindForm(Of PriraRia.frmSurface)(), "m_Surface"), PriraRia.clsSurface)
+    End Function
+
+    Private Shared Sub Scenario_UndoRedoInEditor(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        OpenEditor(s, 2)
+        DragInEditor(s, "rectangular window mode, drag a rectangle", Function(f) f.btnRectangularWindow)
+        Answer(Of PriraRia.frmOpeningSettings)(s, "0.5 x 0.5 m", Sub(f) f.cmdOK.PerformClick())
+        s.WaitFor("the window drawn", Function() UiDriver.FindForm(Of PriraRia.frmOpeningSettings)() Is Nothing AndAlso EditedSurface().Openings.Count = 1)
+        Answer(Of PriraRia.frmSurface)(s, "Undo", Sub(f) UiDriver.ClickToolbar(f.btnUndo))
+        s.WaitFor("no window", Function() EditedSurface().Openings.Count = 0 AndAlso UiDriver.FindForm(Of PriraRia.frmSurface)().btnRedo.Enabled)
+        Answer(Of PriraRia.frmSurface)(s, "Edit > Redo", Sub(f) f.mnuItemRedo.PerformClick())
+        s.WaitFor("the window again", Function() EditedSurface().Openings.Count = 1)
+        EditorOK(s)
+        s.WaitFor("the window on the wall", Function() Wall(Zone(0), 2).Openings.Count = 1)
+        CloseUnsaved(s)
+    End Sub
+
+    Private Shared Sub Scenario_CopyPasteOpening(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        OpenEditor(s, 2)
+        DragInEditor(s, "rectangular window mode, drag a rectangle", Function(f) f.btnRectangularWindow)
+        Answer(Of PriraRia.frmOpeningSettings)(s, "0.5 x 0.5 m", Sub(f)
+                                                                    SetValue(f.nudWidth, 0.5D)
+                                                                    SetValue(f.nudHeight, 0.5D)
+                                                                    f.cmdOK.PerformClick()
+                                                                End Sub)
+        Answer(Of PriraRia.frmSurface)(s, "select mode, right-click the window", Sub(f)
+                                                                                   Dim c = EditorCentre(f)
+                                                                                   UiDriver.ClickToolbar(f.btnSelect)
+                                                                                   UiDriver.Mouse(f.pnlSurface, "Down", System.Windows.Forms.MouseButtons.Right, c.X, c.Y)
+                                                                                   UiDriver.Mouse(f.pnlSurface, "Up", System.Windows.Forms.MouseButtons.Right, c.X, c.Y)
+                                                                               End Sub)
+        ClickMenuItem(s, "Copy", Function() UiDriver.FindForm(Of PriraRia.frmSurface)().mnuCopyWindow)
+        Answer(Of PriraRia.frmSurface)(s, "right-click the wall near its left side", Sub(f)
+                                                                                       Dim r = CType(UiDriver.GetField(f, "m_PolygonSurface"), PriraRia.clsPolygonSurface).GraphicsPathWorld.GetBounds()
+                                                                                       UiDriver.Mouse(f.pnlSurface, "Down", System.Windows.Forms.MouseButtons.Right, CInt(r.X) + 5, CInt(r.Y) + 5)
+                                                                                       UiDriver.Mouse(f.pnlSurface, "Up", System.Windows.Forms.MouseButtons.Right, CInt(r.X) + 5, CInt(r.Y) + 5)
+                                                                                   End Sub)
+        ClickMenuItem(s, "Paste", Function() UiDriver.FindForm(Of PriraRia.frmSurface)().mnuPaste)
+        EditorOK(s)
+        s.WaitFor("two windows of 0.25 m2 on the wall, in the tree", Function() Wall(Zone(0), 2).Openings.Count = 2 AndAlso Math.Abs(OpaqueArea(Zone(0), 2) - (FaceArea(2) - 0.5)) < 0.001 _
+                      AndAlso ChildNode(Node(0, 2), "Window 2") IsNot Nothing)
         CloseUnsaved(s)
     End Sub
 
