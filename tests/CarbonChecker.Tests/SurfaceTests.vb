@@ -1,8 +1,10 @@
 ''' <summary>
-''' Surfaces and openings: the surface editor's doors, parts, separation lines, solar collectors,
-''' thermal bridges and glazing percentage; the window, door and part nodes of the tree; floor
-''' holes. The scenarios run through basMain.Main on a zone drawn on the plan, with the helpers of
-''' GeometryTests (this is more of that class).
+''' Surfaces and openings: in the surface editor doors, parts and their constructions, separation
+''' lines, solar collectors, thermal bridges, glazing percentage, undo and redo, an opening copied
+''' and pasted through the context menus; from the tree the window, door, part and collector nodes,
+''' surface thickness, floor holes, perimeter length; global window settings. The scenarios run
+''' through basMain.Main on a zone drawn on the plan, with the helpers of GeometryTests (this is
+''' more of that class).
 ''' </summary>
 Partial Public Class GeometryTests
 
@@ -119,7 +121,6 @@ Partial Public Class GeometryTests
         OpenEditor(s, 2)
         Answer(Of PriraRia.frmSurface)(s, "horizontal parts", Sub(f) UiDriver.ClickToolbar(f.btnPartsHorizontal))
         Answer(Of PriraRia.frmSurfaceSepLinePos)(s, "line at 1 m", Sub(f)
-                                                                      Console.WriteLine("line min " & f.nudPosMin.Value & " max " & f.nudPosMax.Value & " val " & f.nudSepLinePos.Value)
                                                                       SetValue(f.nudSepLinePos, 1)
                                                                       f.btnOK.PerformClick()
                                                                   End Sub)
@@ -130,13 +131,8 @@ Partial Public Class GeometryTests
                                                                  f.btnOK.PerformClick()
                                                              End Sub)
         EditorOK(s)
-        s.WaitFor("two parts, the first of the heavy wall, in the tree", Function()
-                                                                     Dim w = Wall(Zone(0), 2)
-                                                                     For Each n As System.Windows.Forms.TreeNode In Node(0, 2).Nodes
-                                                                         Console.WriteLine("node " & n.Text)
-                                                                     Next
-                                                                     Return w.Parts.Count = 2 AndAlso w.PartForPartNumber(1).ExternalConstructionName = "Heavy wall" AndAlso w.PartForPartNumber(2).ExternalConstructionName = ""
-                                                                 End Function)
+        s.WaitFor("two parts, the upper of the heavy wall, both in the tree", Function() Wall(Zone(0), 2).Parts.Count = 2 AndAlso Wall(Zone(0), 2).PartForPartNumber(1).ExternalConstructionName = "Heavy wall" _
+                      AndAlso Wall(Zone(0), 2).PartForPartNumber(2).ExternalConstructionName = "" AndAlso HasChild(Node(0, 2), "Part 1 of Surface 3") AndAlso HasChild(Node(0, 2), "Part 2 of Surface 3"))
         CloseUnsaved(s)
     End Sub
 
@@ -164,11 +160,7 @@ Partial Public Class GeometryTests
                                                                                              UiDriver.Mouse(f.pnlSurface, "Move", System.Windows.Forms.MouseButtons.Left, p.X + 30, p.Y)
                                                                                              UiDriver.Mouse(f.pnlSurface, "Up", System.Windows.Forms.MouseButtons.Left, p.X + 30, p.Y)
                                                                                          End Sub)
-        s.WaitFor("the line moved", Function()
-                                        Dim f = UiDriver.FindForm(Of PriraRia.frmSurface)()
-                                        Console.WriteLine("x " & x0 & " -> " & LineOnPanel(f).X)
-                                        Return Math.Abs(LineOnPanel(f).X - (x0 + 30)) <= 1
-                                    End Function)
+        s.WaitFor("the line moved with the mouse", Function() Math.Abs(LineOnPanel(UiDriver.FindForm(Of PriraRia.frmSurface)()).X - (x0 + 30)) <= 1)
         Answer(Of PriraRia.frmSurface)(s, "select lines mode, right-click the line", Sub(f)
                                                                                        Dim p = LineOnPanel(f)
                                                                                        UiDriver.ClickToolbar(f.btnPartsLinesSelect)
@@ -181,11 +173,7 @@ Partial Public Class GeometryTests
                                                                     f.btnOK.PerformClick()
                                                                 End Sub)
         EditorOK(s)
-        s.WaitFor("the wall's parts are 3 and 1.5 m2", Function()
-                                                         Dim w = Wall(Zone(0), 2)
-                                                         Console.WriteLine("areas " & w.PartForPartNumber(1).GetAreaInMetres() & " " & w.PartForPartNumber(2).GetAreaInMetres())
-                                                         Return Math.Abs(w.PartForPartNumber(1).GetAreaInMetres() - 3) < 0.001 AndAlso Math.Abs(w.PartForPartNumber(2).GetAreaInMetres() - 1.5) < 0.001
-                                                     End Function)
+        s.WaitFor("the wall's parts are 3 and 1.5 m2", Function() Math.Abs(Wall(Zone(0), 2).PartForPartNumber(1).GetAreaInMetres() - 3) < 0.001 AndAlso Math.Abs(Wall(Zone(0), 2).PartForPartNumber(2).GetAreaInMetres() - 1.5) < 0.001)
         CloseUnsaved(s)
     End Sub
 
@@ -200,10 +188,8 @@ Partial Public Class GeometryTests
                                                                        f.cmdOK.PerformClick()
                                                                    End Sub)
         EditorOK(s)
-        s.WaitFor("a collector of 1.5 m2 on the wall, in the tree", Function()
-                                                                        Console.WriteLine("tsc " & (Wall(Zone(0), 2).TSCOnSurface IsNot Nothing))
-                                                                        Return Wall(Zone(0), 2).TSCOnSurface IsNot Nothing AndAlso Math.Abs(Wall(Zone(0), 2).TSCOnSurface.GetArea() - 1.5) < 0.001 AndAlso HasChild(Node(0, 2), "Solar")
-                                                                    End Function)
+        s.WaitFor("a collector of 1.5 m2 on the wall, in the tree", Function() Wall(Zone(0), 2).TSCOnSurface IsNot Nothing AndAlso Math.Abs(Wall(Zone(0), 2).TSCOnSurface.GetArea() - 1.5) < 0.001 _
+                      AndAlso HasChild(Node(0, 2), "Solar"))
         CloseUnsaved(s)
     End Sub
 
@@ -223,7 +209,6 @@ Partial Public Class GeometryTests
         EditorOK(s)
         s.WaitFor("the wall keeps it", Function()
                                            Dim a = Wall(Zone(0), 2).ExtraThermalBridgeSettingsArraylist
-                                           Console.WriteLine("tb " & a.Count)
                                            Return a.Count = 1 AndAlso CType(a(0), PriraRia.clsExtraThermalBridgeSetting).Psi = 0.5 AndAlso CType(a(0), PriraRia.clsExtraThermalBridgeSetting).Description = "lintel"
                                        End Function)
         CloseUnsaved(s)
@@ -241,14 +226,8 @@ Partial Public Class GeometryTests
                                                               f.btnOK.PerformClick()
                                                           End Sub)
         EditorOK(s)
-        s.WaitFor("the wall is 75% opaque", Function()
-                                                Console.WriteLine("opaque " & OpaqueArea(Zone(0), 2) & " of " & FaceArea(2))
-                                                For Each n As System.Windows.Forms.TreeNode In Node(0, 2).Nodes
-                                                    Console.WriteLine("node " & n.Text)
-                                                Next
-                                                Console.WriteLine("ar " & Wall(Zone(0), 2).GetOverrideWindow().AspectRatioForCalc)
-                                                Return Math.Abs(OpaqueArea(Zone(0), 2) - 0.75 * FaceArea(2)) < 0.001
-                                            End Function)
+        s.WaitFor("the wall is 75% opaque, its window's ratio 1.5, in the tree", Function() Math.Abs(OpaqueArea(Zone(0), 2) - 0.75 * FaceArea(2)) < 0.001 _
+                      AndAlso Math.Abs(Wall(Zone(0), 2).GetOverrideWindow().AspectRatioForCalc - 1.5) < 0.0001 AndAlso HasChild(Node(0, 2), "Window 1"))
         CloseUnsaved(s)
     End Sub
 
@@ -290,6 +269,13 @@ Partial Public Class GeometryTests
                                                                         End Sub)
         s.WaitFor("the window has them", Function() Math.Abs(Opening(0).FrameFactor - 0.3) < 0.0001 AndAlso Opening(0).BriseSoleil)
         s.Do("Window > Window Aspect Ratio", Sub() Main.mnuEditWindowAspectRatioMain.PerformClick())
+        Answer(Of PriraRia.frmWindowAspectRatio)(s, "overridden: 3, Cancel", Sub(f)
+                                                                               f.ctlWindowAspectRatioSurfaceWhole.chkAspectRatioOverride.Checked = True
+                                                                               SetValue(f.ctlWindowAspectRatioSurfaceWhole.nudAspectRatio, 3)
+                                                                               f.btnCancel.PerformClick()
+                                                                           End Sub)
+        s.WaitFor("the window keeps its own ratio", Function() UiDriver.FindForm(Of PriraRia.frmWindowAspectRatio)() Is Nothing AndAlso Opening(0).AspectRatioUseDefault)
+        s.Do("Window > Window Aspect Ratio again", Sub() Main.mnuEditWindowAspectRatioMain.PerformClick())
         Answer(Of PriraRia.frmWindowAspectRatio)(s, "overridden: 2", Sub(f)
                                                                        f.ctlWindowAspectRatioSurfaceWhole.chkAspectRatioOverride.Checked = True
                                                                        SetValue(f.ctlWindowAspectRatioSurfaceWhole.nudAspectRatio, 2)
@@ -407,10 +393,7 @@ Partial Public Class GeometryTests
                                                                       SetValue(f.nudHoleMetres, 0.4D)
                                                                       f.btnOK.PerformClick()
                                                                   End Sub)
-        s.WaitFor("the zone's floor area less 0.4 m2", Function()
-                                                           Console.WriteLine("floor " & dFloor & " -> " & Zone(0).GetFloorAreaInMetres())
-                                                           Return Math.Abs(Zone(0).GetFloorAreaInMetres() - (dFloor - 0.4)) < 0.001
-                                                       End Function)
+        s.WaitFor("the zone's floor area less 0.4 m2", Function() Math.Abs(Zone(0).GetFloorAreaInMetres() - (dFloor - 0.4)) < 0.001)
         CloseUnsaved(s)
     End Sub
 
@@ -423,16 +406,12 @@ Partial Public Class GeometryTests
                                                                    End Sub)
         Answer(Of PriraRia.frmPerimeterLength)(s, "exterior overridden: 4 m", Sub(f)
                                                                                  Dim v = f.ctlPerimeterLength1.vwuPerimeterLengthExterior
-                                                                                 Console.WriteLine("enabled " & v.Enabled)
                                                                                  v.chkOverride.Checked = True
                                                                                  SetValue(v.nudValue, 4)
                                                                                  f.btnOK.PerformClick()
                                                                              End Sub)
-        s.WaitFor("the wall's exterior perimeter is 4 m", Function()
-                                                              Dim p = Wall(Zone(0), 2).AdjacenciesForThisSurfaceFromZoneNotSavedExtra.PerimeterLengthExterior
-                                                              Console.WriteLine("perim " & p.ValueUseDefault & " " & p.ValueUserInput & " " & p.ValueForCalcNoUpdate)
-                                                              Return Not p.ValueUseDefault AndAlso Math.Abs(p.ValueForCalcNoUpdate - 4) < 0.001
-                                                          End Function)
+        s.WaitFor("the wall's exterior perimeter is 4 m", Function() Not Wall(Zone(0), 2).AdjacenciesForThisSurfaceFromZoneNotSavedExtra.PerimeterLengthExterior.ValueUseDefault _
+                      AndAlso Math.Abs(Wall(Zone(0), 2).AdjacenciesForThisSurfaceFromZoneNotSavedExtra.PerimeterLengthExterior.ValueForCalcNoUpdate - 4) < 0.001)
         CloseUnsaved(s)
     End Sub
 
@@ -450,7 +429,6 @@ Partial Public Class GeometryTests
                                               Dim n As Integer = 0
                                               For i As Integer = 0 To Zone(0).Surfaces.Count - 1
                                                   If CType(Zone(0).Polyhedron.Faces(i), PriraRia.clsFace).FaceType = PriraRia.eFaceType.Wall Then
-                                                      Console.WriteLine("wall " & i & " " & OpaqueArea(Zone(0), i) & " of " & FaceArea(i))
                                                       If Math.Abs(OpaqueArea(Zone(0), i) - 0.6 * FaceArea(i)) < 0.001 Then n += 1
                                                   End If
                                               Next
