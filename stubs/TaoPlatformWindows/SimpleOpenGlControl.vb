@@ -35,9 +35,11 @@ Namespace Tao.Platform.Windows
             MakeCurrent()
         End Sub
 
-        ''' <summary>Releases and frees the GL context (it may already be gone with the window).</summary>
+        ''' <summary>Releases and frees the GL context (it may already be gone with the window). A GL
+        ''' context belongs to the thread that made it: from another one (the finalizer's, at exit)
+        ''' there is nothing to release, and asking OpenTK for it would make the window again.</summary>
         Public Sub DestroyContexts()
-            If IsDisposed OrElse Not IsHandleCreated Then Return
+            If IsDisposed OrElse Not IsHandleCreated OrElse InvokeRequired Then Return
             If Context IsNot Nothing AndAlso Not Context.IsDisposed Then
                 If Context.IsCurrent Then Context.MakeCurrent(Nothing)
                 Context.Dispose()
