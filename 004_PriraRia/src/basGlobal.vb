@@ -913,6 +913,10 @@ Module basGlobal
         For Each f As System.Windows.Forms.Form In Application.OpenForms
             If f.Enabled Then lstEnabledForms.Add(f)
         Next
+        ' Mono leaves out the title bar when it sizes a form whose designer turns the control box
+        ' off before the title is set, so the bottom of the dialog was cut off; the client size
+        ' is laid out again with the final title bar.
+        If Not frm.IsHandleCreated Then frm.ClientSize = frm.ClientSize
         If Not oParent Is Nothing Then
             frm.ShowDialog(CType(oParent, System.Windows.Forms.IWin32Window))
         Else

@@ -401,6 +401,10 @@ Public Class PlanViewTests
         s.Do("picture", Sub() UiDriver.ClickToolbar(Main.btnPicture))
         s.WaitFor("attach picture dialog", Function() CloseFileDialog("Attach Picture"))
         s.Do("project settings", Sub() UiDriver.ClickToolbar(Main.btnProjectSettings))
+        s.WaitFor("its buttons inside the dialog", Function()
+                                                      Dim f = UiDriver.FindForm(Of PriraRia.frmProjectSettings)()
+                                                      Return f IsNot Nothing AndAlso f.btnCancel.Bottom <= f.ClientSize.Height
+                                                  End Function)
         CloseDialog(Of PriraRia.frmProjectSettings)(s, "project settings dialog", Function(f) f.btnCancel)
         s.Do("compass", Sub() UiDriver.ClickToolbar(Main.btnCompass))
         CloseDialog(Of PriraRia.frmCompass)(s, "compass dialog", Function(f) f.btnCancel)
