@@ -2191,13 +2191,15 @@ Partial Class frmMain
         'mnuEditSurfaceMain
         '
         Me.mnuEditSurfaceMain.Index = 0
-        Me.mnuEditSurfaceMain.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftE
+        ' The key stays with Zoom Extents, earlier in the menu bar, as on Windows (Mono gives it to the last item naming it).
+        'Me.mnuEditSurfaceMain.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftE
         Me.mnuEditSurfaceMain.Text = "&Edit Surface..."
         '
         'mnuEditSurfaceThicknessMain
         '
         Me.mnuEditSurfaceThicknessMain.Index = 1
-        Me.mnuEditSurfaceThicknessMain.Shortcut = System.Windows.Forms.Shortcut.CtrlT
+        ' The key stays with CAD Text, earlier in the menu bar, as on Windows (Mono gives it to the last item naming it).
+        'Me.mnuEditSurfaceThicknessMain.Shortcut = System.Windows.Forms.Shortcut.CtrlT
         Me.mnuEditSurfaceThicknessMain.Text = "Edit Surface &Thickness..."
         '
         'mnuEditSurfaceConstructionInformationMain
