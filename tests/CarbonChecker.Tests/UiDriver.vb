@@ -38,8 +38,10 @@ Public Module UiDriver
         Dim r As New ChildResult
         Using p As Process = Process.Start(psi)
             Dim tErr = p.StandardError.ReadToEndAsync()
-            Dim sOut As String = p.StandardOutput.ReadToEnd()
-            If Not p.WaitForExit(180000) Then p.Kill()
+            Dim tOut = p.StandardOutput.ReadToEndAsync()
+            ' A child stuck on a dialog is ended, so one scenario can't hang the whole run.
+            If Not p.WaitForExit(180000) Then p.Kill() : p.WaitForExit()
+            Dim sOut As String = tOut.Result
             r.ExitCode = p.ExitCode
             r.Output = sOut & tErr.Result
         End Using
