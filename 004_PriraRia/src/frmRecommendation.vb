@@ -53,7 +53,7 @@ Friend Class frmRecommendation
             Case eOBJECT_OPERATION.DEL
         End Select
 
-        Me.ShowDialog()
+        ShowDialogWithDoEventsAfterwards(Me)
 
         If lOK = False Then
             pRec_cpy.CopyFrom(pRec)
@@ -87,6 +87,8 @@ Friend Class frmRecommendation
             ' transfer to controls of this control gets confused between the underlying
             ' objects and will restore the old recommendation.
             '
+            ' Mono re-enables the owner of a modal dialog only when the dialog closes, not when it is hidden.
+            Me.DialogResult = DialogResult.OK
             Me.Hide()
         End If
 

@@ -82,7 +82,7 @@ Friend Class frmRecommendations
         ' restore below undoes them.
         ctlRecommendations.Init(basGlobalSettings.Recommendations)
 
-        Me.ShowDialog(pOwner)
+        ShowDialogWithDoEventsAfterwards(Me, pOwner)
 
         ' CopyFrom is called on the existing global instance, so the reference stays the same and
         ' holders of it see the restored contents.
@@ -104,6 +104,8 @@ Friend Class frmRecommendations
         '
         '-----------------------------------------------------------------------------
         lOK = True
+        ' Mono re-enables the owner of a modal dialog only when the dialog closes, not when it is hidden.
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
 
     End Sub

@@ -36,6 +36,12 @@ Public Class PlanViewTests
     End Sub
 
     <Fact>
+    Public Sub ZoneChosenInTheTree_IsSelectedWithTheZoneMenu()
+        Dim r = UiDriver.RunScenario("TreeSelectsZone", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
     Public Sub Escape_CancelsADrawing()
         Dim r = UiDriver.RunScenario("EscapeCancels", UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -106,7 +112,7 @@ Public Class PlanViewTests
         NewPlan(s)
         DrawRectangle(s, 100, 100, 220, 180)
         s.Check("a zone of the dragged size, in the tree", Function() Math.Abs(Zone(0).GetFloorAreaInMetres() - Metres(120) * Metres(80)) < 0.01 _
-                    AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 1 AndAlso Main.Text.EndsWith("(Unsaved)"))
+                    AndAlso Main.tvBuilding.Nodes(0).Nodes(0).Nodes.Count = 1 AndAlso Main.Text.EndsWith("(Unsaved)") AndAlso Main.mnuZone.Enabled)
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
@@ -186,6 +192,39 @@ Public Class PlanViewTests
                                                 End Function)
         s.Do("zoom out", Sub() Main.mnuZoomOut.PerformClick())
         s.WaitFor("back to the first zoom", Function() Math.Abs(Main.Transforms.ZoomValue - dZoom) < 0.000001)
+        s.Do("the wheel turned towards the user over the plan", Sub()
+                                                                  ' The pointer enters the plan; Mono sends the wheel to the focused control.
+                                                                  UiDriver.CallProtected(Main.pnlLayer, "OnMouseEnter", EventArgs.Empty)
+                                                                  Dim c As System.Windows.Forms.Control = FocusedControl(Main)
+                                                                  If c IsNot Nothing Then UiDriver.CallProtected(c, "OnMouseWheel", New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.None, 0, 100, 100, -120))
+                                                              End Sub)
+        s.WaitFor("zoomed in", Function() Main.Transforms.ZoomValue > dZoom)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    Private Shared Function FocusedControl(ByVal pParent As System.Windows.Forms.Control) As System.Windows.Forms.Control
+        For Each c As System.Windows.Forms.Control In pParent.Controls
+            If c.Focused Then Return c
+            Dim f = FocusedControl(c)
+            If f IsNot Nothing Then Return f
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Sub Scenario_TreeSelectsZone(ByVal s As UiScript)
+        NewPlan(s)
+        DrawRectangle(s, 100, 100, 220, 180)
+        s.Do("choose the zone node, then the layer node", Sub()
+                                                             Main.tvBuilding.SelectedNode = Main.tvBuilding.Nodes(0).Nodes(0).Nodes(0)
+                                                             Main.tvBuilding.SelectedNode = Main.tvBuilding.Nodes(0).Nodes(0)
+                                                         End Sub)
+        s.Check("no zone selected, no Zone menu", Function() PriraRia.basGlobalSettings.g_ZonesSelected.Count = 0 AndAlso Not Main.mnuZone.Enabled)
+        s.Do("right-click the zone node", Sub()
+                                              Dim n = Main.tvBuilding.Nodes(0).Nodes(0).Nodes(0)
+                                              UiDriver.Mouse(Main.tvBuilding, "Down", System.Windows.Forms.MouseButtons.Right, n.Bounds.X + 5, n.Bounds.Y + 5)
+                                          End Sub)
+        s.WaitFor("the zone selected, with the Zone menu", Function() PriraRia.basGlobalSettings.g_ZonesSelected.Count = 1 AndAlso Main.mnuZone.Enabled)
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
@@ -312,18 +351,27 @@ Public Class PlanViewTests
         s.Do("edit surface", Sub() UiDriver.ClickToolbar(Main.btnEditSurface))
         s.WaitFor("no surface node", Function() UiDriver.AnswerMessageBox("No Surface Node Selected", "OK"))
         s.Do("run SBEM", Sub() UiDriver.ClickToolbar(Main.btnCalculate))
-        s.WaitFor("asks to save first", Function() UiDriver.AnswerMessageBox("has to be saved", "No"))
+        s.WaitFor("asks for a saved project first", Function() UiDriver.AnswerMessageBox("you need to save your current Carbon Checker project", "OK"))
         s.Do("historic results", Sub() UiDriver.ClickToolbar(Main.btnShowResults))
         s.WaitFor("none yet", Function() UiDriver.AnswerMessageBox("No Historic Results Found", "OK"))
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
 
-    Private Shared Function CloseForm(Of T As System.Windows.Forms.Form)(ByVal pButton As String) As Boolean
-        Dim f = UiDriver.FindForm(Of T)()
-        If f Is Nothing Then Return False
-        Return UiDriver.ClickButton(f, pButton)
-    End Function
+    ''' <summary>
+    ''' Waits for the dialog, clicks its button once the dialog can take the click, and waits until
+    ''' it is gone.
+    ''' </summary>
+    Private Shared Sub CloseDialog(Of T As System.Windows.Forms.Form)(ByVal s As UiScript, ByVal pDescription As String, ByVal pButton As Func(Of T, System.Windows.Forms.Button))
+        Dim bSeen As Boolean = False
+        s.WaitFor(pDescription, Function()
+                                    Dim f = UiDriver.FindForm(Of T)()
+                                    If f Is Nothing Then Return bSeen
+                                    bSeen = True
+                                    If pButton(f).CanSelect Then pButton(f).PerformClick()
+                                    Return False
+                                End Function)
+    End Sub
 
     Private Shared Function CloseFileDialog(ByVal pTitle As String) As Boolean
         Dim f = System.Linq.Enumerable.FirstOrDefault(UiDriver.Forms(), Function(x) x.Text = pTitle)
@@ -335,6 +383,11 @@ Public Class PlanViewTests
     ''' The buttons that open a dialog: each opens the dialog its menu item opens.
     ''' </summary>
     Private Shared Sub Scenario_ToolbarDialogs(ByVal s As UiScript)
+        ' Mono's ErrorProvider refuses the project settings' blink rate of 0 when it shows an
+        ' error; the dialog opens after that message, which is not this test's subject.
+        s.AlwaysAnswer("'0' is not a valid value for Interval", "OK")
+        ' The licence stand-in refuses every licence, which About reports.
+        s.AlwaysAnswer("License is in invalid state", "OK")
         NewPlan(s)
         s.Do("save", Sub() UiDriver.ClickToolbar(Main.btnSave))
         s.WaitFor("save dialog", Function() CloseFileDialog("Save Carbon Checker Project"))
@@ -348,13 +401,17 @@ Public Class PlanViewTests
         s.Do("picture", Sub() UiDriver.ClickToolbar(Main.btnPicture))
         s.WaitFor("attach picture dialog", Function() CloseFileDialog("Attach Picture"))
         s.Do("project settings", Sub() UiDriver.ClickToolbar(Main.btnProjectSettings))
-        s.WaitFor("project settings dialog", Function() CloseForm(Of PriraRia.frmProjectSettings)("Cancel"))
+        s.WaitFor("its buttons inside the dialog", Function()
+                                                      Dim f = UiDriver.FindForm(Of PriraRia.frmProjectSettings)()
+                                                      Return f IsNot Nothing AndAlso f.btnCancel.Bottom <= f.ClientSize.Height
+                                                  End Function)
+        CloseDialog(Of PriraRia.frmProjectSettings)(s, "project settings dialog", Function(f) f.btnCancel)
         s.Do("compass", Sub() UiDriver.ClickToolbar(Main.btnCompass))
-        s.WaitFor("compass dialog", Function() CloseForm(Of PriraRia.frmCompass)("Cancel"))
+        CloseDialog(Of PriraRia.frmCompass)(s, "compass dialog", Function(f) f.btnCancel)
         s.Do("about", Sub() UiDriver.ClickToolbar(Main.btnAbout))
-        s.WaitFor("about dialog", Function() CloseForm(Of PriraRia.frmAbout)("OK"))
+        CloseDialog(Of PriraRia.frmAbout)(s, "about dialog", Function(f) f.btnOK)
         s.Do("3D view", Sub() UiDriver.ClickToolbar(Main.btn3DView))
-        s.WaitFor("3D view", Function() CloseForm(Of PriraRia.frm3DView)("OK"))
+        CloseDialog(Of PriraRia.frm3DView)(s, "3D view", Function(f) f.btnOK)
         s.Do("new", Sub() UiDriver.ClickToolbar(Main.btnNew))
         s.WaitFor("project wizard offered", Function() UiDriver.AnswerMessageBox("Project Wizard", "No"))
         StartTests.CloseMain(s)
