@@ -346,7 +346,8 @@ Public Sub InvokeBrowser(ByVal sURL As String)
       If Not IO.File.Exists(sURL) Then
          basDialogs.ReportError(String.Format("The file ""{0}"" does not exist.", sURL))
       Else
-         System.Diagnostics.Process.Start(sURL)
+         ' Mono opens no document itself; on Linux the desktop's opener gets it, with "/" in its path.
+         If IO.Path.DirectorySeparatorChar = "/"c Then System.Diagnostics.Process.Start("xdg-open", """" & sURL.Replace("\", "/") & """") Else System.Diagnostics.Process.Start(sURL)
       End If
    Catch ex As Exception
       basDialogs.ReportError(ex)
@@ -366,7 +367,8 @@ Public Sub InvokeBrowser(ByVal sURL As String, ByVal sURLDescription As String)
             basDialogs.ReportError(String.Format("The file ""{0}"" does not exist.", sURL))
          End If
       Else
-         System.Diagnostics.Process.Start(sURL)
+         ' Mono opens no document itself; on Linux the desktop's opener gets it, with "/" in its path.
+         If IO.Path.DirectorySeparatorChar = "/"c Then System.Diagnostics.Process.Start("xdg-open", """" & sURL.Replace("\", "/") & """") Else System.Diagnostics.Process.Start(sURL)
       End If
    Catch ex As Exception
       basDialogs.ReportError(ex)

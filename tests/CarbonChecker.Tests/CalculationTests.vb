@@ -412,6 +412,16 @@ Public Class CalculationTests
                                                                                       AndAlso UiDriver.GetField(f, "m_Wales_PEC_TPEC").Equals(Value(Row("_sim.csv", "REPORT- BR CHECK PRIMARY ENERGY TPEC", 5)(6))) _
                                                                                       AndAlso f.GridSBEMSummary.Rows = 2
                                                                               End Function)
+        s.Do("the main output report, with a desktop opener on the path", Sub()
+                                                                              Dim sBin As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(StartTests.File), "bin")
+                                                                              System.IO.Directory.CreateDirectory(sBin)
+                                                                              System.IO.File.WriteAllText(System.IO.Path.Combine(sBin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & sBin & "/opened""" & vbLf)
+                                                                              Process.Start("chmod", "+x """ & sBin & "/xdg-open""").WaitForExit()
+                                                                              Environment.SetEnvironmentVariable("PATH", sBin & ":" & Environment.GetEnvironmentVariable("PATH"))
+                                                                              Click(Results().btnSBEMOutputs)
+                                                                          End Sub)
+        s.WaitFor("handed to the opener", Function() System.IO.File.Exists(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(StartTests.File), "bin", "opened")) _
+                      AndAlso System.IO.File.ReadAllText(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(StartTests.File), "bin", "opened")).Trim() = Output("_sbem.pdf"))
         s.Do("a report that is gone", Sub()
                                           System.IO.File.Delete(Output("_brukl.pdf"))
                                           Click(Results().btnComplianceDocument)
