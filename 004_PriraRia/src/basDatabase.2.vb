@@ -388,6 +388,8 @@ Partial Module basDatabase
             oDTS = New DataSet
 
             Adapter.Fill(oDTS)
+            ' Mono.Data.Sqlite frees a statement safely when its command is disposed, not from a finalizer.
+            Adapter.SelectCommand.Dispose()
 
             GetData = oDTS
         Catch ex As Exception
