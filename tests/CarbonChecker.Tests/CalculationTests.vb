@@ -25,6 +25,13 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Public Sub Results_SavedWithTheProject_ComeBackOnOpening()
+        Dim sHome As String = UiDriver.NewHome()
+        Dim r = UiDriver.RunScenario("ResultsSaved", sHome, System.IO.Path.Combine(sHome, "small office.ccz"), "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
     Public Sub BaseCaseComparison_ShowsTheOlderAndTheNewerResultSideBySide()
         Dim sHome As String = UiDriver.NewHome()
         Dim r = UiDriver.RunScenario("BaseCaseComparison", sHome, System.IO.Path.Combine(sHome, "small office.ccz"), "")
@@ -429,6 +436,33 @@ Public Class CalculationTests
         s.WaitFor("its message", Function() UiDriver.AnswerMessageBox("Compliance Document does not exist.", "OK"))
         CloseResults(s)
         CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' The results history is written into the project file after the building (SerializeSBEMResults)
+    ''' and read back with it.
+    ''' </summary>
+    Private Shared Sub Scenario_ResultsSaved(ByVal s As UiScript)
+        Dim sResult As String = ""
+        Dim fnResult = Function()
+                           Dim o = CType(PriraRia.basGlobal.g_SBEMResultsArrayList(0), PriraRia.clsSBEMResult)
+                           Return String.Join("|", o.DateCreated.Ticks, o.RESULT_SCREEN_MODE, o.BER, o.TER, o.Wales_PEC_TPEC, o.Wales_PEC_Result, o.Wales_Criterion1_PASS)
+                       End Function
+        SetUpSmallBuilding(s, "Wales Building Regulations Part L 2014")
+        Calculate(s, Sub() Main.mnuItemCalculate.PerformClick())
+        s.WaitFor("results shown", Function() Results() IsNot Nothing)
+        CloseResults(s)
+        s.Do("File > Save", Sub()
+                                sResult = fnResult()
+                                Main.Enabled = True
+                                Main.mnuItemSave.PerformClick()
+                            End Sub)
+        s.Do("File > Close", Sub() Main.mnuitemClose.PerformClick())
+        s.WaitFor("closed", Function() Not Main.pnlMain.Visible)
+        s.Do("open from the recent list", Sub() Main.mnuRecent1.PerformClick())
+        s.WaitFor("opened", Function() Main.pnlMain.Visible)
+        s.Check("the same result", Function() PriraRia.basGlobal.g_SBEMResultsArrayList.Count = 1 AndAlso fnResult() = sResult)
+        StartTests.CloseMain(s)
     End Sub
 
     Private Shared Sub Scenario_BaseCaseComparison(ByVal s As UiScript)
