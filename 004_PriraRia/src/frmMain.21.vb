@@ -63,6 +63,7 @@ Partial Friend Class frmMain
             SetUndoRedoControls()
 
             InitialiseOptionSettings()
+            m_DisplayOrigin = mnuItemDisplayOrigin.Checked
 
             SetProjectOpen(False)
             ShowMainControls(False, True)

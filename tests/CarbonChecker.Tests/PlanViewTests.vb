@@ -311,6 +311,7 @@ Public Class PlanViewTests
                                                              Return True
                                                          End Function)
         s.Check("grid, snapping and origin buttons switch their menu items", Function()
+                                                                                Dim bOriginShown As Boolean = CBool(UiDriver.GetField(Main, "m_DisplayOrigin")) = Main.mnuItemDisplayOrigin.Checked
                                                                                 UiDriver.ClickToolbar(Main.btnGrid)
                                                                                 Dim bGrid As Boolean = Main.mnuItemUseGrid.Checked AndAlso Main.Grid.UseGrid
                                                                                 UiDriver.ClickToolbar(Main.btnIntellisnap)
@@ -319,7 +320,7 @@ Public Class PlanViewTests
                                                                                 UiDriver.ClickToolbar(Main.btnDisplayOrigin)
                                                                                 Dim bOrigin As Boolean = Not Main.mnuItemDisplayOrigin.Checked
                                                                                 UiDriver.ClickToolbar(Main.btnDisplayOrigin)
-                                                                                Return bGrid AndAlso bSnap AndAlso bOrigin AndAlso Main.mnuItemDisplayOrigin.Checked AndAlso Not Main.mnuitemUseIntellisnap.Checked
+                                                                                Return bOriginShown AndAlso bGrid AndAlso bSnap AndAlso bOrigin AndAlso Main.mnuItemDisplayOrigin.Checked AndAlso Not Main.mnuitemUseIntellisnap.Checked
                                                                             End Function)
         StartTests.CloseMain(s)
     End Sub
