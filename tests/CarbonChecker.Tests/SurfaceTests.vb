@@ -25,7 +25,6 @@ Partial Public Class GeometryTests
     <InlineData("FloorHole")>
     <InlineData("PerimeterLength")>
     <InlineData("GlobalWindows")>
-    <InlineData("CollectorNode")>
     <InlineData("UndoRedoInEditor")>
     <InlineData("CopyPasteOpening")>
     Public Sub SurfaceJob_Works(ByVal pScenario As String)
@@ -190,6 +189,9 @@ Partial Public Class GeometryTests
         EditorOK(s)
         s.WaitFor("a collector of 1.5 m2 on the wall, in the tree", Function() Wall(Zone(0), 2).TSCOnSurface IsNot Nothing AndAlso Math.Abs(Wall(Zone(0), 2).TSCOnSurface.GetArea() - 1.5) < 0.001 _
                       AndAlso HasChild(Node(0, 2), "Solar"))
+        RightClickNode(s, "the collector's node", Function() ChildNode(Node(0, 2), "Solar"))
+        ClickMenuItem(s, "Delete Solar Collector", Function() Main.mnuctxTSCOnSurfaceDeleteTSCOnSurface)
+        s.WaitFor("no collector on the wall nor in the tree", Function() Wall(Zone(0), 2).TSCOnSurface Is Nothing AndAlso ChildNode(Node(0, 2), "Solar") Is Nothing)
         CloseUnsaved(s)
     End Sub
 
@@ -434,23 +436,6 @@ Partial Public Class GeometryTests
                                               Next
                                               Return n = 4
                                           End Function)
-        CloseUnsaved(s)
-    End Sub
-
-    Private Shared Sub Scenario_CollectorNode(ByVal s As UiScript)
-        NewPlan(s)
-        DrawZone(s, 100, 100)
-        OpenEditor(s, 2)
-        DragInEditor(s, "rectangular collector mode, drag a rectangle", Function(f) f.btnTSCRectangular)
-        Answer(Of PriraRia.frmTSCOnSurfaceSettings)(s, "1 x 1 m", Sub(f)
-                                                                     SetValue(f.nudWidth, 1)
-                                                                     SetValue(f.nudHeight, 1)
-                                                                     f.cmdOK.PerformClick()
-                                                                 End Sub)
-        EditorOK(s)
-        RightClickNode(s, "the collector's node", Function() ChildNode(Node(0, 2), "Solar"))
-        ClickMenuItem(s, "Delete Solar Collector", Function() Main.mnuctxTSCOnSurfaceDeleteTSCOnSurface)
-        s.WaitFor("no collector on the wall nor in the tree", Function() Wall(Zone(0), 2).TSCOnSurface Is Nothing AndAlso ChildNode(Node(0, 2), "Solar") Is Nothing)
         CloseUnsaved(s)
     End Sub
 
