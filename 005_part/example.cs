@@ -15,7 +15,6 @@ unsafe class Example
         Module.init_polyhedron(p, (double*)v, 3, 1, 2, 3);
         Module.move_polyhedron(p, 1, 1, 1);
         System.Console.WriteLine("position " + p->data[3079] + "," + p->data[3080] + "," + p->data[3081] + " count " + ((int*)p)[6156]);
-        try { System.Console.WriteLine("math_N(16, 1) = " + Module.math_N(16, 1)); }
-        catch (System.Exception e) { System.Console.WriteLine("math_N: " + e.GetType().Name + " (the C runtime's ceil is not reachable)"); }
+        System.Console.WriteLine("math_N(10, 1) = " + Module.math_N(10, 1));
     }
 }

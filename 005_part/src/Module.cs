@@ -33,7 +33,7 @@ internal partial class Module
     [SuppressUnmanagedCodeSecurity]
     public static extern void srand(uint p0);
 
-    [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.Unmanaged)]
+    [System.Runtime.InteropServices.DllImport("libm.so.6")]
     [SuppressUnmanagedCodeSecurity]
     public static extern double ceil(double p0);
 

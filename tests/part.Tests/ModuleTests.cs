@@ -39,6 +39,14 @@ public unsafe class ModuleTests
     }
 
     [Fact]
+    public void MathNDividesByTheRepeatedLogarithmAndRoundsUp()
+    {
+        Assert.Equal(4, Module.math_N(10, 1)); // ceil(10 / log2 10) = ceil(3.01)
+        Assert.Equal(8, Module.math_N(16, 2)); // 16 / log2(log2 16) = 16 / 2
+        Assert.Equal(1, Module.math_N(10, 0)); // no logarithm: ceil(10 / 10)
+    }
+
+    [Fact]
     public void PolyhedronKeepsVerticesCountAndPositionWithItsNegation()
     {
         double[] points = { 1, 2, 3, 4, 5, 6 };
