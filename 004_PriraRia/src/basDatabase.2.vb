@@ -370,8 +370,8 @@ Partial Module basDatabase
     End Function
 
     ''' <summary>
-    ''' Every query opens the .mdb named sDatabase inside SBEM_FOLDER through the Jet 4.0 provider,
-    ''' which exists only for 32-bit processes. Fill opens and closes the connection itself, so no
+    ''' Every query opens the .mdb named sDatabase inside SBEM_FOLDER (the SQLite stand-in file, through
+    ''' Mono.Data.Sqlite). Fill opens and closes the connection itself, so no
     ''' connection stays open between calls.
     ''' </summary>
     Private Function GetData(ByVal sSQL As String, ByVal sDatabase As String, ByRef Adapter As Mono.Data.Sqlite.SqliteDataAdapter) As DataSet

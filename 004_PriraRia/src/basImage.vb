@@ -61,8 +61,7 @@ Friend Module basImage
         ' screen's device context needs gdi32, which is Windows only).
         ctrl.DrawToBitmap(PIC, New Rectangle(0, 0, ctrl.Width, ctrl.Height))
 
-        ' Recolouring runs only after the handles are released, because the bitmap's Graphics no
-        ' longer holds it.
+        ' Recolouring runs only after the control has drawn itself into the bitmap.
         If DXFUseSetColour = True Then
             PIC = ConvertBitmapToUserDefinedInkColour(PIC, DXFSetColour)
         End If

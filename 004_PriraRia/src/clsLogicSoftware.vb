@@ -7,25 +7,54 @@
 ''' </summary>
 Public Class clsLogicSoftware
 
-    Private Const SUBKEY_OPTIONS As String = "Software\PrireRel\PrireRel Carbon Checker Version 1.8.1\Options"
     Private Const SETTING_WEBSERVICE_URL As String = "PayPerClick_WebService_Url"
 
     Public Function Check_Assessor_Credits(ByVal pAssessor_Number As String, _
             ByVal pCC_Validation_Code As String, _
             ByRef pOutSuccess As Boolean) As Integer
-        Return CallWebService(Function(ws) ws.Check_Assessor_Credits(pAssessor_Number, pCC_Validation_Code), pOutSuccess)
+        Dim retVal As Integer = 0
+        pOutSuccess = False
+        Try
+            Using ws As uk.co.prirerel.secure.PrireRel_Interface = CreateWebService()
+                retVal = ws.Check_Assessor_Credits(pAssessor_Number, pCC_Validation_Code)
+            End Using
+            pOutSuccess = True
+        Catch ex As Exception
+            retVal = 0
+        End Try
+        Return retVal
     End Function
 
     Public Function Check_Account_Active(ByVal pAssessor_Number As String, _
             ByVal pCC_Validation_Code As String, _
             ByRef pOutSuccess As Boolean) As Boolean
-        Return CallWebService(Function(ws) ws.Check_Account_Active(pAssessor_Number, pCC_Validation_Code), pOutSuccess)
+        Dim retVal As Boolean = False
+        pOutSuccess = False
+        Try
+            Using ws As uk.co.prirerel.secure.PrireRel_Interface = CreateWebService()
+                retVal = ws.Check_Account_Active(pAssessor_Number, pCC_Validation_Code)
+            End Using
+            pOutSuccess = True
+        Catch ex As Exception
+            retVal = False
+        End Try
+        Return retVal
     End Function
 
     Public Function Check_Charged_per_calculation(ByVal pAssessor_Number As String, _
             ByVal pCC_Validation_Code As String, _
             ByRef pOutSuccess As Boolean) As Boolean
-        Return CallWebService(Function(ws) ws.Check_Charged_per_calculation(pAssessor_Number, pCC_Validation_Code), pOutSuccess)
+        Dim retVal As Boolean = False
+        pOutSuccess = False
+        Try
+            Using ws As uk.co.prirerel.secure.PrireRel_Interface = CreateWebService()
+                retVal = ws.Check_Charged_per_calculation(pAssessor_Number, pCC_Validation_Code)
+            End Using
+            pOutSuccess = True
+        Catch ex As Exception
+            retVal = False
+        End Try
+        Return retVal
     End Function
 
     Public Function Decrement_Assessor_Credit(ByVal pAssessor_Number As String, _
@@ -37,31 +66,33 @@ Public Class clsLogicSoftware
             ByVal pTypeOfAnalysis As String, _
             ByVal pProduct As String, _
             ByRef pOutSuccess As Boolean) As Boolean
-        Return CallWebService(Function(ws) ws.Decrement_Assessor_Credit(pAssessor_Number, pCC_Validation_Code, pEPC_Timestamp, _
-                                  pProjectName, pBuildingType, pFloorarea, pTypeOfAnalysis, pProduct), pOutSuccess)
+        Dim retVal As Boolean = False
+        pOutSuccess = False
+        Try
+            Using ws As uk.co.prirerel.secure.PrireRel_Interface = CreateWebService()
+                retVal = ws.Decrement_Assessor_Credit(pAssessor_Number, pCC_Validation_Code, pEPC_Timestamp, _
+                            pProjectName, pBuildingType, pFloorarea, pTypeOfAnalysis, pProduct)
+            End Using
+            pOutSuccess = True
+        Catch ex As Exception
+            retVal = False
+        End Try
+        Return retVal
     End Function
 
     Public Function Check_CreditUsage_Successful(ByVal pAssessor_Number As String, _
             ByVal pCC_Validation_Code As String, _
             ByVal pEPC_Timestamp As Date, _
             ByRef pOutSuccess As Boolean) As Boolean
-        Return CallWebService(Function(ws) ws.Check_CreditUsage_Successful(pAssessor_Number, pCC_Validation_Code, pEPC_Timestamp), pOutSuccess)
-    End Function
-
-    ''' <summary>
-    ''' One call of the service; when it cannot be reached or fails, the flag stays False and the
-    ''' type's default (0, False) is returned.
-    ''' </summary>
-    Private Function CallWebService(Of T)(ByVal pCall As Func(Of uk.co.prirerel.secure.PrireRel_Interface, T), ByRef pOutSuccess As Boolean) As T
-        Dim retVal As T = Nothing
+        Dim retVal As Boolean = False
         pOutSuccess = False
         Try
             Using ws As uk.co.prirerel.secure.PrireRel_Interface = CreateWebService()
-                retVal = pCall(ws)
+                retVal = ws.Check_CreditUsage_Successful(pAssessor_Number, pCC_Validation_Code, pEPC_Timestamp)
             End Using
             pOutSuccess = True
         Catch ex As Exception
-            retVal = Nothing
+            retVal = False
         End Try
         Return retVal
     End Function
@@ -71,7 +102,7 @@ Public Class clsLogicSoftware
     ''' </summary>
     Private Function CreateWebService() As uk.co.prirerel.secure.PrireRel_Interface
         Dim ws As New uk.co.prirerel.secure.PrireRel_Interface()
-        Dim sUrl As String = GetRegistryValue(Microsoft.Win32.Registry.LocalMachine, SUBKEY_OPTIONS, SETTING_WEBSERVICE_URL, "")
+        Dim sUrl As String = GetRegistryValue(Microsoft.Win32.Registry.LocalMachine, g_SubKey_Options, SETTING_WEBSERVICE_URL, "")
 
         If Trim(sUrl) <> "" Then
             ws.Url = Trim(sUrl)

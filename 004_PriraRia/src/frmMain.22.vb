@@ -5,8 +5,7 @@ Partial Friend Class frmMain
 
     ''' <summary>
     ''' Ends what MouseDown started: a zone drag, a rectangle or roof outline, the selection net or
-    ''' a click; in measure mode the first click starts the measurement and the second ends it. A
-    ''' double-click finishes a freehand outline.
+    ''' a click; in measure mode the first click starts the measurement and the second ends it.
     ''' </summary>
     Private Sub pnlLayer_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnlLayer.MouseUp
 
@@ -52,12 +51,6 @@ Partial Friend Class frmMain
                         End If
                         ResetObjectState()
                         RefreshLayerPanel()
-                        UpdateStatusBarZoneInformation()
-                    End If
-
-                ElseIf m_CurrentMode = enumMode.modeFreehandZone Then
-                    If e.Clicks > 1 And m_FreehandZoneConstruction IsNot Nothing And Not m_bCreatingFreehandZoneNow Then
-                        FinishFreehandZone()
                         UpdateStatusBarZoneInformation()
                     End If
 

@@ -547,7 +547,7 @@ Partial Friend Class frmMain
 
                         End If
                     End If
-                ElseIf m_CurrentMode = enumMode.modeFreehandZone And e.Clicks = 1 Then
+                ElseIf m_CurrentMode = enumMode.modeFreehandZone Then
                     'NB intellisnap calculated in World abstract coordinates
                     ptIntellisnap = Intellisnap(e.X, e.Y, m_ptend)
                     m_ptend.X = ptIntellisnap.X

@@ -87,8 +87,6 @@ Friend Class frmRecommendation
             ' transfer to controls of this control gets confused between the underlying
             ' objects and will restore the old recommendation.
             '
-            ' Mono re-enables the owner of a modal dialog only when the dialog closes, not when it is hidden.
-            Me.DialogResult = DialogResult.OK
             Me.Hide()
         End If
 

@@ -104,8 +104,6 @@ Friend Class frmRecommendations
         '
         '-----------------------------------------------------------------------------
         lOK = True
-        ' Mono re-enables the owner of a modal dialog only when the dialog closes, not when it is hidden.
-        Me.DialogResult = DialogResult.OK
         Me.Hide()
 
     End Sub

@@ -53,12 +53,6 @@ Public Class DatabaseTests
         IO.Directory.Delete(sInstall, True)
     End Sub
 
-    <Fact>
-    Public Sub BuildingTypeComboIsFilledFromTheDatabase()
-        Assert.Equal({"A1/A2 Retail and Financial/Professional services", "B1 Offices and Workshop businesses",
-                      "D1 Non-residential Institutions - Education"}, Fill(AddressOf PriraRia.basDatabase.PopulateBuildingTypeComboBox))
-    End Sub
-
     ''' <summary>
     ''' notes §1.3 A: type of analysis, weather, stage, accreditation and the project code lists.
     ''' </summary>

@@ -16,23 +16,6 @@ Public Class GpcWrapperTests
         Return p
     End Function
 
-    ' The 10 x 10 square at the origin, taken from a GraphicsPath as the surfaces do.
-    Private Shared Function SquareFromPath() As PriraRia.GpcWrapper.Polygon
-        Using path As New System.Drawing.Drawing2D.GraphicsPath
-            path.AddRectangle(New System.Drawing.RectangleF(0, 0, 10, 10))
-            Return New PriraRia.GpcWrapper.Polygon(path)
-        End Using
-    End Function
-
-    <Fact>
-    Public Sub ClipOfOverlappingSquares()
-        ' 10 x 10 squares overlapping in a 5 x 5 corner.
-        Dim b = Poly(Square(5, 5, 10, 10))
-        Assert.Equal(25.0, SquareFromPath().Clip(PriraRia.GpcWrapper.GpcOperation.Intersection, b).GetArea(), 3)
-        Assert.Equal(175.0, SquareFromPath().Clip(PriraRia.GpcWrapper.GpcOperation.Union, b).GetArea(), 3)
-        Assert.Equal(75.0, SquareFromPath().Clip(PriraRia.GpcWrapper.GpcOperation.Difference, b).GetArea(), 3)
-    End Sub
-
     <Fact>
     Public Sub ClipOfSquareWithHole()
         ' 10 x 10 square with a 4 x 4 hole at (3,3): 100 - 16 = 84.

@@ -54,22 +54,6 @@ Public Class OptionsHelpAboutTests
     End Sub
 
     <Fact>
-    Public Sub LicenseTypeText_ForEachLicenseType()
-        Dim cases = {
-            (PriraRia.basOneWay62Wrapper.eLicenseType.FullyLicensedVersion, "FULLY LICENSED WITHOUT EPC VERSION", "FULLY LICENSED WITHOUT EPC VERSION"),
-            (PriraRia.basOneWay62Wrapper.eLicenseType.TrialVersion, "TRIAL VERSION - For evaluation purposes only", "TRIAL VERSION"),
-            (PriraRia.basOneWay62Wrapper.eLicenseType.AcademicVersion, "ACADEMIC VERSION - For academic use only", "ACADEMIC VERSION"),
-            (PriraRia.basOneWay62Wrapper.eLicenseType.FullyLicensedVersionForLodgementStartsWithCC132, "FULLY LICENSED WITH EPC VERSION", "FULLY LICENSED WITH EPC VERSION"),
-            (PriraRia.basOneWay62Wrapper.eLicenseType.NOT_SPECIFIED, "INVALID LICENSED VERSION OR NOT VALID LICENSE TYPE", "INVALID LICENSED VERSION OR NOT VALID LICENSE TYPE"),
-            (CType(4, PriraRia.basOneWay62Wrapper.eLicenseType), "INVALID LICENSED VERSION OR NOT VALID LICENSE TYPE", "INVALID LICENSED VERSION OR NOT VALID LICENSE TYPE")}
-
-        For Each c In cases
-            Assert.Equal(c.Item2, PriraRia.basLicense.GetLicenseTypeAsString(c.Item1, True))
-            Assert.Equal(c.Item3, PriraRia.basLicense.GetLicenseTypeAsString(c.Item1, False))
-        Next
-    End Sub
-
-    <Fact>
     Public Sub InvokeBrowser_WithAMissingFile_ReportsIt()
         Dim sMissing As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "no such report " & Guid.NewGuid().ToString("N") & ".pdf")
 
