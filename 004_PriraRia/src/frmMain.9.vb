@@ -614,6 +614,9 @@ Partial Friend Class frmMain
 
         ' Remove the layer node from the tree view
         tvBuilding.SelectedNode.Remove()
+        ' Under Mono removing the selected node selects no other node, so no AfterSelect sets the
+        ' current layer: the last layer node left is selected, and AfterSelect makes it current.
+        tvBuilding.SelectedNode = lNode.LastNode
 
         Call UpdateZoneIntersection()
 

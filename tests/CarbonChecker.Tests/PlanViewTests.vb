@@ -13,6 +13,7 @@ Public Class PlanViewTests
     <InlineData("MoveZone")>
     <InlineData("SelectionNet")>
     <InlineData("AddLayer")>
+    <InlineData("RemoveLayer")>
     <InlineData("Zoom")>
     <InlineData("MeasureDistance")>
     Public Sub PlanJob_Works(ByVal pScenario As String)
@@ -173,6 +174,30 @@ Public Class PlanViewTests
         s.WaitFor("layer 2 in the tree", Function() Main.tvBuilding.Nodes(0).Nodes.Count = 2 AndAlso Main.tvBuilding.Nodes(0).Nodes(1).Text = "Layer 2" _
                     AndAlso PriraRia.basGlobalSettings.Layers.Count = 2)
         StartTests.CloseMain(s)
+    End Sub
+
+    Private Shared Sub Scenario_RemoveLayer(ByVal s As UiScript)
+        NewPlan(s)
+        DrawRectangle(s, 100, 100, 220, 180)
+        s.Do("Add Layer; Layer 1 > Copy Layer; project node > Paste Layer", Sub()
+                                                                               Main.tvBuilding.SelectedNode = Main.tvBuilding.Nodes(0)
+                                                                               Main.mnuAddLayer.PerformClick()
+                                                                               Main.tvBuilding.SelectedNode = Main.tvBuilding.Nodes(0).Nodes(0)
+                                                                               Main.mnuCopyLayer.PerformClick()
+                                                                               Main.tvBuilding.SelectedNode = Main.tvBuilding.Nodes(0)
+                                                                               Main.mnuPasteLayer.PerformClick()
+                                                                           End Sub)
+        s.WaitFor("layer 3 pasted", Function() Main.tvBuilding.Nodes(0).Nodes.Count = 3)
+        s.Do("Layer 3 > Remove Layer", Sub()
+                                            Main.tvBuilding.SelectedNode = Main.tvBuilding.Nodes(0).Nodes(2)
+                                            Main.mnuRemoveLayer.PerformClick()
+                                        End Sub)
+        s.WaitFor("layer 2 is current and selected", Function() PriraRia.basGlobalSettings.Layers.Count = 2 AndAlso PriraRia.basGlobalSettings.CurrentLayerNumber = 2 _
+                    AndAlso Main.tvBuilding.SelectedNode Is Main.tvBuilding.Nodes(0).Nodes(1))
+        DrawRectangle(s, 300, 300, 380, 360)
+        s.Check("the zone is on layer 2 and in its node, with no error box", Function() Zones.Count = 1 AndAlso Main.tvBuilding.Nodes(0).Nodes(1).Nodes.Count = 1 AndAlso UiDriver.MessageBoxForm() Is Nothing)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
 
     Private Shared Sub Scenario_Zoom(ByVal s As UiScript)
