@@ -32,6 +32,18 @@ Public Class frmShowWarning
         End If
     End Sub
 
+    Private Sub frmShowWarning_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Mono sizes an auto-sized label without wrapping at its maximum width, so the wrapped
+        ' message lost its last lines; the label gets the height of the text wrapped at that width
+        ' and the form grows so that the check box and buttons stay below it.
+        Dim iWidth As Integer = lblWarningMessage.MaximumSize.Width
+        lblWarningMessage.AutoSize = False
+        lblWarningMessage.Size = New Size(iWidth, TextRenderer.MeasureText(lblWarningMessage.Text, lblWarningMessage.Font, New Size(iWidth, 0), TextFormatFlags.WordBreak).Height)
+        ' Beyond the screen's height the message panel scrolls.
+        Dim iHeight As Integer = Math.Min(lblWarningMessage.Bottom + pnlMessage.Padding.Bottom + pnlButtons.Height, Screen.FromControl(Me).WorkingArea.Height - (Me.Height - Me.ClientSize.Height))
+        Me.ClientSize = New Size(Me.ClientSize.Width, Math.Max(Me.ClientSize.Height, iHeight))
+    End Sub
+
     Private Sub btnYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnYes.Click
         Me.Tag = "Yes"
         Me.Close()

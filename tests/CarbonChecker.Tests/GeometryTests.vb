@@ -122,7 +122,14 @@ Partial Public Class GeometryTests
                                                                             SetValue(f.nudHeight, 5)
                                                                             f.cmdOK.PerformClick()
                                                                         End Sub)
-        Answer(Of PriraRia.frmShowWarning)(s, "openings will be removed: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
+        s.WaitFor("openings will be removed", Function() UiDriver.FindForm(Of PriraRia.frmShowWarning)() IsNot Nothing)
+        s.Check("the whole warning shows, above the check box", Function()
+                                                                    Dim f = UiDriver.FindForm(Of PriraRia.frmShowWarning)()
+                                                                    Dim l = f.lblWarningMessage
+                                                                    Return l.Height >= System.Windows.Forms.TextRenderer.MeasureText(l.Text, l.Font, New System.Drawing.Size(l.Width, 0), System.Windows.Forms.TextFormatFlags.WordBreak).Height _
+                                                                        AndAlso l.Bottom <= f.pnlMessage.ClientSize.Height
+                                                                End Function)
+        s.Do("OK", Sub() UiDriver.ClickButton(UiDriver.FindForm(Of PriraRia.frmShowWarning)(), "OK"))
         s.WaitFor("the zone is 10 x 5 m, 150 m3", Function() Math.Abs(Zone(0).GetFloorAreaInMetres() - 50) < 0.01 AndAlso Math.Abs(Zone(0).GetVolumeInMetres() - 150) < 0.1)
         CloseUnsaved(s)
     End Sub
