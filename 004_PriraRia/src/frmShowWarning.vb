@@ -39,9 +39,7 @@ Public Class frmShowWarning
         Dim iWidth As Integer = lblWarningMessage.MaximumSize.Width
         lblWarningMessage.AutoSize = False
         lblWarningMessage.Size = New Size(iWidth, TextRenderer.MeasureText(lblWarningMessage.Text, lblWarningMessage.Font, New Size(iWidth, 0), TextFormatFlags.WordBreak).Height)
-        ' Beyond the screen's height the message panel scrolls.
-        Dim iHeight As Integer = Math.Min(lblWarningMessage.Bottom + pnlMessage.Padding.Bottom + pnlButtons.Height, Screen.FromControl(Me).WorkingArea.Height - (Me.Height - Me.ClientSize.Height))
-        Me.ClientSize = New Size(Me.ClientSize.Width, Math.Max(Me.ClientSize.Height, iHeight))
+        Me.ClientSize = New Size(Me.ClientSize.Width, Math.Max(Me.ClientSize.Height, lblWarningMessage.Bottom + pnlMessage.Padding.Bottom + pnlButtons.Height))
     End Sub
 
     Private Sub btnYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnYes.Click
