@@ -11,7 +11,7 @@ Public Class frmReportVerticesOfFace
         lblTopic.Text = pTopic
         ' Fill the grid before ShowDialog, which blocks until the dialog closes.
         FacePointsFillFlexCellGrid(grid1, cFace, cPolyhedron)
-        ShowDialog(pOwner)
+        ShowDialogWithDoEventsAfterwards(Me, pOwner)
     End Sub
 
 #Region " Handle command buttons "

@@ -11,6 +11,7 @@ Partial Public Class GeometryTests
     <Theory>
     <InlineData("EditZoneDimensions")>
     <InlineData("EditZoneIn3D")>
+    <InlineData("EditZoneIn3DRefused")>
     <InlineData("CopyPasteWithDepth")>
     <InlineData("RotateMoveDelete")>
     <InlineData("ZoneAttributesAndMerge")>
@@ -144,6 +145,31 @@ Partial Public Class GeometryTests
                                                                                       End Sub)
         Answer(Of PriraRia.frmShowWarning)(s, "no longer edited by dimensions: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
         s.WaitFor("the zone is 4 m high", Function() Math.Abs(Zone(0).GetVolumeInMetres() - dVolume * 4 / 3) < 0.1 AndAlso Zone(0).ZoneEditedIn3D)
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' One top vertex raised: the editor refuses the crooked faces, and after the refusal's OK it
+    ''' still answers Cancel.
+    ''' </summary>
+    Private Shared Sub Scenario_EditZoneIn3DRefused(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        SelectAt(s, 150, 140)
+        s.Do("Zone > Edit Zone in 3D", Sub() Main.mnuEditZoneIn3DMain.PerformClick())
+        Answer(Of PriraRia.frm3DZone)(s, "raise one top vertex by 1 m, OK", Sub(f)
+                                                                              For iRow As Integer = 1 To f.Grid1.Rows - 1
+                                                                                  If PriraRia.basMain.SafeCSng(f.Grid1.Cell(iRow, 6).Text) > 2.9 Then f.Grid1.Cell(iRow, 5).Text = "1" : Exit For
+                                                                              Next
+                                                                              SetValue(f.nudAdjust, 1)
+                                                                              f.btnAdjustSelected.PerformClick()
+                                                                              f.btnOK.PerformClick()
+                                                                          End Sub)
+        Answer(Of PriraRia.frmShowWarning)(s, "no longer edited by dimensions: OK", Sub(f) UiDriver.ClickButton(f, "OK"))
+        Answer(Of PriraRia.frmReportVerticesOfFace)(s, "the refusal: OK", Sub(f) f.btnOK.PerformClick())
+        s.WaitFor("the refusal is closed", Function() UiDriver.FindForm(Of PriraRia.frmReportVerticesOfFace)() Is Nothing)
+        Answer(Of PriraRia.frm3DZone)(s, "Cancel", Sub(f) f.btnCancel.PerformClick())
+        s.WaitFor("the editor is closed, the zone unchanged", Function() UiDriver.FindForm(Of PriraRia.frm3DZone)() Is Nothing AndAlso Not Zone(0).ZoneEditedIn3D)
         CloseUnsaved(s)
     End Sub
 
