@@ -203,13 +203,13 @@ CREATE TABLE [hvac-system_type] (ID INT PRIMARY KEY, [ORDER] INT, COD TEXT COLLA
  tAEnergy REAL, tASFPa REAL, tASFPb REAL, tADLa REAL, tADLb REAL,
  HVAC_vent_text TEXT, HVAC_cool_text TEXT, HVAC_syst_adj TEXT, ZONE_vent_text TEXT, ZONE_vent_unflued_warning TEXT);
 CREATE TABLE hvac_class (CLASS TEXT PRIMARY KEY, CATEGORY TEXT, CATEGORY1 TEXT, MIXED_MODE BOOLEAN, Variable_Speed_Pump INT,
- tHSFPd REAL, tHSSeff REAL, tCSSEER REAL, tCEFFd REAL, tAEnergy REAL, HVAC_vent_text TEXT, HVAC_cool_text TEXT);
+ tHSFPd REAL, tHSSeff REAL, tCSSEER REAL, tCEFFd REAL, tAEnergy REAL, HVAC_vent_text TEXT, HVAC_cool_text TEXT, DUCTED BOOLEAN);
 INSERT INTO hvac_class VALUES
- ('wet',    '1', '1', 0, 1, 0,   0.82, 0,   0,   0.6, 'No mechanical ventilation is assumed for this system.', ''),
- ('air',    '1', '1', 0, 0, 1.8, 0.8,  0,   0,   1.0, 'Ventilation is provided by the heating air distribution.', ''),
- ('local',  '1', '1', 0, 0, 0,   0.75, 0,   0,   0.2, 'No mechanical ventilation is assumed for this system.', ''),
- ('central','2', '2', 1, 2, 2.2, 0.82, 3.2, 2.6, 1.2, 'Mechanical ventilation through the central air handling unit.', 'Cooling from a central chiller.'),
- ('unit',   '2', '3', 1, 0, 0,   0.9,  3.5, 2.8, 0.4, 'No mechanical ventilation is assumed for this system.', 'Cooling from local refrigerant units.');
+ ('wet',    '1', '1', 0, 1, 0,   0.82, 0,   0,   0.6, 'No mechanical ventilation is assumed for this system.', '', 0),
+ ('air',    '1', '1', 0, 0, 1.8, 0.8,  0,   0,   1.0, 'Ventilation is provided by the heating air distribution.', '', 1),
+ ('local',  '1', '1', 0, 0, 0,   0.75, 0,   0,   0.2, 'No mechanical ventilation is assumed for this system.', '', 0),
+ ('central','2', '2', 1, 2, 2.2, 0.82, 2.6, 2.6, 1.2, 'Mechanical ventilation through the central air handling unit.', 'Cooling from a central chiller.', 1),
+ ('unit',   '2', '3', 1, 0, 0,   0.9,  2.8, 2.8, 0.4, 'No mechanical ventilation is assumed for this system.', 'Cooling from local refrigerant units.', 0);
 CREATE TABLE hvac_type_list (ID INT PRIMARY KEY, [ORDER] INT, COD TEXT, CLASS TEXT);
 INSERT INTO hvac_type_list VALUES
  (1, 1, 'Central heating using water: radiators', 'wet'),
@@ -242,11 +242,19 @@ INSERT INTO hvac_type_list VALUES
  (32, 18, 'Indoor packaged cabinet (VAV)', 'central'),
  (33, 28, 'Single room cooling system', 'unit'),
  (34, 7, 'Other local room heater - unfanned', 'local');
+-- The a/b pairs correct for the SFP and the duct + AHU leakage entered (clsHVACType): the heating
+-- and cooling efficiencies and the auxiliary energy are multiplied by b + a * SFP; the efficiencies
+-- are divided, the auxiliary energy multiplied, by b + a * leakage. Each b makes its factor 1 at the
+-- type's default SFP (tHSFPd) and the default leakage 0.16 (0.1 + 0.06), so the .inp carries the
+-- efficiency entered; fan heat raises the heating and lowers the cooling efficiency, a higher SFP
+-- raises the auxiliary energy, and leakage of ducted systems lowers the efficiencies and raises the
+-- fan energy. The system's default cooling SSEER (tCSSEER) equals its default generator SEER
+-- (tCEFFd), as tHSSeff equals tHEFFd, so the SEER entered is not scaled either.
 INSERT INTO [hvac-system_type]
  SELECT t.ID, t.[ORDER], t.COD, c.CATEGORY, c.CATEGORY1, c.MIXED_MODE, c.Variable_Speed_Pump,
-  c.tHSFPd, c.tHSSeff, 0.5, 0.2, 0.1, 0.05, c.tHSSeff,
-  c.tCSSEER, c.tCEFFd, 0.5, 0.2, 0.1, 0.05,
-  c.tAEnergy, 0.4, 0.2, 0.1, 0.05,
+  c.tHSFPd, c.tHSSeff, 0.02, 1 - 0.02 * c.tHSFPd, 0.5 * c.DUCTED, 1 - 0.08 * c.DUCTED, c.tHSSeff,
+  c.tCSSEER, c.tCEFFd, -0.05, 1 + 0.05 * c.tHSFPd, 0.5 * c.DUCTED, 1 - 0.08 * c.DUCTED,
+  c.tAEnergy, 0.3, 1 - 0.3 * c.tHSFPd, 1.0 * c.DUCTED, 1 - 0.16 * c.DUCTED,
   c.HVAC_vent_text, c.HVAC_cool_text, 'Default adjustments of the system type apply.',
   CASE c.CLASS WHEN 'central' THEN 'Zone ventilation is set by the central system.' ELSE 'Zone ventilation may be set per zone.' END,
   CASE WHEN t.ID IN (26, 30) THEN 'Unflued appliances need enough ventilation for their combustion products.' ELSE '' END
@@ -355,13 +363,13 @@ CREATE VIEW [q_dhw-generator_heat-gen-type] AS SELECT ID, COD FROM [dhw-generato
 CREATE TABLE [q_dhw-generator_heat-gen-type_fuel-type] (HEAT_GEN_TYPE INT, FUEL_TYPE INT);
 INSERT INTO [q_dhw-generator_heat-gen-type_fuel-type] VALUES (1, 1), (1, 2), (1, 4), (1, 6), (2, 7), (3, 1), (3, 2), (4, 1), (4, 7), (5, 7);
 CREATE TABLE [dhw-generator_store-insulat-type] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
-INSERT INTO [dhw-generator_store-insulat-type] VALUES (1, 'Factory insulated cylinder'), (2, 'Loose jacket'), (3, 'Spray foam');
+INSERT INTO [dhw-generator_store-insulat-type] VALUES (1, 'Uninsulated'), (2, 'Factory insulated'), (3, 'Loose jacket'), (4, 'Spray foam');
 CREATE TABLE [ses_col-parameters] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO [ses_col-parameters] VALUES (1, 'Unglazed'), (2, 'Flat plate'), (3, 'Evacuated tube');
 CREATE TABLE [ses_ses-pre-heat-type] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
-INSERT INTO [ses_ses-pre-heat-type] VALUES (1, 'Separate pre-heat storage'), (2, 'Combined storage'), (3, 'No pre-heat storage');
+INSERT INTO [ses_ses-pre-heat-type] VALUES (1, 'Separate solar cylinder'), (2, 'Combined cylinder');
 CREATE TABLE [ses_ses-circ-sys] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
-INSERT INTO [ses_ses-circ-sys] VALUES (1, 'Pumped'), (2, 'Thermosyphon');
+INSERT INTO [ses_ses-circ-sys] VALUES (1, 'thermosiphon system'), (2, 'forced circulation system with PV'), (3, 'forced circulation system with no PV');
 CREATE TABLE [q_ses_ses-orientation] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO [q_ses_ses-orientation] VALUES (1, 'N'), (2, 'NE'), (3, 'E'), (4, 'SE'), (5, 'S'), (6, 'SW'), (7, 'W'), (8, 'NW'), (9, 'Horizontal');
 CREATE TABLE [q_ses_ses-inclination] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);

@@ -18,6 +18,13 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Public Sub SolarHotWater_StoreInsulationPipesAndPumpReachTheInput()
+        Dim sHome As String = UiDriver.NewHome()
+        Dim r = UiDriver.RunScenario("SolarHotWater", sHome, System.IO.Path.Combine(sHome, "small office.ccz"), "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
     Public Sub HistoricResults_ReopenTheLastOutputs()
         Dim sHome As String = UiDriver.NewHome()
         Dim r = UiDriver.RunScenario("HistoricResults", sHome, System.IO.Path.Combine(sHome, "small office.ccz"), "")
@@ -346,7 +353,7 @@ Public Class CalculationTests
 
     ''' <summary>
     ''' Starts a calculation and answers its questions as a user would: save first, go on despite
-    ''' the warnings, an unofficial certificate (the credit service answers unpaid), no
+    ''' the warnings (if any), an unofficial certificate (the credit service answers unpaid), no
     ''' description.
     ''' </summary>
     Private Shared Sub Calculate(ByVal s As UiScript, ByVal pStart As Action)
@@ -355,7 +362,7 @@ Public Class CalculationTests
         s.WaitFor("warnings accepted", Function()
                                            Dim f = UiDriver.FindForm(Of PriraRia.frmShowWarning)()
                                            If f IsNot Nothing Then f.btnYes.PerformClick()
-                                           Return f IsNot Nothing
+                                           Return f IsNot Nothing OrElse UiDriver.FindForm(Of PriraRia.frmInputBox)() IsNot Nothing
                                        End Function)
         s.WaitFor("description given", Function()
                                            Dim c = UiDriver.FindForm(Of PriraRia.frmCheckCredits)()
@@ -393,6 +400,11 @@ Public Class CalculationTests
                                                                                                                 AndAlso aLines.Contains("   BR-TYPE                            = England Building Regulations Part L 2013") _
                                                                                                                 AndAlso aLines.Where(Function(l) l.StartsWith("   ") AndAlso l.Trim() <> "..").All(Function(l) l.IndexOf("=") = 38)
                                                                                                         End Function)
+        s.Check("the heating system's efficiency as its boiler's", Function()
+                                                                     Dim aLines = System.IO.File.ReadAllLines(Output(".inp"))
+                                                                     Dim fnKey = Function(k As String) Value(aLines.First(Function(l) l.StartsWith("   " & k & " ")).Split("="c)(1))
+                                                                     Return Math.Abs(fnKey("HEAT-SSEFF") - fnKey("HEAT-GEN-SEFF")) < 0.05
+                                                                 End Function)
         s.Check("the compliance figures of _sim.csv", Function()
                                                           Dim aRow = Row("_sim.csv", "REPORT- BR CHECK CO2 TER", 5)
                                                           Dim f = Results()
@@ -401,6 +413,48 @@ Public Class CalculationTests
                                                       End Function)
         s.Check("January heating of the .sim on the monthly chart", Function() CDbl(CType(Results().AxMSChartMonthEndUses.ChartData, Object(,))(1, 1)) = Value(Row(".sim", "REPORT- Energy consumption by End Uses", 5)(1)))
         s.Check("the zone's overheating risk of _sim.ovh", Function() CStr(Results().flexOverheating.Rows(1)(2)) = Row("_sim.ovh", "REPORT- Details of Overheating Risk:", 4)(4))
+        CloseResults(s)
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' Renewables > Solar Hot Water: a separate solar cylinder and forced circulation with no PV,
+    ''' the only choices under which the store insulation, the pipe insulation and the pump power
+    ''' are entered and written.
+    ''' </summary>
+    Private Shared Sub Scenario_SolarHotWater(ByVal s As UiScript)
+        SetUpSmallBuilding(s, "England Building Regulations Part L 2013")
+        s.Do("renewables", Sub() Click(Main.btnConfigureRenewables))
+        OnDialog(Of PriraRia.frmRenewables)(s, "solar hot water", Sub(f) Click(f.CtlRenewables1.btnConfigureSES))
+        OnDialog(Of PriraRia.frmRenewableTypes)(s, "add a system", Sub(f) Click(f.btnAdd))
+        OnDialog(Of PriraRia.frmSES)(s, "panel with its store and pump", Sub(f)
+                                                                           f.txtName.Text = "Roof panel"
+                                                                           f.cboDHWGen.SelectedIndex = f.cboDHWGen.Items.Count - 1
+                                                                           f.cboOrientation.SelectedItem = "S"
+                                                                           f.cboInclination.SelectedItem = "30"
+                                                                           f.nudArea.Value = 4
+                                                                           f.cboSesPreHeatType.SelectedItem = "Separate solar cylinder"
+                                                                           f.cboStoreInsulatType.SelectedItem = "Loose jacket"
+                                                                           f.nudStoreInsulatThick.Value = 50
+                                                                           f.optPipeInsulatYES.Checked = True
+                                                                           f.cboSesCircSys.SelectedItem = "forced circulation system with no PV"
+                                                                           f.optAuxPowerKnownUserInput.Checked = True
+                                                                           f.nudAuxPower.Value = 0.5D
+                                                                       End Sub)
+        s.Check("the store, pipe and pump fields open to entry", Function()
+                                                                   Dim f = UiDriver.FindForm(Of PriraRia.frmSES)()
+                                                                   Return f.cboStoreInsulatType.Enabled AndAlso f.nudStoreInsulatThick.Enabled AndAlso f.optPipeInsulatYES.Enabled AndAlso f.nudAuxPower.Enabled
+                                                               End Function)
+        OnDialog(Of PriraRia.frmSES)(s, "solar hot water entered", Sub(f) Click(f.btnOK))
+        s.WaitFor("solar dialog closed", Function() UiDriver.FindForm(Of PriraRia.frmSES)() Is Nothing)
+        OnDialog(Of PriraRia.frmRenewableTypes)(s, "list closed", Sub(f) Click(f.btnOK))
+        OnDialog(Of PriraRia.frmRenewables)(s, "renewables closed", Sub(f) Click(f.btnOK))
+        Calculate(s, Sub() Main.mnuItemTestCompliance.PerformClick())
+        s.WaitFor("results shown", Function() Results() IsNot Nothing)
+        s.Check("store insulation, pipe insulation and pump power in the input", Function()
+                                                                                    Dim aLines = System.IO.File.ReadAllLines(Output(".inp")).Select(Function(l) System.Text.RegularExpressions.Regex.Replace(l.Trim(), " +=", " ="))
+                                                                                    Return {"STORE-INSULAT-TYPE = Loose jacket", "STORE-INSULAT-THICK = 50", "PIPE-INSULAT = YES", "AUX-POWER-KNOWN = YES", "AUX-POWER = 0.5"}.All(Function(k) aLines.Contains(k))
+                                                                                End Function)
         CloseResults(s)
         CloseUnsaved(s)
     End Sub
