@@ -365,13 +365,13 @@ INSERT INTO [q_dhw-generator_heat-gen-type_fuel-type] VALUES (1, 1), (1, 2), (1,
 CREATE TABLE [dhw-generator_store-insulat-type] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO [dhw-generator_store-insulat-type] VALUES (1, 'Uninsulated'), (2, 'Factory insulated'), (3, 'Loose jacket'), (4, 'Spray foam');
 CREATE TABLE [ses_col-parameters] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
-INSERT INTO [ses_col-parameters] VALUES (1, 'Unglazed'), (2, 'Flat plate'), (3, 'Evacuated tube');
+INSERT INTO [ses_col-parameters] VALUES (1, 'Unglazed'), (2, 'Flat Panel'), (3, 'Evacuated tube');
 CREATE TABLE [ses_ses-pre-heat-type] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO [ses_ses-pre-heat-type] VALUES (1, 'Separate solar cylinder'), (2, 'Combined cylinder');
 CREATE TABLE [ses_ses-circ-sys] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO [ses_ses-circ-sys] VALUES (1, 'thermosiphon system'), (2, 'forced circulation system with PV'), (3, 'forced circulation system with no PV');
 CREATE TABLE [q_ses_ses-orientation] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
-INSERT INTO [q_ses_ses-orientation] VALUES (1, 'N'), (2, 'NE'), (3, 'E'), (4, 'SE'), (5, 'S'), (6, 'SW'), (7, 'W'), (8, 'NW'), (9, 'Horizontal');
+INSERT INTO [q_ses_ses-orientation] VALUES (1, 'North'), (2, 'North-East'), (3, 'East'), (4, 'South-East'), (5, 'South'), (6, 'South-West'), (7, 'West'), (8, 'North-West'), (9, 'Horizontal');
 CREATE TABLE [q_ses_ses-inclination] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);
 INSERT INTO [q_ses_ses-inclination] VALUES (1, '0'), (2, '15'), (3, '30'), (4, '45'), (5, '60'), (6, '75'), (7, '90');
 CREATE TABLE [q_pvs_watt-peak-type] (ID INT PRIMARY KEY, COD TEXT COLLATE NOCASE);

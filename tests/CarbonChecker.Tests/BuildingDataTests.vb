@@ -350,7 +350,7 @@ Public Class BuildingDataTests
         AddRenewable(Of PriraRia.frmSES)(s, "My SES", Sub(f)
                                                           f.txtName.Text = "My SES"
                                                           f.cboDHWGen.SelectedIndex = f.cboDHWGen.Items.Count - 1
-                                                          f.cboOrientation.SelectedItem = "S"
+                                                          f.cboOrientation.SelectedItem = "South"
                                                           f.cboInclination.SelectedItem = "30"
                                                           f.nudArea.Value = 4
                                                           f.btnOK.PerformClick()
@@ -360,7 +360,7 @@ Public Class BuildingDataTests
                                                          f.txtName.Text = "My PV"
                                                          f.optPeakPowerKnownNo.Checked = True
                                                          f.cboWattPeakType.SelectedItem = "Polycrystalline silicon"
-                                                         f.cboOrientation.SelectedItem = "SE"
+                                                         f.cboOrientation.SelectedItem = "South-East"
                                                          f.cboInclination.SelectedItem = "45"
                                                          f.nudArea.Value = 10
                                                          f.cboOvershading.SelectedItem = "Modest (20-60%)"
@@ -394,7 +394,7 @@ Public Class BuildingDataTests
                                                              Dim pv As PriraRia.clsPVS = PriraRia.basGlobalSettings.PVSs(0)
                                                              Dim wg As PriraRia.clsWindGen = PriraRia.basGlobalSettings.WindGens(0)
                                                              Dim sc As PriraRia.clsTSC = PriraRia.basGlobalSettings.TSCs.TSCs(0)
-                                                             Return ses.Name = "My SES" AndAlso ses.DHWGen <> "<Unassigned>" AndAlso ses.Orientation = "S" AndAlso ses.Inclination = "30" AndAlso ses.Area = 4 _
+                                                             Return ses.Name = "My SES" AndAlso ses.DHWGen <> "<Unassigned>" AndAlso ses.Orientation = "South" AndAlso ses.Inclination = "30" AndAlso ses.Area = 4 _
                                                                  AndAlso pv.Name = "My PV" AndAlso Not pv.PeakPowerKnown AndAlso pv.WattPeakType = "Polycrystalline silicon" AndAlso pv.Area = 10 AndAlso pv.Overshading = "Modest (20-60%)" _
                                                                  AndAlso wg.Name = "My turbine" AndAlso wg.TerrainType = "Suburban" AndAlso wg.Diameter = 5 AndAlso wg.HubHeight = 12 AndAlso wg.Power = 6 _
                                                                  AndAlso sc.Name = "My collector" AndAlso sc.CollectorType = "Transpired" AndAlso sc.Type = "Standard operation"

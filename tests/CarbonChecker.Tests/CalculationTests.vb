@@ -430,7 +430,7 @@ Public Class CalculationTests
         OnDialog(Of PriraRia.frmSES)(s, "panel with its store and pump", Sub(f)
                                                                            f.txtName.Text = "Roof panel"
                                                                            f.cboDHWGen.SelectedIndex = f.cboDHWGen.Items.Count - 1
-                                                                           f.cboOrientation.SelectedItem = "S"
+                                                                           f.cboOrientation.SelectedItem = "South"
                                                                            f.cboInclination.SelectedItem = "30"
                                                                            f.nudArea.Value = 4
                                                                            f.cboSesPreHeatType.SelectedItem = "Separate solar cylinder"
