@@ -671,7 +671,7 @@ Partial Friend Class frmMain
         ZoneNode.Checked = True
 
         ' Add at bottom, regardless of current selection
-        LayerNode = TreeView_GetLayerNode(tvBuilding.SelectedNode)
+        LayerNode = TreeView_GetLayerNode(CurrentLayer.LayerNumber)
 
         'this just adds the zone to the collection and sets the zones parent layer to the layer the zone is in.
         CurrentLayer.AddZone(cZone)

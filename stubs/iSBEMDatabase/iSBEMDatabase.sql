@@ -326,7 +326,7 @@ INSERT INTO [q_hvac-system_tHEFFd] (SYSTEM_TYPE, HEAT_SOURCE, ECA, tHEFFd)
   WHERE h.HEAT_SOURCE IN (1, 2, 3) AND h.ECA IS NULL;
 
 -- Cooling efficiencies: per cooling system type with no chiller and no ECA, and by ECA; central
--- systems also by chiller type and size.
+-- systems and the offered unit systems (split, single room) also by chiller type and size.
 CREATE TABLE [q_hvac-system_tCEFFd] (SYSTEM_TYPE INT, ECA INT, PACK_CHILLER_TYPE INT, PACK_CHILLER_KW INT,
  tCEFFd REAL, AUX_ENERGY_COR REAL);
 CREATE TABLE hvac_option (ID INT);
@@ -336,7 +336,7 @@ INSERT INTO [q_hvac-system_tCEFFd]
   FROM [hvac-system_type] s, hvac_option x WHERE s.CATEGORY = '2' AND s.ID NOT IN (9, 10);
 INSERT INTO [q_hvac-system_tCEFFd]
  SELECT s.ID, x.ID, p.ID, k.ID, 2.2 + 0.4 * p.ID + 0.1 * k.ID + 0.2 * IFNULL(x.ID - 1, 0), 1.0 + 0.05 * k.ID
-  FROM [hvac-system_type] s, hvac_option x, [pack-chiller_type] p, [q_pack-chiller_kw] k WHERE s.CATEGORY1 = '2';
+  FROM [hvac-system_type] s, hvac_option x, [pack-chiller_type] p, [q_pack-chiller_kw] k WHERE s.CATEGORY1 IN ('2', '3') AND s.ID NOT IN (9, 10);
 
 CREATE TABLE [q_hvac-system_heat-recovery] (SYSTEM_TYPE INT, HEAT_REC_SYSTEM INT);
 INSERT INTO [q_hvac-system_heat-recovery]

@@ -25,6 +25,13 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Public Sub SplitSystem_IsSavedWithItsCoolingAndItsSEERReachesTheInput()
+        Dim sHome As String = UiDriver.NewHome()
+        Dim r = UiDriver.RunScenario("SplitCooling", sHome, System.IO.Path.Combine(sHome, "small office.ccz"), "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
     Public Sub HistoricResults_ReopenTheLastOutputs()
         Dim sHome As String = UiDriver.NewHome()
         Dim r = UiDriver.RunScenario("HistoricResults", sHome, System.IO.Path.Combine(sHome, "small office.ccz"), "")
@@ -455,6 +462,50 @@ Public Class CalculationTests
                                                                                     Dim aLines = System.IO.File.ReadAllLines(Output(".inp")).Select(Function(l) System.Text.RegularExpressions.Regex.Replace(l.Trim(), " +=", " ="))
                                                                                     Return {"STORE-INSULAT-TYPE = Loose jacket", "STORE-INSULAT-THICK = 50", "PIPE-INSULAT = YES", "AUX-POWER-KNOWN = YES", "AUX-POWER = 0.5"}.All(Function(k) aLines.Contains(k))
                                                                                 End Function)
+        CloseResults(s)
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' Building > Configure HVAC Types, Add: a split system with its chiller type and size, its
+    ''' SEER and EER got from the database; given to the zone, its SEER is written to the input.
+    ''' </summary>
+    Private Shared Sub Scenario_SplitCooling(ByVal s As UiScript)
+        Dim sSEER As String = ""
+        SetUpSmallBuilding(s, "England Building Regulations Part L 2013")
+        s.Do("HVAC types", Sub() Click(Main.btnConfigureHVACTypes))
+        OnDialog(Of PriraRia.frmHVACTypes)(s, "add an HVAC type", Sub(f) Click(f.btnAdd))
+        OnDialog(Of PriraRia.frmHVACSettings)(s, "split system with its cooling entered", Sub(f)
+                                                                                            f.txtName.Text = "Split system"
+                                                                                            f.cboHVACType.SelectedItem = "Split or multi-split system --- Heating and Cooling"
+                                                                                            f.cboHeatSource.SelectedItem = "Heat pump (electric): air source"
+                                                                                            f.cboFuelType.SelectedIndex = 0
+                                                                                            f.cboPackChillerType.SelectedIndex = 0
+                                                                                            f.cboPackChillerkW.SelectedIndex = 0
+                                                                                            f.cboCoolingFuelType.SelectedIndex = 0
+                                                                                            f.cboCoolingECAs.SelectedIndex = 0
+                                                                                            Click(f.btnGetHeatingDefault)
+                                                                                            Click(f.btnCOOL_GEN_SEER_Get_Default)
+                                                                                            Click(f.btnCOOL_GEN_EER_Get_Default)
+                                                                                            sSEER = f.lblCOOL_GEN_SEER_Default.Text
+                                                                                            Click(f.btnOK)
+                                                                                        End Sub)
+        s.WaitFor("saved", Function() UiDriver.FindForm(Of PriraRia.frmHVACSettings)() Is Nothing AndAlso UiDriver.FindForm(Of PriraRia.frmHVACTypes)().cboHVACTypeName.Items.Contains("Split system"))
+        OnDialog(Of PriraRia.frmHVACTypes)(s, "HVAC types closed", Sub(f) Click(f.btnOK))
+        s.Do("edit the zone", Sub() Main.mnuEditZone.PerformClick())
+        OnDialog(Of PriraRia.frmZone)(s, "the zone uses the split system", Sub(f)
+                                                                              f.chkHVACUseDefault.Checked = False
+                                                                              f.cboHVACType.SelectedItem = "Split system"
+                                                                              Click(f.btnOK)
+                                                                          End Sub)
+        s.WaitFor("the zone's HVAC set", Function() CType(PriraRia.basGeometry.CurrentLayer.Zones(0), PriraRia.clsZone).HVACTypeName = "Split system")
+        Calculate(s, Sub() Main.mnuItemTestCompliance.PerformClick())
+        s.WaitFor("results shown", Function() Results() IsNot Nothing)
+        s.Check("the split system's SEER in the input", Function()
+                                                            Dim aLines = System.IO.File.ReadAllLines(Output(".inp"))
+                                                            Dim sKey = aLines.SkipWhile(Function(l) Not l.Trim().StartsWith("""HVACTYPE - Split system""")).TakeWhile(Function(l) l.Trim() <> "..").First(Function(l) l.Trim().StartsWith("COOL-GEN-SEER "))
+                                                            Return sSEER <> "" AndAlso Value(sKey.Split("="c)(1)) = Value(sSEER)
+                                                        End Function)
         CloseResults(s)
         CloseUnsaved(s)
     End Sub

@@ -173,7 +173,11 @@ Public Class PlanViewTests
                                               End Sub)
         s.WaitFor("layer 2 in the tree", Function() Main.tvBuilding.Nodes(0).Nodes.Count = 2 AndAlso Main.tvBuilding.Nodes(0).Nodes(1).Text = "Layer 2" _
                     AndAlso PriraRia.basGlobalSettings.Layers.Count = 2)
+        DrawRectangle(s, 100, 100, 220, 180)
+        s.Check("drawn at once, the zone is under the current layer's node, with no error box", Function() PriraRia.basTreeView.TreeView_GetLayerNode(PriraRia.basGlobalSettings.CurrentLayerNumber).Nodes.Count = 1 _
+                    AndAlso UiDriver.MessageBoxForm() Is Nothing)
         StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
 
     Private Shared Sub Scenario_RemoveLayer(ByVal s As UiScript)
