@@ -147,7 +147,7 @@ Module basMain
             ' shows both stack traces.
             Throw New Exception(ex.Message, ex)
         Finally
-            If cnADO Is Nothing = False Then
+            If cnADO Is Nothing = False AndAlso (cnADO.State And CInt(ADODB.ObjectStateEnum.adStateOpen)) <> 0 Then
                 cnADO.Close()
             End If
             cnADO = Nothing
@@ -210,7 +210,9 @@ Module basMain
             bAreLinkedProperly = False
             Throw New Exception(ex.Message, ex)
         Finally
-            cnADO.Close()
+            If (cnADO.State And CInt(ADODB.ObjectStateEnum.adStateOpen)) <> 0 Then
+                cnADO.Close()
+            End If
         End Try
 
     End Function
