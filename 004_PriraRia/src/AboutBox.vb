@@ -202,14 +202,17 @@ Partial Public Class AboutBox
                 New ManagementObjectSearcher( _
                     "SELECT Capacity FROM " + _
                             "Win32_PhysicalMemory")
+            objMOC = objSearcherPhysicalMemory.Get()
             For Each moPhysicalMemory As ManagementObject In _
-                objSearcherPhysicalMemory.Get()
+                objMOC
                 ' Capacity comes in bytes, so this holds kilobytes; for example, 4294967296 bytes
                 ' gives 4194304 KB. VB "/" divides as Double and the result is rounded into the
                 ' Long.
-                dwSysMemPhysTotal = (Long.Parse( _
+                dwSysMemPhysTotal += (Long.Parse( _
                     moPhysicalMemory("Capacity").ToString) / 1024)
             Next
+            objMOC.Dispose()
+            objSearcherPhysicalMemory.Dispose()
 
             ' Now add the items to the InfoList
             lvitm = New ListViewItem
@@ -226,6 +229,8 @@ Partial Public Class AboutBox
                 myos = CStr(objMO.Properties.Item("Caption").Value)
                 mymachinename = CStr(objMO.Properties.Item("CSName").Value)
             Next objMO
+            objMOC.Dispose()
+            objMS.Dispose()
 
             ' This assignment starts the text, so it must come before the appends below. It uses
             ' the runtime's OS version string rather than the WMI caption.
@@ -238,6 +243,8 @@ Partial Public Class AboutBox
             For Each objMO In objMOC
                 dwSysCPUCount += 1
             Next
+            objMOC.Dispose()
+            objMS.Dispose()
 
             ' Now add the items to the InfoList
             lvitm = New ListViewItem
@@ -253,6 +260,8 @@ Partial Public Class AboutBox
             For Each objMO In objMOC
                 dwSysDriveCount += 1
             Next
+            objMOC.Dispose()
+            objMS.Dispose()
 
             ' Now add the items to the InfoList
             lvitm = New ListViewItem
