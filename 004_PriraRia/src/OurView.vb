@@ -797,6 +797,7 @@ Public Class OurView
         SetStyle(ControlStyles.DoubleBuffer, True)
         SetStyle(ControlStyles.AllPaintingInWmPaint, True)
         SetStyle(ControlStyles.UserPaint, True)
+        m_bDirectionIndicator = bDirectionIndicator
     End Sub
 
     ''' <summary>
