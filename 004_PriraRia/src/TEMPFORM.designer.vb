@@ -655,7 +655,7 @@ Partial Class TEMPFORM
         Me.lblHVACType.Name = "lblHVACType"
         Me.lblHVACType.Size = New System.Drawing.Size(168, 16)
         Me.lblHVACType.TabIndex = 4
-        Me.lblHVACType.Text = "Wall Type"
+        Me.lblHVACType.Text = "HVAC Type"
         '
         'TEMPFORM
         '
