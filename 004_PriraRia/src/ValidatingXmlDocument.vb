@@ -239,6 +239,13 @@ Public Class ValidatingXmlDocument
         ' 05072013 - clear validation messages
         _ValidationMessages.Clear()
 
+        _typeOfAnalysisText = ""
+        _typeOfAnalysisValid = True
+        _buildingTypeValid = True
+        _stageOfAnalysisValid = True
+        _weatherZoneValid = True
+        _nosLevelValid = True
+
         ' This check comes after the Clear call above, so a list set to Nothing by CleanUp fails
         ' before this point is reached.
         If _Schemas Is Nothing OrElse _Schemas.Count = 0 Then
@@ -300,7 +307,7 @@ Public Class ValidatingXmlDocument
                                 _typeOfAnalysisText = _currentNodeValue
 
                             Case NODE_NAME_STAGE_OF_ANALYSIS
-                                If _buildingTypeValid Then
+                                If _stageOfAnalysisValid Then
                                     checkDependencyOnTypeOfAnalysis = True
                                 End If
 
