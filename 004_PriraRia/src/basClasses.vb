@@ -116,7 +116,11 @@ Friend Class clsDHWTypes
     End Function
 
     Public Sub DeleteDHWType(ByVal cDHWType As clsDHWType)
+        Dim iDeletedIndex As Integer = Me.m_DHWTypes.IndexOf(cDHWType)
         Me.m_DHWTypes.Remove(cDHWType)
+        If iDeletedIndex >= 0 AndAlso iDeletedIndex < m_DHWTypesDefault Then
+            m_DHWTypesDefault -= 1
+        End If
         If m_DHWTypesDefault > Me.m_DHWTypes.Count - 1 Then
             m_DHWTypesDefault = Me.m_DHWTypes.Count - 1
         End If
@@ -756,7 +760,7 @@ Public Class clsStopWatch
         Dim tsSpan As New TimeSpan
         If DateTime.Compare(Me.m_StartTime, DateTime.MinValue) <> 0 AndAlso _
            DateTime.Compare(Me.m_EndTime, DateTime.MinValue) <> 0 Then
-            tsSpan = Me.m_EndTime.TimeOfDay.Subtract(Me.m_StartTime.TimeOfDay)
+            tsSpan = Me.m_EndTime.Subtract(Me.m_StartTime)
             GetSeconds = tsSpan.TotalSeconds
         End If
     End Function
