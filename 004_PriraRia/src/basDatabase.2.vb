@@ -714,7 +714,7 @@ Partial Module basDatabase
             Dim sSelect As String
             Dim oDRs As DataRow()
 
-            sSelect = "Sector = '" & pSector & "' AND DATE = '" & pConstructionDate & "' AND GD = '" & pConstructionType & "'"
+            sSelect = "Sector = '" & Replace(pSector, "'", "''") & "' AND DATE = '" & Replace(pConstructionDate, "'", "''") & "' AND GD = '" & Replace(pConstructionType, "'", "''") & "'"
             oDRs = Construction_GetTable(ConstructionVariant).Select(sSelect)
             If oDRs.Length > 0 Then
                 bReturnValue = True
@@ -759,7 +759,7 @@ Partial Module basDatabase
             Dim sSelect As String
             Dim oDRs As DataRow()
 
-            sSelect = "Sector = '" & pSector & "' AND DATE = '" & pConstructionDate & "'"
+            sSelect = "Sector = '" & Replace(pSector, "'", "''") & "' AND DATE = '" & Replace(pConstructionDate, "'", "''") & "'"
             oDRs = Construction_GetTable(ConstructionVariant).Select(sSelect)
             If oDRs.Length > 0 Then
                 bReturnValue = True
