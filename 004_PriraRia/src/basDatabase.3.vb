@@ -245,7 +245,7 @@ Partial Module basDatabase
 
             iTypeEnvelope = Construction_GetTypeEnvelope(ConstructionVariant)
 
-            sWhere = "Category = '" & pCategory & "' AND [TYPE-ENV]=" & iTypeEnvelope
+            sWhere = "Category = '" & EscapeQueryValue(pCategory, "'") & "' AND [TYPE-ENV]=" & iTypeEnvelope
 
             dbRows = iSBEM_Table_AllConstructionsByCategory.Select(sWhere)
             bDefined = dbRows.Length > 0
