@@ -442,7 +442,7 @@ Partial Module basDatabase
     sSEWhere = sSEWhere & ";"
     ' Returns BOILER_DATE of the first matching row as an integer, or 0 when no row matches.
     sQuery1998 = "SELECT DISTINCT [q_hvac-system_tHEFFd].*, [q_hvac-system_eca-list].COD, [q_hvac-system_tHEFFd].SYSTEM_TYPE, [q_hvac-system_tHEFFd].HEAT_SOURCE " & _
-                  "FROM [q_hvac-system_eca-list] INNER JOIN [q_hvac-system_tHEFFd] ON [q_hvac-system_eca-list].ID=[q_hvac-system_tHEFFd].ECA " & _
+                  "FROM [q_hvac-system_eca-list] RIGHT JOIN [q_hvac-system_tHEFFd] ON [q_hvac-system_eca-list].ID=[q_hvac-system_tHEFFd].ECA " & _
                   "WHERE " & sSEWhere
     DataSet = GetData(sQuery1998, iSBEM_DATABASE_NAME, m_iSBEMAdapter)
     DataTable = DataSet.Tables(0)
