@@ -47,7 +47,7 @@ Partial Module basDatabase
             ' is reported here and not rethrown to the caller.
             ReportError(ex, Nothing)
         Finally
-            con.Close()
+            If con.State = ADODB.ObjectStateEnum.adStateOpen Then con.Close()
         End Try
 
     End Sub
@@ -341,7 +341,7 @@ Partial Module basDatabase
                 Dim sSQL As String = ""
                 Dim iHVACDatabaseID As Integer = GetHVACTypeID(pHVACType)
                 If iHVACDatabaseID > 0 Then
-                    sSQL = "SELECT ID, ORDER, COD, Variable_Speed_Pump FROM [hvac-system_type] WHERE ID = " & iHVACDatabaseID
+                    sSQL = "SELECT ID, [ORDER], COD, Variable_Speed_Pump FROM [hvac-system_type] WHERE ID = " & iHVACDatabaseID
                     Dim data As DataSet = GetData(sSQL, iSBEM_DATABASE_NAME, m_iSBEMAdapter)
                     If data.Tables(0).Rows.Count > 0 Then
                         iVariableSpeedPumpMode = CInt(data.Tables(0).Rows(0)("Variable_Speed_Pump"))
