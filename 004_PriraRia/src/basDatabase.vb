@@ -329,7 +329,7 @@ Partial Module basDatabase
     Sub Fill_DataSet_SESCollectorType()
         Dim lSQLQuery As String = ""
         If m_DataSet_SESCollectorType Is Nothing Then
-            lSQLQuery = "SELECT * FROM ses_col-parameters"
+            lSQLQuery = "SELECT * FROM [ses_col-parameters]"
             m_DataSet_SESCollectorType = GetData(lSQLQuery, iSBEM_DATABASE_NAME, m_iSBEMAdapter)
         End If
     End Sub
@@ -359,7 +359,7 @@ Partial Module basDatabase
     Sub Fill_DataSet_SESPreHeatType()
         Dim lSQLQuery As String = ""
         If m_DataSet_SESPreHeatType Is Nothing Then
-            lSQLQuery = "SELECT * FROM ses_ses-pre-heat-type"
+            lSQLQuery = "SELECT * FROM [ses_ses-pre-heat-type]"
             m_DataSet_SESPreHeatType = GetData(lSQLQuery, iSBEM_DATABASE_NAME, m_iSBEMAdapter)
         End If
     End Sub
@@ -389,7 +389,7 @@ Partial Module basDatabase
     Sub Fill_DataSet_DHW_SES_InsulationType()
         Dim lSQLQuery As String = ""
         If m_DataSet_DHW_SES_InsulationType Is Nothing Then
-            lSQLQuery = "SELECT * FROM dhw-generator_store-insulat-type"
+            lSQLQuery = "SELECT * FROM [dhw-generator_store-insulat-type]"
             m_DataSet_DHW_SES_InsulationType = GetData(lSQLQuery, iSBEM_DATABASE_NAME, m_iSBEMAdapter)
         End If
     End Sub
@@ -419,7 +419,7 @@ Partial Module basDatabase
     Sub Fill_DataSet_SES_CircSystem()
         Dim lSQLQuery As String = ""
         If m_DataSet_SES_CircSystem Is Nothing Then
-            lSQLQuery = "SELECT * FROM ses_ses-circ-sys"
+            lSQLQuery = "SELECT * FROM [ses_ses-circ-sys]"
             m_DataSet_SES_CircSystem = GetData(lSQLQuery, iSBEM_DATABASE_NAME, m_iSBEMAdapter)
         End If
     End Sub
