@@ -854,7 +854,7 @@ Module basGlobal
     End Function
 
     Function GetMaximumSurfaceUndoRedoStackSizeInKB() As Long
-        GetMaximumSurfaceUndoRedoStackSizeInKB = clsSettings.MaximumSurfaceUndoRedoStackSizeInMB * 1024 * 1024
+        GetMaximumSurfaceUndoRedoStackSizeInKB = clsSettings.MaximumSurfaceUndoRedoStackSizeInMB * 1024
     End Function
 #End Region
 
@@ -1782,6 +1782,8 @@ Module basGlobal
             sb.Append(vbCrLf.ToString)
 
         End If
+
+        g.Dispose()
 
         Return sb.ToString
 
