@@ -67,9 +67,10 @@ Module basGraphics
     Public Function RegionsIntersect(ByVal Region1 As Region, ByVal Region2 As Region, _
         ByVal g As Graphics) As Boolean
 
-        Dim tmpRegion As Region = Region1.Clone()
-        Call tmpRegion.Intersect(Region2)
-        RegionsIntersect = Not tmpRegion.IsEmpty(g)
+        Using tmpRegion As Region = Region1.Clone()
+            Call tmpRegion.Intersect(Region2)
+            RegionsIntersect = Not tmpRegion.IsEmpty(g)
+        End Using
     End Function
 
     Public Function Region2ContainsRegion1(ByVal Region1 As Region, ByVal Region2 As Region, _
@@ -77,12 +78,13 @@ Module basGraphics
 
         ' Region1 lies inside Region2 exactly when intersecting it with Region2 leaves it
         ' unchanged.
-        Dim tmpRegion As Region = Region1.Clone()
-        Call tmpRegion.Intersect(Region2)
-        Region2ContainsRegion1 = tmpRegion.Equals(Region1, g)   '- this method just determines if the 2 regions
-        'have the same screen coordinates - not if the region1 is a subset of the region2 but we are already testing
-        'if the region1 intersects the region2 and therefore if the tmpregion is empty then the region1 is not a subset
-        'of region2, or if the tmpRegion is equal to the region1 region then region1 is a subset of region2
+        Using tmpRegion As Region = Region1.Clone()
+            Call tmpRegion.Intersect(Region2)
+            Region2ContainsRegion1 = tmpRegion.Equals(Region1, g)   '- this method just determines if the 2 regions
+            'have the same screen coordinates - not if the region1 is a subset of the region2 but we are already testing
+            'if the region1 intersects the region2 and therefore if the tmpregion is empty then the region1 is not a subset
+            'of region2, or if the tmpRegion is equal to the region1 region then region1 is a subset of region2
+        End Using
     End Function
 
     'previous code only tested for vertex intersection
@@ -1051,6 +1053,8 @@ Module basGraphics
     End Function
 
 
+    Private m_RandomRayGenerator As New System.Random()
+
     ''' <summary>
     ''' u is uniform in [-1, 1] and becomes z, and the angle is uniform around the axis. Together
     ''' they spread directions evenly over the sphere, and the result is scaled to length Radius.
@@ -1058,7 +1062,7 @@ Module basGraphics
     ''' </summary>
     Public Function RandomRay(ByVal Radius As Single) As cls3DCoord
         Dim V_Renamed As New cls3DCoord
-        Dim RandomGenerator As New System.Random()
+        Dim RandomGenerator As System.Random = m_RandomRayGenerator
         Dim u As Double = 2 * RandomGenerator.NextDouble() - 1
         Dim t As Double = 2 * System.Math.PI * RandomGenerator.NextDouble()
         Dim r As Double = System.Math.Sqrt(1 - u * u)
@@ -2453,12 +2457,13 @@ Module basGraphics
                 For i As Integer = 0 To tmpPolygon1.NofContours - 1
                     Dim tmpVertexList1 As VertexList
                     tmpVertexList1 = tmpPolygon1.Contour(i)
-                    Dim gPath As GraphicsPath = tmpVertexList1.ToGraphicsPath()
-                    If Not tmpPolygon1.ContourIsHole(i) Then
-                        AreaM2 += GetGeneralAreaInMetres(gPath.PathPoints)
-                    Else
-                        AreaM2 -= GetGeneralAreaInMetres(gPath.PathPoints)
-                    End If
+                    Using gPath As GraphicsPath = tmpVertexList1.ToGraphicsPath()
+                        If Not tmpPolygon1.ContourIsHole(i) Then
+                            AreaM2 += GetGeneralAreaInMetres(gPath.PathPoints)
+                        Else
+                            AreaM2 -= GetGeneralAreaInMetres(gPath.PathPoints)
+                        End If
+                    End Using
                 Next
                 Get3DExternalWallsIntersectionAreaGpcPolygon = tmpPolygon1
             Else
