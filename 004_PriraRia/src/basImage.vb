@@ -143,6 +143,7 @@ Friend Module basImage
             End If
             PIC.Save(strFilename, Format)
         End If
+        PIC.Dispose()
 
     End Sub
     Public Sub CopyImageToClipboard(ByVal ctrl As Control)
@@ -155,7 +156,7 @@ Friend Module basImage
         Dim PIC As Bitmap = GetWindowPicture(ctrl)
         ' Without the copy flag, the picture may not stay on the clipboard after the application
         ' exits.
-        Clipboard.SetDataObject(PIC)
+        Clipboard.SetDataObject(PIC, True)
 
     End Sub
 
