@@ -329,7 +329,9 @@ Public Function GetFolderName(ByVal sString As String) As String
 
    lPos = GetFileNamePathSeperatorPos(sString)
    sReturn = ""
-   sReturn = Left(sString, lPos - 1)
+   If lPos > 0 Then
+      sReturn = Left(sString, lPos - 1)
+   End If
    GetFolderName = sReturn
 End Function
 
