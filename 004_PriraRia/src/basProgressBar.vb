@@ -33,7 +33,9 @@ Module basProgressBar
     ''' </summary>
     Public Sub TurnProgressBarOn(ByVal pEnableCancel As Boolean, ByVal pClearPanelLayer As Boolean)
         If pClearPanelLayer Then
-            g_MainForm.pnlLayer.CreateGraphics.Clear(Color.Black)
+            Using gr As System.Drawing.Graphics = g_MainForm.pnlLayer.CreateGraphics
+                gr.Clear(Color.Black)
+            End Using
         End If
         g_MainForm.SuspendLayout()
         g_MainForm.SetProgressBarText("")
@@ -89,7 +91,9 @@ Module basProgressBar
 
     Public Sub UpdateProgressBarCancelEnabled(ByVal pEnableCancel As Boolean, ByVal pClearPanelLayer As Boolean)
         If pClearPanelLayer Then
-            g_MainForm.pnlLayer.CreateGraphics.Clear(Color.Black)
+            Using gr As System.Drawing.Graphics = g_MainForm.pnlLayer.CreateGraphics
+                gr.Clear(Color.Black)
+            End Using
         End If
         g_MainForm.SuspendLayout()
         'Turn off progress bar before updating so we can force a redraw
@@ -127,13 +131,17 @@ Module basProgressBar
         End If
         g_MainForm.SuspendLayout()
         If pClearPanelLayer Then
-            g_MainForm.pnlLayer.CreateGraphics.Clear(Color.Black)
+            Using gr As System.Drawing.Graphics = g_MainForm.pnlLayer.CreateGraphics
+                gr.Clear(Color.Black)
+            End Using
         End If
         g_MainForm.RedrawLayerPanel()
         g_ProgressBarOn = False
         g_MainForm.pnlProgressBar.Visible = False
         If pClearPanelLayer Then
-            g_MainForm.pnlLayer.CreateGraphics.Clear(Color.Black)
+            Using gr As System.Drawing.Graphics = g_MainForm.pnlLayer.CreateGraphics
+                gr.Clear(Color.Black)
+            End Using
         End If
         g_MainForm.RedrawLayerPanel()
         ' The form is disabled while the menus are restored and is enabled again further down.
