@@ -828,6 +828,8 @@ Partial Module basRepair
                 pStringBuilder.Append("  - " & LDHWTypeForCalc.Name)
                 pStringBuilder.Append(vbCrLf)
             Next i
+
+            pOutCorrectionsDoneThisStep = True
         End If
 
 
