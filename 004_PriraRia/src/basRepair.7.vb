@@ -404,6 +404,8 @@ Partial Module basRepair
             pStringBuilder.Append(vbNewLine.ToString())
             pStringBuilder.Append("For a successfull calculation you have to select a suitable zone activity.")
             pStringBuilder.Append(vbNewLine.ToString())
+
+            pOutCorrectionsDoneThisStep = True
         End If
 
         pOutErrorsRelevantForCalculationFound = pOutErrorsRelevantForCalculationFound Or pOutCorrectionsDoneThisStep
