@@ -72,6 +72,8 @@ Module basRuler
             fRulerStart = RulerStartY + ConvertMetresToAbstract(fDistanceFromZero)
         ElseIf RulerStartY > 0 Then
             fRulerStart = RulerStartY - ConvertMetresToAbstract(fDistanceFromZero)
+        Else
+            fRulerStart = 0
         End If
         pointStart = New PointF(0, fRulerStart)
 
