@@ -53,7 +53,7 @@ Partial Module basSBEMOutput
                 If cHVACType.HeatRecSEFF <> "" Then
                     sHeatRecSeff = cHVACType.HeatRecSEFF
                 Else
-                    sHeatRecSeff = cHVACType.HeatRecSystem
+                    sHeatRecSeff = Trim(Str(basGlobal.FetchVentilationSeasonalEfficiencyCombo(cHVACType.HeatRecSystem)))
                 End If
             End If
 
