@@ -54,6 +54,8 @@ Partial Module basSBEMOutput
                             AddToOutput(sOutput, "SC = """ & basGlobalSettings.TSCs.GetOutputTSCName(pTSCOnSurface.TSCType) & """")
                         End If
                         AddToOutput(sOutput, "SC-AREA = " & ConvertNumberFormatToSBEM(Format(pTSCOnSurface.GetArea(), "0.###")))
+                    Else
+                        AddToOutput(sOutput, "SC-SYSTEM = NO")
                     End If
 
                 End If
