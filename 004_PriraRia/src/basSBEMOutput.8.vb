@@ -100,6 +100,9 @@ Partial Module basSBEMOutput
                 If (iLineIndex < 1 Or iLineIndex > oColl.Count) Then
                     bStop = True
                 End If
+                If (bStop = True) Then
+                    iLineIndex = oColl.Count + 1
+                End If
                 Dim iScanIndex As Integer
 
                 Dim oZone As clsZone
