@@ -66,13 +66,13 @@ Partial Module basSBEMOutput
             ' Sleep if not the first pass through, 
             ' as if the first attempt fails we don't want to wait at all for the second try, 
             ' otherwise we want to wait as specified by DeleteSBEMCarbonCheckerFilesTimeoutValueInSeconds 
-            If fileDeleteCount > 0 Then Threading.Thread.Sleep(clsSettings.DeleteSBEMCarbonCheckerFilesTimeoutValueInSeconds * 50)
+            If fileDeleteCount > 0 Then Threading.Thread.Sleep(clsSettings.DeleteSBEMCarbonCheckerFilesTimeoutValueInSeconds * 1000)
             ' Increment the counter and try again
             fileDeleteCount = fileDeleteCount + 1
         End While
 
         ' If we've not been able to delete the file yet throw an exception
-        If fileDeleteCount >= 10 Then
+        If System.IO.File.Exists(pFileName) Then
 
             ' An empty or Nothing description falls back to the generic wording. The full path is
             ' always included so the user can find the file.
