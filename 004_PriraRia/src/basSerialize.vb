@@ -643,7 +643,7 @@ Module basSerialize
 
                 objLayer = DirectCast(pLayers(intLayerIndex), clsLayer)
 
-                For intZone As Integer = 1 To objLayer.Zones.Count - 1
+                For intZone As Integer = 0 To objLayer.Zones.Count - 1
 
                     Dim objZone As clsZone = DirectCast(objLayer.Zones(intZone), clsZone)
 
@@ -1612,6 +1612,7 @@ Module basSerialize
             Dim message As String
             message = "ERROR WRITING MEMORY STREAM TO FILE:" & vbNewLine & e.Message & vbNewLine & e.StackTrace
             MsgBox(message, MsgBoxStyle.Exclamation)
+            Throw
         End Try
 
     End Sub
