@@ -903,8 +903,8 @@ Public Module basTreeView
                             openingTag.Tag = clsTreeNodeTagData.CreateTreeNodeTagString(eTreeNodeType.Opening_Surface_Whole, _
                                                                      basTreeView.TAG_PARAM_NAME_LAYERNUMBER, CStr(layer.LayerNumber), _
                                                                      basTreeView.TAG_PARAM_NAME_ZONEUNIQUEID, CStr(zone.UniqueID), _
-                                                                     basTreeView.TAG_PARAM_NAME_SURFACEIDX, CStr(surfaceNumber), _
-                                                                     basTreeView.TAG_PARAM_NAME_SURFACEPARTNUMBER, CStr(idxSurface), _
+                                                                     basTreeView.TAG_PARAM_NAME_SURFACEIDX, CStr(idxSurface), _
+                                                                     basTreeView.TAG_PARAM_NAME_SURFACEPARTNUMBER, CStr(-1), _
                                                                      basTreeView.TAG_PARAM_NAME_OPENINGIDX, CStr(idxOpening), _
                                                                      basTreeView.TAG_PARAM_NAME_OPENINGTYPE, CStr(openingtype.ToString))
                         Else
@@ -956,7 +956,7 @@ Public Module basTreeView
         Dim pNodeProject As TreeNode
         Dim nSurfaceIdx As Integer
         Dim pNodeSurfaceMain As TreeNode
-        Dim pTreeView As TreeView
+        Dim pTreeView As TreeView = Nothing
         Dim refreshState As clsTreeViewExpandedState
         Dim pNodeSurfacePart As TreeNode
         Dim nZoneUniqueID As Integer
@@ -1031,6 +1031,9 @@ Public Module basTreeView
         Catch ex As Exception
             ' Any error is shown in a message box and not rethrown, so the caller carries on as if
             ' the refresh had completed.
+            If pCallBeginUpdateEndUpdate AndAlso pTreeView IsNot Nothing Then
+                pTreeView.EndUpdate()
+            End If
             Call basDialogs.ReportError(ex, Nothing, basDialogs.eReportErrorKind.MessageBox_Default)
         End Try
     End Sub
@@ -1904,7 +1907,7 @@ Public Module basTreeView
 
     ''' <summary>
     ''' Recomputes icons from the tags of this node and its subtree. UNDEFINED and unknown types get
-    ''' the project icon, and all three zone types get the not-merged icon here. A surface whose
+    ''' the project icon, and MASTER and SLAVE zones get the merged icon. A surface whose
     ''' face cannot be resolved keeps index 0, the project icon.
     ''' </summary>
     Public Sub TreeView_RefreshIcons_After_Load_Undo_Redo(ByRef pTreeNode As TreeNode)
@@ -1935,9 +1938,9 @@ Public Module basTreeView
                                 Case eZoneType.NOTMERGED
                                     imageIndex = basTreeView.IMAGE_INDEX_TREEVIEW_ZONE_NOT_MERGED
                                 Case eZoneType.MASTER
-                                    imageIndex = basTreeView.IMAGE_INDEX_TREEVIEW_ZONE_NOT_MERGED
+                                    imageIndex = basTreeView.IMAGE_INDEX_TREEVIEW_ZONE_MERGED
                                 Case eZoneType.SLAVE
-                                    imageIndex = basTreeView.IMAGE_INDEX_TREEVIEW_ZONE_NOT_MERGED
+                                    imageIndex = basTreeView.IMAGE_INDEX_TREEVIEW_ZONE_MERGED
                             End Select
                         Else
                             imageIndex = basTreeView.IMAGE_INDEX_TREEVIEW_ZONE_NOT_MERGED
