@@ -97,7 +97,11 @@ Public Class clsConstructions
     End Function
 
     Public Sub DeleteConstruction(cConstruction As clsConstruction)
+        Dim lIndex As Integer = m_Constructions.IndexOf(cConstruction)
         m_Constructions.Remove(cConstruction)
+        If lIndex >= 0 AndAlso lIndex < m_ConstructionsDefault Then
+            m_ConstructionsDefault = m_ConstructionsDefault - 1
+        End If
         If m_ConstructionsDefault > m_Constructions.Count - 1 Then
             m_ConstructionsDefault = m_Constructions.Count - 1
         End If
