@@ -452,7 +452,7 @@ Friend Class clsDHWType
         'from version 2.0.0.4 (=34) Inclusion of water insulation per liroter and insulation thickness
         If basSerialize.g_VersionNumber >= 34 Then
             m_sStoreVolInsulationType = CStr(formatter.Deserialize(stream))
-            m_StoreVolInsulationThickness = CStr(formatter.Deserialize(stream))
+            m_StoreVolInsulationThickness = basGlobal.CorrectDecimalSepInString(CStr(formatter.Deserialize(stream)))
         Else
             m_sStoreVolInsulationType = DEFAULT_STORE_VOL_INSULATION_TYPE
             m_StoreVolInsulationThickness = CStr(DEFAULT_STORE_VOL_INSULATION_THICKNESS)
