@@ -83,7 +83,11 @@ Public Class clsGlassTypes
     End Function
 
     Public Sub DeleteGlassType(ByVal cGlassType As clsGlassType)
+        Dim iIndex As Integer = m_GlassTypes.IndexOf(cGlassType)
         m_GlassTypes.Remove(cGlassType)
+        If iIndex >= 0 AndAlso iIndex < m_GlassTypesDefault Then
+            m_GlassTypesDefault -= 1
+        End If
         If m_GlassTypesDefault > m_GlassTypes.Count - 1 Then
             m_GlassTypesDefault = m_GlassTypes.Count - 1
         End If
