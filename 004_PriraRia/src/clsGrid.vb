@@ -139,7 +139,7 @@ Public Class clsGrid
     End Sub
 
     Public Sub SnapWorld(ByVal GridTransforms As clsTransforms, ByRef pt As PointF)
-        Dim myMatrix As New Matrix
+        Dim myMatrix As Matrix
 
         GridTransforms.TransformToAbstractFromWorld(pt)
         myMatrix = GetGridCoordinateAdjustmentMatrix(pt)
@@ -150,7 +150,7 @@ Public Class clsGrid
     End Sub
 
     Public Sub SnapWorldForceBottomRight(ByVal GridTransforms As clsTransforms, ByRef pt As PointF)
-        Dim myMatrix As New Matrix
+        Dim myMatrix As Matrix
 
         GridTransforms.TransformToAbstractFromWorld(pt)
         myMatrix = GetGridCoordinateAdjustmentMatrix(pt, True)
