@@ -130,7 +130,11 @@ Class clsHVACTypes
   End Property
 
   Public Sub DeleteHVACType(ByVal cHVACType As clsHVACType)
+        Dim idx As Integer = m_HVACTypes.IndexOf(cHVACType)
         m_HVACTypes.Remove(cHVACType)
+        If idx >= 0 AndAlso idx < m_HVACTypesDefault Then
+            m_HVACTypesDefault -= 1
+        End If
         If m_HVACTypesDefault > (m_HVACTypes.Count - 1) Then m_HVACTypesDefault = (m_HVACTypes.Count - 1)
     End Sub
 
