@@ -129,8 +129,8 @@ Public Class clsPictureBoxTransforms
     ''' <remarks>Property which has no corresponding member</remarks>
     Public ReadOnly Property InverseOriginMatrix() As System.Drawing.Drawing2D.Matrix
         Get
-            Dim m As New System.Drawing.Drawing2D.Matrix
-            m = OriginMatrix.Clone
+            Dim m As System.Drawing.Drawing2D.Matrix
+            m = OriginMatrix
             m.Invert()
             Return m
         End Get
@@ -250,24 +250,40 @@ Public Class clsPictureBoxTransforms
 
 #Region "Coordinate Transforms"
     Public Sub TransformToAbstractFromWorld(ByRef pt As PointF)
-        TransformPoint(OriginMatrix, pt)
-        TransformPoint(InverseZoomMatrix, pt)
-        TransformPoint(InversePanningMatrix, pt)
+        Dim mOrigin As System.Drawing.Drawing2D.Matrix = OriginMatrix
+        Dim mZoom As System.Drawing.Drawing2D.Matrix = InverseZoomMatrix
+        Dim mPan As System.Drawing.Drawing2D.Matrix = InversePanningMatrix
+        TransformPoint(mOrigin, pt)
+        TransformPoint(mZoom, pt)
+        TransformPoint(mPan, pt)
+        mOrigin.Dispose()
+        mZoom.Dispose()
+        mPan.Dispose()
     End Sub
     Public Sub TransformToWorldFromAbstract(ByRef pt As PointF)
+        Dim mOrigin As System.Drawing.Drawing2D.Matrix = InverseOriginMatrix
         TransformPoint(PanningMatrix, pt)
         TransformPoint(ZoomMatrix, pt)
-        TransformPoint(InverseOriginMatrix, pt)
+        TransformPoint(mOrigin, pt)
+        mOrigin.Dispose()
     End Sub
     Public Sub TransformToAbstractFromWorld(ByRef pt() As PointF)
-        OriginMatrix.TransformPoints(pt)
-        InverseZoomMatrix.TransformPoints(pt)
-        InversePanningMatrix.TransformPoints(pt)
+        Dim mOrigin As System.Drawing.Drawing2D.Matrix = OriginMatrix
+        Dim mZoom As System.Drawing.Drawing2D.Matrix = InverseZoomMatrix
+        Dim mPan As System.Drawing.Drawing2D.Matrix = InversePanningMatrix
+        mOrigin.TransformPoints(pt)
+        mZoom.TransformPoints(pt)
+        mPan.TransformPoints(pt)
+        mOrigin.Dispose()
+        mZoom.Dispose()
+        mPan.Dispose()
     End Sub
     Public Sub TransformToWorldFromAbstract(ByRef pt() As PointF)
+        Dim mOrigin As System.Drawing.Drawing2D.Matrix = InverseOriginMatrix
         PanningMatrix.TransformPoints(pt)
         ZoomMatrix.TransformPoints(pt)
-        InverseOriginMatrix.TransformPoints(pt)
+        mOrigin.TransformPoints(pt)
+        mOrigin.Dispose()
     End Sub
 #End Region
 
