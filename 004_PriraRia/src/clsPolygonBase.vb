@@ -36,6 +36,11 @@ Public MustInherit Class clsPolygonBase
         If Not Me.disposedValue Then
             If disposing Then
                 ' my Dispose code
+                If (Me.m_GraphicsPathAbstractAndSides IsNot Nothing) Then
+                    Me.m_GraphicsPathAbstractAndSides.CleanUp()
+                    Me.m_GraphicsPathAbstractAndSides.Dispose()
+                End If
+                Me.m_GraphicsPathAbstractAndSides = Nothing
                 If (Me.m_GraphicsPathAbstractDrag IsNot Nothing) Then
                     Me.m_GraphicsPathAbstractDrag.Dispose()
                 End If
@@ -600,6 +605,9 @@ Public MustInherit Class clsPolygonBase
     Public Sub BeginDrag(ByVal Grid As clsGrid, ByVal Transforms As clsTransforms)
 
         Me.m_bHasRubberBanded = True
+        If (Me.m_GraphicsPathAbstractDrag IsNot Nothing) Then
+            Me.m_GraphicsPathAbstractDrag.Dispose()
+        End If
         Me.m_GraphicsPathAbstractDrag = CType(Me.GraphicsPathAbstract.Clone(), GraphicsPath) ' This is required not to alter the source graphic path
         ' start the rubber band
         Me.RecalculateWorld(Transforms)
