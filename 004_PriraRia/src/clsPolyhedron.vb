@@ -135,9 +135,9 @@ Public Class clsPolyhedron
         Dim DumpString As String = ""
         Dim z As Integer
         Dim iCoord As cls3DCoord
-        Dim iEdgeCoord As cls3DCoord
+        Dim iEdgeCoord As clsEdge
         Dim iFace As clsFace
-        Dim iEdge As clsEdge
+        Dim iEdge As clsEdgePoints
 
         DumpString = DumpString & Space(pTabCount * 2) & "====== clsFace ============" & vbNewLine
         DumpString = DumpString & Space(pTabCount * 2) & "Vertices = "
@@ -146,7 +146,7 @@ Public Class clsPolyhedron
             DumpString = DumpString & Space((pTabCount + 1) * 2) & "Vertices[" & CStr(z) & "] = " & iCoord.DumpToString() & vbNewLine
         Next z
         DumpString = DumpString & Space(pTabCount * 2) & "ExternalVertices = "
-        For z = 0 To Vertices.Count() - 1
+        For z = 0 To If(ExternalVertices Is Nothing, 0, ExternalVertices.Count()) - 1
             iCoord = ExternalVertices.Item(z)
             DumpString = DumpString & Space((pTabCount + 1) * 2) & "ExternalVertices[" & CStr(z) & "] = " & iCoord.DumpToString() & vbNewLine
         Next z
@@ -162,7 +162,7 @@ Public Class clsPolyhedron
             DumpString = DumpString & iFace.DumpToString(pTabCount + 2) & vbNewLine
         Next z
         DumpString = DumpString & Space(pTabCount * 2) & "IntersectionCheckEdges = "
-        For z = 0 To Edges.Count() - 1
+        For z = 0 To IntersectionCheckEdges.Count() - 1
             iEdge = IntersectionCheckEdges.Item(z)
             DumpString = DumpString & Space((pTabCount + 1) * 2) & "IntersectionCheckEdges[" & CStr(z) & "] = " & iEdge.DumpToString() & vbNewLine
         Next z
@@ -452,14 +452,14 @@ Public Class clsPolyhedron
         'get polygon self
         Call GetSpanDeltaXYFromPointFArr(pPolygonPoints2D, SpanX, SpanY)
 
+        If Not (pView2D = eView2D.Plan) Then
+            Throw New Exception("Cannot create Roof Zone like this in non-plan view.")
+        End If
+
         pZone.ZoneAbstractDimX = SpanX
         pZone.ZoneAbstractDimY = SpanY
         pZone.ZoneAbstractDimZ = pApexHeight
         pZone.ZoneAbstractDimRoofApexFromWall = pApexDistanceFromWall
-
-        If Not (basGlobalSettings.View2D = eView2D.Plan) Then
-            Throw New Exception("Cannot create Roof Zone like this in non-plan view.")
-        End If
 
         For z = 0 To UBound(pPolygonPoints2D)
             iPoint = pPolygonPoints2D(z)
@@ -1697,7 +1697,7 @@ Public Class clsPolyhedron
         Next z1
 
         'Even if we have failed to hit this point, if it is a zone intersection where all else has failed
-        If z1 >= 10 Then
+        If z1 > 10 Then
             If bZoneIntersectionCheck Then
                 Return GraphicsOperations_ReturnCode.o
             Else
