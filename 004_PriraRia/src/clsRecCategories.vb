@@ -118,15 +118,14 @@ Class clsRecCategories
     Public ReadOnly Property RefObjectType_Possible_Code(ByVal pCategory As eRecommendationCategory) As eRecommendationRefObjectTypeCode
         Get
             Dim idx As Integer
-            Dim bRet As Boolean = False
+            Dim bRet As eRecommendationRefObjectTypeCode = eRecommendationRefObjectTypeCode.NONE
 
             idx = FindCategory(pCategory)
             If (idx <> -1) Then
                 Dim aCat As clsRecCategory
                 aCat = m_RecCategories(idx)
-                ' Only tests whether any type is allowed. The category's actual combination of
-                ' types is not returned.
-                bRet = aCat.RefObjectType_Possible_Code <> eRecommendationRefObjectTypeCode.NONE
+                ' Returns the category's actual combination of types.
+                bRet = aCat.RefObjectType_Possible_Code
             End If
 
             'vbTrue(-1) als 8 Bit Value = FFh 
