@@ -92,8 +92,32 @@ Public Class clsRenewablesArraylist
         Dim theObj As System.Object
         For Each theObj In Me
 
-            newObj.Add(theObj)
+            Dim theFormatter As New BinaryFormatter
+            Dim theStream As New System.IO.MemoryStream
 
+            If TypeOf theObj Is clsSES Then
+                CType(theObj, clsSES).Serialize(theFormatter, theStream)
+                theStream.Position = 0
+                Dim theNewSES As clsSES = New clsSES
+                theNewSES.Deserialize(theFormatter, theStream)
+                newObj.Add(theNewSES)
+            ElseIf TypeOf theObj Is clsWindGen Then
+                CType(theObj, clsWindGen).Serialize(theFormatter, theStream)
+                theStream.Position = 0
+                Dim theNewWindGen As clsWindGen = New clsWindGen
+                theNewWindGen.Deserialize(theFormatter, theStream)
+                newObj.Add(theNewWindGen)
+            ElseIf TypeOf theObj Is clsPVS Then
+                CType(theObj, clsPVS).Serialize(theFormatter, theStream)
+                theStream.Position = 0
+                Dim theNewPVS As clsPVS = New clsPVS
+                theNewPVS.Deserialize(theFormatter, theStream)
+                newObj.Add(theNewPVS)
+            Else
+                newObj.Add(theObj)
+            End If
+
+            theStream.Close()
 
         Next
 
