@@ -227,7 +227,7 @@ Class clsSBEMResult
             m_Ireland_Jersey_Primary_Energy_Reference = -1
             m_Ireland_Jersey_Primary_Energy_EPC = -1
             m_Ireland_Jersey_Primary_Energy_Target = -1
-            m_Ireland_Jersey_Primary_Energy_Pass = True
+            m_Ireland_Jersey_Primary_Energy_Pass = False
         End If
 
         If g_VersionNumber >= 17 Then
