@@ -743,6 +743,7 @@ Class clsSettings
         FloorColour3D = "102,102,102"
         DoorColour3D = "102,51,26"
         WindowColour3D = "0,0,255"
+        TSCOnSurfaceColor3D = "200,200,200"
         BackgroundColour3D = "0,0,0"
     End Sub
     Public Shared Property DeleteSBEMCarbonCheckerFilesTimeoutValueInSeconds As Single
