@@ -62,7 +62,7 @@ Public Class clsSpecialStack
             Exit Sub
         End If
         tempStack2.Push(tempStack.Pop)
-        While (tempStack2.Peek <> o)
+        While (Not Object.Equals(tempStack2.Peek, o))
             If tempStack.Count = 0 Then
                 Exit Sub
             End If
