@@ -37,6 +37,8 @@ Public Class clsSurfaceSeperationLineDataSegment
 
     Public Function Clone() As clsSurfaceSeperationLineDataSegment
         Dim lData As New clsSurfaceSeperationLineDataSegment(P12D, P22D)
+        lData.P13D = P13D.Clone()
+        lData.P23D = P23D.Clone()
         Clone = lData
     End Function
 
@@ -265,6 +267,7 @@ Public Class clsSurfaceSeperationLine
         m_dragging = True
         m_dragFromPoint.X = pPt.X
         m_dragFromPoint.Y = pPt.Y
+        m_dragToPoint = pPt
 
         LineDataDrag = LineData.Clone
     End Sub
