@@ -544,7 +544,7 @@ Public Class clsSurface
         Return (m_iSelectedOpening > 0)
     End Function
     Public Function IsThereASelectedTSCOnSurface() As Boolean
-        Return Not (Me.TSCOnSurface Is Nothing)
+        Return Not (m_TSCOnSurfaceSelected Is Nothing)
     End Function
     Public Sub New()
         MyBase.New()
