@@ -235,9 +235,8 @@ Public Class clsSurfacePart
         If Me.AdjacenciesForThisSurfacePart IsNot Nothing Then
             Me.ResetAdjacencies()
         End If
-        Me.AdjacenciesForThisSurfacePart = Nothing
         If pCreateNewEmptyCollection Then
-
+            Me.AdjacenciesForThisSurfacePart = Nothing
 
         Else
             If Me.AdjacenciesForThisSurfacePart IsNot Nothing Then
@@ -529,6 +528,9 @@ Public Class clsSurfacePart
 
     Public Sub New(ByVal pParent As clsSurface, ByVal pPath As System.Drawing.Drawing2D.GraphicsPath, ByVal pPartNumber As Integer)
 
+        If m_Path IsNot Nothing AndAlso m_Path IsNot pPath Then
+            m_Path.Dispose()
+        End If
         Me.Path = pPath
         Me.UpdateSurfacePartPoly()
 
