@@ -534,7 +534,11 @@ Public Class clsTSCs
     '  Removes a TSC from the array list
     '  <param name="TSC">The TSC to remove</param>
     Public Sub DeleteTSC(ByVal cTSC As clsTSC)
+        Dim iRemoved As Integer = m_TSCs.IndexOf(cTSC)
         m_TSCs.Remove(cTSC)
+        If iRemoved >= 0 AndAlso iRemoved < m_TSCsDefault Then
+            m_TSCsDefault -= 1
+        End If
         If m_TSCsDefault > m_TSCs.Count - 1 Then
             m_TSCsDefault = m_TSCs.Count - 1
         End If
