@@ -120,8 +120,10 @@ Public Class clsTransforms
 
     Public ReadOnly Property InverseOriginMatrix() As Matrix
         Get
-            Dim m As New Matrix()
-            m = OriginMatrix.Clone
+            Dim m As Matrix
+            Using o As Matrix = OriginMatrix
+                m = o.Clone
+            End Using
             m.Invert()
             InverseOriginMatrix = m
         End Get
