@@ -38,13 +38,13 @@ Public Class clsUndoRedoStack
             End If
             While (lCurrentStackSize + UndoRedoItem.BaseStreamForEntry.Length / 1024 > lMaximumStackSize)
                 If Count = 1 Then
-                    PopFromBottom()
+                    PopFromBottom().CleanUp()
                     Add(UndoRedoItem)
                     TurnProgressBarOff(False)
                     DisplayWarning("The action just performed cannot be undone. This may be because your current project is particularly large, or because the amount of memory allocated for the Undo/Redo feature is too small.Please look under Tools/Options to increase this allocation if you wish.", "StackSizeWarning", frm, True)
                     Exit Sub
                 End If
-                PopFromBottom()
+                PopFromBottom().CleanUp()
                 lCurrentStackSize = GetCurrentStackSizeInKB()
             End While
         End If
