@@ -43,7 +43,7 @@ Public Class clsWindowManagement
 
             m_Key = m_Key + 1
 
-            If Not curForm Is Nothing Then
+            If Not curForm Is Nothing AndAlso Not curForm Is pForm Then
                 FormLastCont.Add(pForm, curForm)
             End If
             curForm = pForm
