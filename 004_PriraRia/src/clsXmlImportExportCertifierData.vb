@@ -428,7 +428,7 @@ Public Class clsXmlImportExportCertifierData
         ' The schema reference is always version 0005, whatever version the data was loaded from,
         ' so saving upgrades older files; the element names below must stay in step with that
         ' schema, because Load validates a re-imported file against it.
-        attrib = _document.CreateAttribute("xsi:noNamespaceSchemaLocation", "xsi")
+        attrib = _document.CreateAttribute("xsi:noNamespaceSchemaLocation", "http://www.w3.org/2001/XMLSchema-instance")
         attrib.InnerText = "BDCC_CertifierData_0005.xsd"
         documentelement.Attributes.Append(attrib)
 
@@ -568,6 +568,8 @@ Public Class clsXmlImportExportCertifierData
                     pFileNameShort = fileDetails.Name
 
                     reader = New XmlTextReader(_fileName)
+                    ' External entities and DTDs are not fetched; only the file itself is read.
+                    reader.XmlResolver = Nothing
                     ' Whitespace-only nodes are skipped so indentation does not show up as extra
                     ' child nodes in the loaded document.
                     reader.WhitespaceHandling = WhitespaceHandling.None
