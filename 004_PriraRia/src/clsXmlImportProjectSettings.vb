@@ -426,6 +426,7 @@ Public Class clsXmlImportProjectSettings
         _handledXmlSchemeNames.Add("CommercialEPCPrireRelXML_AAAA001.xsd")
         _handledXmlSchemeNames.Add("CommercialEPCPrireRelXML_AAAA002.xsd")
         _handledXmlSchemeNames.Add("CommercialEPCPrireRelXML_AAAA003.xsd")
+        _handledXmlSchemeNames.Add("CommercialEPCPrireRelXML_AAAA004.xsd")
 
     End Sub
 
