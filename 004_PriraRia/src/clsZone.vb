@@ -1714,7 +1714,6 @@ End Sub
           lAbstractGPath = Polyhedron.Get2DAbstractRepresentation(lClsFace, True)
         End If
 
-        lWorldGPath = New System.Drawing.Drawing2D.GraphicsPath
         lWorldGPath = basGraphics.TransformToWorld(lAbstractGPath, Transforms)
 
         If basGlobalSettings.IsFaceSelected(lClsFace) Then
@@ -1743,6 +1742,10 @@ End Sub
             lPtWorld = lWorldGPath.PathPoints(iIndxWorldGPath)
             HighlightVertex(g, lPtWorld.X, lPtWorld.Y, SELECTED_OBJECT_COLOUR)
           Next
+        End If
+
+        If Not basGlobalSettings.IsFaceSelected(lClsFace) Then
+          lWorldGPath.Dispose()
         End If
       Next iIndxFace
     End Using
@@ -2087,7 +2090,7 @@ End Sub
                   lGpcVertexList = lNewPolyGon.Contour(ilCount)
                   lGPath = lGpcVertexList.ToGraphicsPath
                   If lNewPolyGon.ContourIsHole(ilCount) Then
-                    lAdjustAreaByThisSurface = lAdjustAreaByThisSurface + basGraphics.GetGeneralAreaInMetres(lGPath.PathPoints)
+                    lAdjustAreaByThisSurface = lAdjustAreaByThisSurface - basGraphics.GetGeneralAreaInMetres(lGPath.PathPoints)
                   Else
                     lAdjustAreaByThisSurface = lAdjustAreaByThisSurface + basGraphics.GetGeneralAreaInMetres(lGPath.PathPoints)
                   End If
