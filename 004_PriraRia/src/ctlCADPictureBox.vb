@@ -431,12 +431,12 @@ Public Class ctlCADPictureBox
             _mouseButtonPressedXButton2 = True
         End If
 
-        ' Only a left press records the zoom and pan base point; right-drag zooming uses whatever
-        ' SetZoomPanPosition last stored.
+        ' A left or right press records the zoom and pan base point used by drag panning and
+        ' right-drag zooming.
         If _currentMode = ectlCADPictureBoxMode.ZoomAndPan Then
             ' handle ZoomAndPan mode
-            If _mouseButtonPressedLeft And e.Button = Windows.Forms.MouseButtons.Left Then
-                'set the current pan,zoom, etc. position only if the left mouse button is clicked
+            If (_mouseButtonPressedLeft And e.Button = Windows.Forms.MouseButtons.Left) Or (_mouseButtonPressedRight And e.Button = Windows.Forms.MouseButtons.Right) Then
+                'set the current pan,zoom, etc. position when the left or right mouse button is clicked
                 Dim newPosition As PointF = New PointF(e.X, e.Y)
                 SetZoomPanPosition(newPosition)
             End If
