@@ -27,8 +27,8 @@ Partial Class ctlCombo
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ctlCombo))
-        Me._errProviderError = New System.Windows.Forms.ErrorProvider()
-        Me._errProviderWarning = New System.Windows.Forms.ErrorProvider()
+        Me._errProviderError = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me._errProviderWarning = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.imgList = New System.Windows.Forms.ImageList(Me.components)
         '
         '_errProviderError
