@@ -351,13 +351,14 @@ Friend Class ctlCombo
             'Show a warning, if a text was set and no item is selected
             If Me._textSet <> "" And Me.SelectedIndex = -1 Then
                 ' The prefix already contains the value name, so SetMessage must not add it a
-                ' second time. This leaves IncludeValueName False for every later SetMessage call
-                ' as well.
+                ' second time. IncludeValueName is set back to its previous value afterwards.
+                Dim savedIncludeValueName As Boolean = Me.IncludeValueName
                 Me.IncludeValueName = False
                 Dim prefix As String = ConstructMessagePrefixHandleNotSet()
                 ' Example: no custom prefix and ValueName "Unit" with stored text "Old" gives "No
                 ' longer defined Unit:" & vbCrLf & "Old".
                 SetMessage(eMessageKind.Warning, prefix & vbCrLf & Me._textSet)
+                Me.IncludeValueName = savedIncludeValueName
                 ' Only ResetValidation sets this back to False; clearing the message does not.
                 _handleNotSetWarningSymbolDisplayedBefore = True
             End If
