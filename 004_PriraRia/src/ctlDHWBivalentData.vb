@@ -10,6 +10,7 @@ Public Class ctlDHWBivalentData
     Private m_Initialized As Boolean = False
     Private m_ZoneDHWBivalentData As clsDHWBivalentData
     Private m_SelDHWBivalent As clsDHWBivalent = Nothing
+    Private m_LoadLeftFont As Font = Nothing
 
     ''' <summary>
     ''' pDHWBivalentData must not be Nothing; the first entry, if any, starts out selected.
@@ -187,11 +188,11 @@ Public Class ctlDHWBivalentData
             ' value.
             lblLoadLeftValue.Text = Format(100 - m_ZoneDHWBivalentData.GetSumPercentLoad(), "0.00") & " %"
             If m_ZoneDHWBivalentData.IsSumPercentageLess100Percent() Then
-                lblLoadLeftValue.Font = New Font(lblLoadLeftValue.Font, FontStyle.Regular)
+                SetLoadLeftFontStyle(FontStyle.Regular)
                 lblLoadLeftValue.ForeColor = System.Drawing.Color.Black
                 lblNoLoadLeft.Visible = False
             Else
-                lblLoadLeftValue.Font = New Font(lblLoadLeftValue.Font, FontStyle.Bold)
+                SetLoadLeftFontStyle(FontStyle.Bold)
                 lblLoadLeftValue.ForeColor = System.Drawing.Color.Red
                 lblNoLoadLeft.Visible = True
             End If
@@ -199,6 +200,14 @@ Public Class ctlDHWBivalentData
         m_InTransferToControls.Down()
 
         Me.ResumeLayout()
+    End Sub
+
+    Private Sub SetLoadLeftFontStyle(ByVal pStyle As FontStyle)
+        If lblLoadLeftValue.Font.Style = pStyle Then Exit Sub
+        Dim lOldFont As Font = m_LoadLeftFont
+        m_LoadLeftFont = New Font(lblLoadLeftValue.Font, pStyle)
+        lblLoadLeftValue.Font = m_LoadLeftFont
+        If lOldFont IsNot Nothing Then lOldFont.Dispose()
     End Sub
 
     Private Sub HandleDHWBivalentSelectedChange()
