@@ -158,6 +158,7 @@ Partial Class ctlGraphicalAssettRating
 
         With Me.m_Bands(pBandNewIndex)
             .Caption = pCaption
+            .NamesOther = pNamesOther
             .BoundLower_Caption = pBoundLower_Caption
             .BoundUpper_Caption = pBoundUpper_Caption
             .BoundLower = pBoundLower
