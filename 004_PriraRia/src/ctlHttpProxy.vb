@@ -26,8 +26,8 @@ Public Class ctlHttpProxy
             .UseGlobalSettingsInputTypeCharSetAutoComplete = False
             .AutoCorrectEnabled = False
             .InputType = gGlobalValidatedTextBoxM.egGlobalValidatedTextBoxInputType.UserDefined
-            ' The address may contain only lower-case letters, digits and dots.
-            .InputCharSet = "abcdefghijklmnopqrstuvwxyz0123456789."
+            ' The address may contain only lower-case letters, digits, hyphens and dots.
+            .InputCharSet = "abcdefghijklmnopqrstuvwxyz0123456789.-"
         End With
         With txtPort
             .UseGlobalSettingsInputTypeCharSetAutoComplete = False
