@@ -405,6 +405,10 @@ Public Class ctlPDFPictureBoxMeasure
             ' A new document always opens at the first page, fitted to the panel.
             _pdfDoc = value
             _currentPageNumber = 0
+            _measureDone = False
+            ' The page image is dropped, not disposed: the caller may have taken it through
+            ' CurrentPageImage before detaching the document.
+            _currentPageImage = Nothing
             CreateCurrentPageImage()
             ZoomExtents()
             UpdateToolbarAndDisplay()
@@ -735,7 +739,7 @@ Public Class ctlPDFPictureBoxMeasure
 
         If _currentMode = ectlPictureBoxCustomMode.ZoomAndPan Then
 
-            If _mouseButtonPressedLeft And e.Button = Windows.Forms.MouseButtons.Left Then
+            If (_mouseButtonPressedLeft And e.Button = Windows.Forms.MouseButtons.Left) Or (_mouseButtonPressedRight And e.Button = Windows.Forms.MouseButtons.Right) Then
 
                 Dim pt As PointF = New PointF(e.X, e.Y)
                 SetZoomPanPosition(pt)
