@@ -613,7 +613,7 @@ Partial Public Class ctlProjectSettings
         Me.txtCertifierTradingName.ValidationIcons = True
         Me.txtCertifierTradingName.Value = New Decimal(New Integer() {0, 0, 0, 0})
         Me.txtCertifierTradingName.ValueNameFrom = gGlobalValidatedTextBoxCntrl.eValueNameFrom.Label
-        Me.txtCertifierTradingName.ValueNameLabel = Me.lblCertifierAccreditationScheme
+        Me.txtCertifierTradingName.ValueNameLabel = Me.lblCertifierTradingName
         Me.txtCertifierTradingName.ValueNameRadioButton = Nothing
         Me.txtCertifierTradingName.ValueNameString = ""
         '
