@@ -112,6 +112,7 @@ Partial Public Class ctlProjectSettings
       ' below, with the mapped name. Every Up needs a matching Down at the end of the routine, or
       ' that handler stays silenced.
       InTransfer.Up()
+      Try
 
       txtCertifierName.Text = pXmlImport.CertifierName
       txtCertifierEmailAddress.Text = pXmlImport.CertifierEmailAddress
@@ -191,7 +192,9 @@ Partial Public Class ctlProjectSettings
          tabctrlProjectDetailsCertifier.SelectedTab = tabPageCertifierDetails
       End If
 
-      InTransfer.Down()
+      Finally
+         InTransfer.Down()
+      End Try
    End Sub
 
    Private Sub cmdCertifierDataSaveToXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -283,6 +286,7 @@ Partial Public Class ctlProjectSettings
 
       ' Paired with ResumeLayout at the end, so no layout pass runs while these fields change.
       Me.SuspendLayout()
+      Try
 
       ' The UPRN and MPRN boxes are enabled only while this import runs. Their states were saved
       ' just above and are put back after SetControlStates, so the import leaves both boxes as
@@ -315,6 +319,7 @@ Partial Public Class ctlProjectSettings
       Me.txtCertifierName.Text = pXmlImport.EnergyAssessor_Name
       ' This import sets only the assessor's name, so the old contact fields are cleared rather
       ' than left over from a previous assessor.
+      txtCertifierEmailAddress.Text = ""
       txtCertifierPhoneNo.Text = ""
       txtCertifierAddress.Text = ""
       txtCertifierCity.Text = ""
@@ -414,7 +419,9 @@ Partial Public Class ctlProjectSettings
       Me.txtGeneralUPRN.Enabled = vSavedUpdatedIsEnabledForUPRN
       Me.TxtGeneralMPRN.Enabled = vSavedUpdatedIsEnabledForMPRN
 
-      Me.ResumeLayout()
+      Finally
+         Me.ResumeLayout()
+      End Try
 
    End Sub
 
@@ -445,6 +452,7 @@ Partial Public Class ctlProjectSettings
          .Title = "Selection of an XML file for Import Building Details, Certifier & Insurance Details"
       End With
 
+      Try
       Dim vResult As System.Windows.Forms.DialogResult = Me.dlgOpenFile.ShowDialog()
       If vResult = Windows.Forms.DialogResult.OK Then
          vXMLFileName = Me.dlgOpenFile.FileName
@@ -475,6 +483,9 @@ Partial Public Class ctlProjectSettings
             End If
          End If
       End If
+      Catch ex As Exception
+         ReportError(ex)
+      End Try
 
       lblCertifierStatus.Visible = IsCertifierStatusAvailable(ctlCboCertifierAccreditationScheme.Text)
       cboCertifierStatus.Visible = IsCertifierStatusAvailable(ctlCboCertifierAccreditationScheme.Text)
