@@ -248,11 +248,11 @@ Partial Public Class ctlProjectSettings
                                                               And chkSpecConsModPortBuildingModularPortable.Checked _
                                                               And optSpecConsModPortLessThan2years.Checked)
 
-        ' In VB, And binds tighter than Or, so this reads as (enabled, checked, less than 2 years
-        ' and TER/BER unavailable) Or (more than 2 years and over 70 percent).
+        ' This reads as (enabled and checked) And ((less than 2 years and TER/BER unavailable)
+        ' Or (more than 2 years and over 70 percent)).
         bSpecConsModPortEnabled = (chkSpecConsModPortBuildingModularPortable.Enabled And chkSpecConsModPortBuildingModularPortable.Checked _
-                                    And (optSpecConsModPortLessThan2years.Checked And chkSpecConsModPortTERBERNotAvailableBeforeOct2010.Checked) _
-                                Or (optSpecConsModPortMoreThan2Years.Checked And chkSpecConsModPortMoreThan70Percent.Checked))
+                                    And ((optSpecConsModPortLessThan2years.Checked And chkSpecConsModPortTERBERNotAvailableBeforeOct2010.Checked) _
+                                Or (optSpecConsModPortMoreThan2Years.Checked And chkSpecConsModPortMoreThan70Percent.Checked)))
 
         lblSpecConsModPortDateOfManufacture.Enabled = bSpecConsModPortEnabled
         cboSpecConsModPortDateOfManufacture.Enabled = bSpecConsModPortEnabled
