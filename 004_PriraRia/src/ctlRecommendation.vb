@@ -360,8 +360,8 @@ Friend Class ctlRecommendation
         If (lValid) Then
             lMerge = True
             ' NCM and user recommendations are told apart by the code text. Any code other than
-            ' USER takes this branch, whether or not Edited is set.
-            If (txtCode.Text <> clsRecommendation.MapCodeEnumToSBEMString(eRecommendationCode.USER)) Then
+            ' USER takes this branch, but only while Edited is checked.
+            If (txtCode.Text <> clsRecommendation.MapCodeEnumToSBEMString(eRecommendationCode.USER)) And chkEdited.Checked Then
                 If (txtRecComment.Text = "") Then
                     lMerge = False
                     lErrString = "For an edited NCM recommendation you have to enter a comment for the editing."
