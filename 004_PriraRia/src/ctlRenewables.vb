@@ -28,6 +28,7 @@ Public Class ctlRenewables
             ' click handler.
             ReportError(ex, Nothing, basDialogs.eReportErrorKind.MessageBox_Default)
         End Try
+        Me.RefreshButtons()
     End Sub
 
     Private Sub btnConfigurePVS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConfigurePVS.Click
