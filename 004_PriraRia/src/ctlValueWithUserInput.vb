@@ -249,8 +249,8 @@ Public Class ctlValueWithUserInput
 
             Me.m_ValueWithUserInput.ValueUseDefault = Not Me.chkOverride.Checked
 
-            ' False leaves the field's name, places, limits and value as set above.
-            TransferFromClass(False)
+            ' True also applies the limits that belong to the new mode before the value is set.
+            TransferFromClass(True)
 
         End If
 
