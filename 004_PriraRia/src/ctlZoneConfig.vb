@@ -10,6 +10,9 @@ Public Class ctlZoneConfig
 
     Private m_FrmZoneConfig As frmZoneConfig = Nothing
 
+    ' One font is shared by every "i" button, so repopulating the rows does not create new fonts.
+    Private Shared ReadOnly m_ErrorFont As New Drawing.Font("Times New Roman", 10, Drawing.FontStyle.Bold)
+
     Public Sub New()
 
         ' This call is required by the Windows Form Designer.
@@ -265,8 +268,7 @@ Public Class ctlZoneConfig
                     BtnZoneInfo.Name = "btnZoneInfo" & "__" & cZone.ZoneGUID.ToString()
                     BtnZoneInfo.Size = New Size(CType(TextBoxHeight, Integer), CType(BackSpaceHeight, Integer))
                     BtnZoneInfo.Tag = cZone
-                    Dim ErrorFont As New Drawing.Font("Times New Roman", 10, Drawing.FontStyle.Bold)
-                    BtnZoneInfo.Font = ErrorFont
+                    BtnZoneInfo.Font = m_ErrorFont
                     BtnZoneInfo.Text = "i"
                     CheckButton(BtnProp, cZone)
 
@@ -450,6 +452,7 @@ Public Class ctlZoneConfig
 
                 cZone.PasteZoneAttributes(g_MainForm.m_CopiedZoneForAttributes, eZonePasteAttribSel)
                 RedrawZones()
+                g_MainForm.SetDirty(True, "Zone Attribute Pasting", True, 0)
 
         End Select
 
