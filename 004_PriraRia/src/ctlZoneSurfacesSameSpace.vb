@@ -144,7 +144,7 @@ Public Class ctlZoneSurfacesSameSpace
             Select Case m_SelSurfaceSameSpace.SurfaceType
                 Case clsSurfaceSameSpace.eSameSurfaceType.Wall
                     ' Only Wall and FloorOrCeiling choose a construction list; the loop below
-                    ' needs one of them.
+                    ' is skipped without one.
                     lConstructions = basGlobalSettings.WallInternalConstructions
 
                     lblSurfaceWallPerimeterLength.Visible = True
@@ -175,9 +175,11 @@ Public Class ctlZoneSurfacesSameSpace
 
             ' Rebuilt on every transfer because the list depends on the surface type.
             cboConstruction.Items.Clear()
-            For Each lConstruction In lConstructions.Constructions
-                cboConstruction.Items.Add(lConstruction.Name)
-            Next
+            If lConstructions IsNot Nothing Then
+                For Each lConstruction In lConstructions.Constructions
+                    cboConstruction.Items.Add(lConstruction.Name)
+                Next
+            End If
 
             ' An empty construction name means use the default; the combo then only shows that
             ' default and is disabled.
