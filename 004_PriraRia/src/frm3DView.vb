@@ -111,6 +111,7 @@ Public Class frm3DView
         m_bUpdating = True
         chkSolid.Checked = g_b3DSolid
         chkOutline.Checked = g_bShowOutline
+        chkTranslucency.Checked = g_bTranslucency
         chkLighting.Checked = g_bLight
         chkWindowsDoors.Checked = g_bShowWindowsAndDoors
         chkTSCOnSurfaces.Checked = g_bShowTSCOnSurfaces
