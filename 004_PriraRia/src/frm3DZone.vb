@@ -184,26 +184,14 @@ Public Class frm3DZone
 
         For iIndex = 0 To m_Zone.Polyhedron.Vertices.Count - 1
             With m_Zone.Polyhedron.Vertices(iIndex)
-                Select Case .X
-                    Case Is > fMaxX
-                        fMaxX = .X
-                    Case Is < fMinX
-                        fMinX = .X
-                End Select
+                If .X > fMaxX Then fMaxX = .X
+                If .X < fMinX Then fMinX = .X
 
-                Select Case .Y
-                    Case Is > fMaxY
-                        fMaxY = .Y
-                    Case Is < fMinY
-                        fMinY = .Y
-                End Select
+                If .Y > fMaxY Then fMaxY = .Y
+                If .Y < fMinY Then fMinY = .Y
 
-                Select Case .Z
-                    Case Is > fMaxZ
-                        fMaxZ = .Z
-                    Case Is < fMinZ
-                        fMinZ = .Z
-                End Select
+                If .Z > fMaxZ Then fMaxZ = .Z
+                If .Z < fMinZ Then fMinZ = .Z
             End With
         Next
 
@@ -444,25 +432,25 @@ Public Class frm3DZone
 
         Dim fNewCoord As Single
 
-        ' A vertex counts as moved if any of its three grid values, converted back to abstract
-        ' units, differs from the stored value. Y is compared negated because the grid shows Y
-        ' with its sign flipped.
+        ' A vertex counts as moved if any of its three grid values differs from the stored value
+        ' as the grid would show it, in metres to six decimals. Y is compared negated because the
+        ' grid shows Y with its sign flipped.
         For iCol As Integer = 2 To 6 Step 2
             For iRow As Integer = 0 To m_Zone.Polyhedron.Vertices.Count - 1
-                fNewCoord = ConvertMetresToAbstract(SafeCSng(Grid1.Cell(iRow + 1, iCol).Text))
+                fNewCoord = SafeCSng(Grid1.Cell(iRow + 1, iCol).Text)
 
                 Select Case iCol
                     Case 2
-                        If m_Zone.Polyhedron.Vertices(iRow).X <> fNewCoord Then
+                        If SafeCSng(Format(Convert3DToMetres(m_Zone.Polyhedron.Vertices(iRow).X), "0.000000")) <> fNewCoord Then
                             VerticesMoved(iRow) = True
                         End If
 
                     Case 4
-                        If m_Zone.Polyhedron.Vertices(iRow).Y <> -fNewCoord Then
+                        If SafeCSng(Format(Convert3DToMetres(-m_Zone.Polyhedron.Vertices(iRow).Y), "0.000000")) <> fNewCoord Then
                             VerticesMoved(iRow) = True
                         End If
                     Case 6
-                        If m_Zone.Polyhedron.Vertices(iRow).Z <> fNewCoord Then
+                        If SafeCSng(Format(Convert3DToMetres(m_Zone.Polyhedron.Vertices(iRow).Z), "0.000000")) <> fNewCoord Then
                             VerticesMoved(iRow) = True
                         End If
                 End Select
