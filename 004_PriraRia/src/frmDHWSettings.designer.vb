@@ -270,7 +270,7 @@ Partial Class frmDHWSettings
         Me.nudStoreInsulatThick.ValidationIcons = True
         Me.nudStoreInsulatThick.Value = New Decimal(New Integer() {2, 0, 0, 0})
         Me.nudStoreInsulatThick.ValueNameFrom = PriraRia.ctlNumericUpDown.eValueNameFrom.Label
-        Me.nudStoreInsulatThick.ValueNameLabel = Me.lblCirculationLosses
+        Me.nudStoreInsulatThick.ValueNameLabel = Me.lblStoreInsulatThick
         Me.nudStoreInsulatThick.ValueNameRadioButton = Nothing
         Me.nudStoreInsulatThick.ValueNameString = "Seasonal Efficiency manually"
         '
