@@ -156,7 +156,7 @@ Public Class frmExtraThermalBridgeSettings
                     ' An empty cell counts as invalid, as well as text that is not numeric.
                     If (gridExtraThermalBridgeSettings.Cell(e.Row, e.Col).Text = "" OrElse IsNumeric(gridExtraThermalBridgeSettings.Cell(e.Row, e.Col).Text) = False) Then
                         MsgBox("Please enter a valid numeric value in the cell")
-                        gridExtraThermalBridgeSettings.Cell(e.Row, e.Col - 1).SetFocus()
+                        gridExtraThermalBridgeSettings.Cell(e.Row, e.Col).SetFocus()
                     End If
                 End If
             End If
