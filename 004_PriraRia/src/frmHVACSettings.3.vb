@@ -33,9 +33,10 @@ Partial Friend Class frmHVACSettings
 
             RefreshSystemAdjustmentLabels()
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
