@@ -31,7 +31,7 @@ Public Class frmInputBox
             Return Me.txtValue.Text
         End Get
         Set(ByVal Value As String)
-            Me.txtValue.Text = ""
+            Me.txtValue.Text = Value
         End Set
     End Property
 
