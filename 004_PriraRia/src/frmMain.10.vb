@@ -373,7 +373,7 @@ Partial Friend Class frmMain
             m_ViewPDF = True
             mnuItemViewPDFFile.Checked = True
             mnuItemDetachPDF.Enabled = True
-            mnuCADOptions.Enabled = True
+            mnuCADOptions.Enabled = Not (g_CADImage Is Nothing)
             mnuPDFOptions.Enabled = True
         Else
             m_ViewPDF = False
@@ -471,6 +471,7 @@ Partial Friend Class frmMain
 
         If bShow Then
             m_ViewPicture = True
+            btnPicture.Pushed = True
             mnuItemViewPicture.Checked = True
             mnuItemDetachPicture.Enabled = True
             mnuPictureOptions.Enabled = True
