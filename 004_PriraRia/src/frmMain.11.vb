@@ -12,7 +12,7 @@ Partial Friend Class frmMain
 
     Private Shared Function GetAbstractTopLeftOfSelectedZones() As PointF
         ' Get top left of the zones in abstract co-ords
-        Dim TopLeft As New PointF(1000000000.0#, 0)
+        Dim TopLeft As New PointF(1000000000.0#, 1000000000.0#)
         Dim zZone As clsZone
         Dim vVertex As cls3DCoord
         Dim i As Integer, j As Integer
@@ -35,16 +35,16 @@ Partial Friend Class frmMain
                     If vVertex.Y < TopLeft.Y Then TopLeft.Y = vVertex.Y
                 ElseIf View2D = eView2D.Left Then
                     If TopLeft.X > vVertex.Y Then TopLeft.X = vVertex.Y
-                    If TopLeft.Y < vVertex.Z Then TopLeft.Y = -vVertex.Z 'plan with inversion
+                    If TopLeft.Y > -vVertex.Z Then TopLeft.Y = -vVertex.Z 'plan with inversion
                 ElseIf View2D = eView2D.Front Then
                     If TopLeft.X > vVertex.X Then TopLeft.X = vVertex.X
-                    If TopLeft.Y < vVertex.Z Then TopLeft.Y = -vVertex.Z 'plan with inversion
+                    If TopLeft.Y > -vVertex.Z Then TopLeft.Y = -vVertex.Z 'plan with inversion
                 ElseIf View2D = eView2D.Right Then
                     If TopLeft.X > -vVertex.Y Then TopLeft.X = -vVertex.Y
-                    If TopLeft.Y < vVertex.Z Then TopLeft.Y = -vVertex.Z 'plan with inversion
+                    If TopLeft.Y > -vVertex.Z Then TopLeft.Y = -vVertex.Z 'plan with inversion
                 Else '3D
                     If TopLeft.X > -vVertex.X Then TopLeft.X = -vVertex.X
-                    If TopLeft.Y < vVertex.Z Then TopLeft.Y = -vVertex.Z 'plan with inversion
+                    If TopLeft.Y > -vVertex.Z Then TopLeft.Y = -vVertex.Z 'plan with inversion
                 End If
             Next
         Next i
