@@ -600,6 +600,7 @@ Partial Friend Class frmMain
                     g_PictureMemoryStream = New MemoryStream
                     pictureStream = File.OpenRead(strPictureFileName)
                     pictureStream.CopyTo(g_PictureMemoryStream)
+                    g_PictureMemoryStream.Position = 0
 
                     g_Picture = Image.FromStream(g_PictureMemoryStream)
 
