@@ -39,9 +39,7 @@ Partial Friend Class frmMain
                 pY = -pDrawingHeight * Transforms.ZoomValue / 2 'because we are drawing upside down
             Else
                 pX = ConvertMetresToAbstract(m_frectExtentsCAD.TopLeft.X * g_CADScaleAdjustment) * Transforms.ZoomValue
-                pX = -(ConvertMetresToAbstract(Math.Sqrt((m_frectExtentsCAD.BottomRight.X - m_frectExtentsCAD.TopLeft.X) ^ 2) * g_CADScaleAdjustment) * Transforms.ZoomValue / 2)
-                pY = ConvertMetresToAbstract(-m_frectExtentsCAD.TopLeft.Y * g_CADScaleAdjustment) * Transforms.ZoomValue
-                pY = -(ConvertMetresToAbstract(Math.Sqrt((m_frectExtentsCAD.BottomRight.Y - m_frectExtentsCAD.TopLeft.Y) ^ 2) * g_CADScaleAdjustment) * Transforms.ZoomValue / 2) 'because we are drawing upside down
+                pY = ConvertMetresToAbstract(-m_frectExtentsCAD.TopLeft.Y * g_CADScaleAdjustment) * Transforms.ZoomValue 'because we are drawing upside down
             End If
 
             'Get the width of the rectangle
