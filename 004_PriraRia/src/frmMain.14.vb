@@ -515,6 +515,7 @@ Partial Friend Class frmMain
                 ReportError(ex)
             Finally
                 FZone.Close()
+                FZone.Dispose()
             End Try
         End Try
     End Sub
