@@ -24,6 +24,7 @@ Partial Friend Class frmMain
 
 
         Dim bCancelled As Boolean = False
+        Dim bCounterRaised As Boolean = False
         Try
 
             Dim bUseAdjacencyWithMaterial As Boolean
@@ -75,6 +76,7 @@ Partial Friend Class frmMain
 
             'Increment the in update adjacencies calculation queueing variable
             m_InUpdateAdjacenciesCalculation.Up()
+            bCounterRaised = True
 
             'Turn the progress bar on
             TurnProgressBarOn(False, True)
@@ -166,7 +168,7 @@ Partial Friend Class frmMain
                 Next lLayerCount
 
                 If bProcessCancelled Then
-                    Me.m_InUpdateAdjacenciesCalculation.Down()
+                    If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
                     RefreshLayerPanel()
                     Application.DoEvents()
                     Throw New clsProgressBarCancelException
@@ -176,7 +178,7 @@ Partial Friend Class frmMain
             Catch ex As clsZoneExternalTrianglesCannotBeRefreshedException
                 Throw New clsZoneExternalTrianglesCannotBeRefreshedException(ex.Message, ex)
             Catch ex As clsProgressBarCancelException
-                Me.m_InUpdateAdjacenciesCalculation.Down()
+                If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
                 RefreshLayerPanel()
                 Application.DoEvents()
                 Throw New clsProgressBarCancelException(ex.Message, ex)
@@ -213,13 +215,13 @@ Partial Friend Class frmMain
 
                 ' allow cancel for the adjacency calcs
                 If bProcessCancelled Then
-                    Me.m_InUpdateAdjacenciesCalculation.Down()
+                    If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
                     RefreshLayerPanel()
                     Application.DoEvents()
                     Throw New clsProgressBarCancelException()
                 End If
             Catch ex As clsProgressBarCancelException
-                Me.m_InUpdateAdjacenciesCalculation.Down()
+                If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
                 RefreshLayerPanel()
                 Application.DoEvents()
                 Throw New clsProgressBarCancelException(ex.Message, ex)
@@ -254,13 +256,13 @@ Partial Friend Class frmMain
 
                 ' allow cancel for the adjacency calcs
                 If bProcessCancelled Then
-                    Me.m_InUpdateAdjacenciesCalculation.Down()
+                    If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
                     RefreshLayerPanel()
                     Application.DoEvents()
                     Throw New clsProgressBarCancelException
                 End If
             Catch ex As clsProgressBarCancelException
-                Me.m_InUpdateAdjacenciesCalculation.Down()
+                If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
                 RefreshLayerPanel()
                 Application.DoEvents()
                 Throw New clsProgressBarCancelException(ex.Message, ex)
@@ -293,8 +295,11 @@ Partial Friend Class frmMain
                     End If
                 Next lLayerCount
 
+                If bProcessCancelled Then
+                    Throw New clsProgressBarCancelException
+                End If
             Catch ex As clsProgressBarCancelException
-                Me.m_InUpdateAdjacenciesCalculation.Down()
+                If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
                 RefreshLayerPanel()
                 Application.DoEvents()
                 Throw New clsProgressBarCancelException(ex.Message, ex)
@@ -306,7 +311,7 @@ Partial Friend Class frmMain
             TurnProgressBarOff(True)
 
             'Turn off the in update adjacencies calculations
-            Me.m_InUpdateAdjacenciesCalculation.Down()
+            If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
 
             ' redraw
             RedrawLayerPanel()
@@ -375,7 +380,7 @@ Partial Friend Class frmMain
             g_bAdjacenciesCalculated = False
             bCancelled = True
             ResetAdjacencies()
-            Me.m_InUpdateAdjacenciesCalculation.Down()
+            If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
             RefreshLayerPanel()
             Application.DoEvents()
 
@@ -389,9 +394,10 @@ Partial Friend Class frmMain
 
         Catch ex As Exception
             ResetAdjacencies()
+            bCancelled = True
             ReportError(ex, Nothing, basDialogs.eReportErrorKind.MessageBox_Default)
 
-            Me.m_InUpdateAdjacenciesCalculation.Down()
+            If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
             RefreshLayerPanel()
             Application.DoEvents()
         Finally
@@ -403,7 +409,7 @@ Partial Friend Class frmMain
             TurnProgressBarOff(True)
 
             'Turn off the in adjacency calculation flag 
-            Me.m_InUpdateAdjacenciesCalculation.Down()
+            If bCounterRaised Then Me.m_InUpdateAdjacenciesCalculation.Down() : bCounterRaised = False
 
             ' redraw
             RedrawLayerPanel()
