@@ -140,8 +140,8 @@ Partial Friend Class frmMain
             If WidthOfBuilding > ActualScreenWidthInMetres Or _
                 HeightOfBuilding > ActualScreenHeightInMetres Then
 
-                While WidthOfBuilding > ActualScreenWidthInMetres Or _
-                HeightOfBuilding > ActualScreenHeightInMetres
+                While (WidthOfBuilding > ActualScreenWidthInMetres Or _
+                HeightOfBuilding > ActualScreenHeightInMetres) And Me.Transforms.CanZoomOut
                     ' Zooms out until both sides fit, then goes one more step out to leave a
                     ' margin round the building.
                     ZoomOut()
@@ -151,7 +151,7 @@ Partial Friend Class frmMain
                 ZoomOut()
             Else
                 While WidthOfBuilding < ActualScreenWidthInMetres And _
-                HeightOfBuilding < ActualScreenHeightInMetres
+                HeightOfBuilding < ActualScreenHeightInMetres And Me.Transforms.CanZoomIn
                     ' Zooms in while the building is strictly smaller on both sides. The loop
                     ' stops one step too far in, so the two steps out after it bring the building
                     ' back inside with a margin.
@@ -574,7 +574,7 @@ Public Sub GetScreenWidthAndHeightInMetres(ByRef ScreenWidthInMetres As Single, 
                 Else
                     Me.mnuPasteZoneAttributesMain.Enabled = True
                 End If
-                Me.mnuCopyZones.Enabled = True
+                Me.mnuCopyZoneMain.Enabled = True
             End If
 
         Else
@@ -592,6 +592,8 @@ Public Sub GetScreenWidthAndHeightInMetres(ByRef ScreenWidthInMetres As Single, 
             ' only for placeholders.
             Me.mnuEditZoneHVACSettingsMain.Visible = Not Zone.IsZoneUnheated() And Not Zone.IsZonePlaceholder
             Me.mnuEditZoneDHWSettingsMain.Visible = Not Zone.IsZonePlaceholder
+            Me.mnuEditZoneHVACSettingsMain.Enabled = True
+            Me.mnuEditZoneDHWSettingsMain.Enabled = True
 
             'NB Copy and Paste "Feature"
             Me.mnuCopyZoneAttributesMain.Enabled = True
@@ -601,6 +603,7 @@ Public Sub GetScreenWidthAndHeightInMetres(ByRef ScreenWidthInMetres As Single, 
                 Me.mnuPasteZoneAttributesMain.Enabled = True
             End If
             Me.mnuDeleteZoneMain.Enabled = True
+            Me.mnuCopyZoneMain.Enabled = True
             ' Rotation is offered only in plan view.
             If Me.mnuPlanView.Checked Then
                 Me.mnuRotateZoneMain.Enabled = True
@@ -608,9 +611,9 @@ Public Sub GetScreenWidthAndHeightInMetres(ByRef ScreenWidthInMetres As Single, 
                 Me.mnuRotateZoneMain.Enabled = False
             End If
             If g_b3DViewFormOpen Then
-                Me.mnuEditZoneIn3D.Enabled = False
+                Me.mnuEditZoneIn3DMain.Enabled = False
             Else
-                Me.mnuEditZoneIn3D.Enabled = True
+                Me.mnuEditZoneIn3DMain.Enabled = True
             End If
         End If
     End Sub
