@@ -22,9 +22,9 @@ Partial Friend Class frmMain
 			Dim iSurfaceNumberTD As Integer
 			Dim nd As TreeNode = tvBuilding.SelectedNode
 			Dim tagData As clsTreeNodeTagData = New clsTreeNodeTagData(nd)
-			' Only Surface Main or Whole nodes are accepted. The exception is caught by the menu
-			' handler and passed to ReportError, so no dialog opens.
-			If Not tagData.IsSurfaceNodeSurfaceMainOrWhole Then Throw New Exception( "No Surface Node Selected")
+			' Surface Main, Whole and Part nodes are accepted; a Part node edits its whole surface.
+			' The exception is caught by the menu handler and passed to ReportError, so no dialog opens.
+			If Not (tagData.IsSurfaceNodeSurfaceMainOrWhole OrElse tagData.IsSurfaceNodeSurfacePart) Then Throw New Exception( "No Surface Node Selected")
 			' Must run before ReferencedZone and ReferencedFace are read, as they are filled here.
 			tagData.SetReferencedObjects()
 			zone = tagData.ReferencedZone
