@@ -339,7 +339,7 @@ Partial Friend Class frmMain
     Try
       If DisableCriticalEventsCalculationProgressBar("tvBuilding_MouseMove") Then Exit Sub
       '-------
-      m_bOver2DPanel = True
+      m_bOverTreeView = True
     Catch ex As Exception
       ReportError(ex)
     End Try
