@@ -1860,7 +1860,7 @@ Partial Class frmMain
         '
         Me.mnuTools.Index = 4
         Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuItemCalculate, Me.mnuItemTestCompliance, Me.mnuShowHistoricResults, Me.MenuItem6, Me.mnuItemCompass, Me.MenuItem7, Me.mnuItemOptions, Me.MenuItem30, Me.mnuItemLANSettings})
-        Me.mnuTools.Shortcut = System.Windows.Forms.Shortcut.CtrlL
+        Me.mnuTools.Shortcut = System.Windows.Forms.Shortcut.None
         Me.mnuTools.Text = "&Tools"
         '
         'mnuItemCalculate
