@@ -173,6 +173,10 @@ Partial Friend Class frmMain
                     myCompressedStream.Seek(0, SeekOrigin.Begin)
 
                     Try
+                        If (myCompressedFile IsNot Nothing) Then
+                            myCompressedFile.Close()
+                            myCompressedFile = Nothing
+                        End If
                         If (File.Exists(sFileNameCCZ)) Then
                             File.Delete(sFileNameCCZ)
                         End If
@@ -213,6 +217,10 @@ Partial Friend Class frmMain
 
                         End If
                         Call ReportError(myException, sErrorMsg, eReportErrorKind.MessageBox_Default)
+                        If (myCompressedFile IsNot Nothing) Then
+                            myCompressedFile.Close()
+                            myCompressedFile = Nothing
+                        End If
                         bValidationFailed = True
                     End If
 
