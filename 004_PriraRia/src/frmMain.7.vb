@@ -47,11 +47,12 @@ Partial Friend Class frmMain
         pOutLodgementType = ""
 
         If System.IO.File.Exists(pFileName) Then
-            Dim sr As New System.IO.StreamReader(pFileName)
-            Do While sr.Peek() > 0
-                colLines.Add(sr.ReadLine())
-            Loop
-            sr.Close()
+            Using sr As New System.IO.StreamReader(pFileName)
+                Do While sr.Peek() > 0
+                    colLines.Add(sr.ReadLine())
+                Loop
+                sr.Close()
+            End Using
 
             ' Find the string SB
             iCountLine = 1
@@ -774,6 +775,10 @@ Partial Friend Class frmMain
                 ' The exception is rethrown with the same message, and the original is kept as the
                 ' inner exception.
                 Throw New Exception(ex.Message, ex)
+            Finally
+                If st IsNot Nothing Then
+                    oEntry.Close()
+                End If
             End Try
         Finally
             basGlobalSettings.Updating = False
@@ -828,6 +833,10 @@ Partial Friend Class frmMain
 
             Catch ex As Exception
                 Throw New Exception(ex.Message, ex)
+            Finally
+                If st IsNot Nothing Then
+                    oEntry.Close()
+                End If
             End Try
         Finally
             basGlobalSettings.Updating = False
