@@ -775,7 +775,7 @@ Partial Friend Class frmMain
     Public Sub EditZoneSettings(ByVal pSelectedZoneTab As frmZone.eZoneSettingsTab, ByRef cZone As clsZone)
         Dim sOldName As String
         Dim ZoneNode As System.Windows.Forms.TreeNode
-        Dim frmT As frmZone
+        Dim frmT As frmZone = Nothing
         Try
             'create an instance of a zone form
             frmT = New frmZone
@@ -825,6 +825,10 @@ Partial Friend Class frmMain
             End Select
         Catch ex As Exception
             Call ReportError(ex)
+        Finally
+            If frmT IsNot Nothing Then
+                frmT.Dispose()
+            End If
         End Try
 
     End Sub
