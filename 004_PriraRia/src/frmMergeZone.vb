@@ -93,6 +93,7 @@ Public Class frmMergeZone
                      'just because a master is checked and the other is not merged this does not make the 
                      'original select one a master i.e. m_cz donesn't become master
                      m_cZone.ZoneType = eZoneType.SLAVE
+                     m_cZone.MasterZone = sMasterofSelectedZones
                      cZone.MasterZone = sMasterofSelectedZones
                   End If
                Else
@@ -119,6 +120,14 @@ Public Class frmMergeZone
             ' Nothing ticked means every zone was unticked, so m_cZone is left unmerged.
             If lstAdjacentZones.CheckedItems.Count = 0 Then
                m_cZone.ZoneType = eZoneType.NOTMERGED
+               m_cZone.MasterZone = ""
+               For index = 0 To lstAdjacentZones.Items.Count - 1
+                  cZone = FindZone(CStr(lstAdjacentZones.Items(index)))
+                  If cZone.MasterZone = m_cZone.Name Then
+                     cZone.ZoneType = eZoneType.NOTMERGED
+                     cZone.MasterZone = ""
+                  End If
+               Next
             End If
          ' Closes only when no error was raised; after an error the dialog remains open.
          Me.Close()
