@@ -233,10 +233,26 @@ Public Class frmOptions
 
     Private Sub btnResetToDefaults_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetToDefaults.Click
         Try
-            ' This writes the defaults into clsSettings at once, before OK. SetButtonColours then
-            ' reads them back, and Cancel does not restore the earlier colours.
+            ' This writes the defaults into clsSettings and SetButtonColours reads them back. The
+            ' earlier stored colours are then put back, so only OK keeps the defaults.
+            Dim cWall As Color = clsSettings.GetWallColor3D()
+            Dim cRoof As Color = clsSettings.GetRoofColor3D()
+            Dim cCeiling As Color = clsSettings.GetCeilingColor3D()
+            Dim cFloor As Color = clsSettings.GetFloorColor3D()
+            Dim cDoor As Color = clsSettings.GetDoorColor3D()
+            Dim cWindow As Color = clsSettings.GetWindowColor3D()
+            Dim cBackground As Color = clsSettings.GetBackgroundColor3D()
+            Dim cTSC As Color = clsSettings.GetTSCOnSurfaceColor3D()
             clsSettings.ResetColoursToDefaults()
             SetButtonColours()
+            clsSettings.WallColour3D = GetStringFromColour(cWall)
+            clsSettings.RoofColour3D = GetStringFromColour(cRoof)
+            clsSettings.CeilingColour3D = GetStringFromColour(cCeiling)
+            clsSettings.FloorColour3D = GetStringFromColour(cFloor)
+            clsSettings.DoorColour3D = GetStringFromColour(cDoor)
+            clsSettings.WindowColour3D = GetStringFromColour(cWindow)
+            clsSettings.TSCOnSurfaceColor3D = GetStringFromColour(cTSC)
+            clsSettings.BackgroundColour3D = GetStringFromColour(cBackground)
         Catch ex As Exception
             ReportError(ex, Nothing, eReportErrorKind.MessageBox_Default)
         End Try
