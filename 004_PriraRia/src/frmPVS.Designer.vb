@@ -254,9 +254,9 @@ Partial Public Class frmPVS
         Me.nudPeakPower.ValidationIconPadding = 35
         Me.nudPeakPower.ValidationIcons = True
         Me.nudPeakPower.Value = New Decimal(New Integer() {0, 0, 0, 0})
-        Me.nudPeakPower.ValueNameFrom = ctlNumericUpDown.eValueNameFrom.Label
-        Me.nudPeakPower.ValueNameLabel = Me.lblArea
-        Me.nudPeakPower.ValueNameRadioButton = Nothing
+        Me.nudPeakPower.ValueNameFrom = ctlNumericUpDown.eValueNameFrom.RadioButton
+        Me.nudPeakPower.ValueNameLabel = Nothing
+        Me.nudPeakPower.ValueNameRadioButton = Me.optPeakPowerKnownYes
         Me.nudPeakPower.ValueNameString = ""
         '
         'optPeakPowerKnownYes
