@@ -31,6 +31,7 @@ Public Class frmProjectWizard
         ' The pages overlap at the same location, so all are hidden before the current one is
         ' shown and brought to the front.
         CtlProjectSettings1.Visible = False
+        CtlRenewables1.Visible = False
         grpIntroduction.Visible = False
         grpConstructionsTypes.Visible = False
         grpFinished.Visible = False
@@ -377,7 +378,7 @@ Public Class frmProjectWizard
                 Exit Sub
             End If
 
-            If m_WizardStep = 1 Then
+            If m_WizardStep = 2 Then
 
                 If YesNoDialog("Do you wish to save any changes made to the Project Settings screen?", Nothing) Then
 
