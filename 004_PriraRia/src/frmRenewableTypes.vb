@@ -185,6 +185,8 @@ Public Class frmRenewableTypes
 
         End If
 
+        oForm.Dispose()
+
 
     End Sub
 
