@@ -127,12 +127,14 @@ Partial Friend Class frmResults
 
 		strSplitResults = strResult.Split(",")
 
-		' The BER row must have at least four fields. Field 3 holds the numeric EPC rating, and
-		' reading it throws if the field is absent.
+		' Field 3 holds the numeric EPC rating. It is read only when present; otherwise the
+		' earlier rating is kept.
 		If strSplitResults(0) = "Building Emission Rate (BER)" Then
 			m_BER = Math.Round(SafeCDbl(strSplitResults(1), False), 2)
 			m_BER_BAND = Trim(strSplitResults(2))
-			m_EPC_RATING = Math.Round(SafeCDbl(strSplitResults(3), False), 2)
+			If strSplitResults.Length > 3 Then
+				m_EPC_RATING = Math.Round(SafeCDbl(strSplitResults(3), False), 2)
+			End If
 		End If
 
 	End Sub
@@ -179,9 +181,8 @@ Partial Friend Class frmResults
 		' If either marker is missing, i1 ends at Count + 1. This guard then skips parsing and all
 		' Ireland/Jersey values keep their earlier contents.
 		If i1 >= 1 And i1 <= pColEPCResults.Count Then
-			' This comparison is exact, while the search above trims, so a match found only after
-			' trimming parses nothing.
-			If pColEPCResults(i1) = ",Summary of performance" Then
+			' This comparison trims, as the search above does.
+			If Trim(pColEPCResults(i1)) = ",Summary of performance" Then
 				i1 = i1 + 1
 				' The column order after the unit field follows this header: Ref, Ref Target, Not,
 				' Act, Act Rat, which map to fields 2 to 6.
