@@ -189,6 +189,7 @@ Partial Friend Class frmResults
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_NOTIONAL).Text = "-"
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_TARGET).Text = "-"
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_PASS).Text = "-"
+                        .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_CRITERION_1_PASS).Text = "-"
 
 
                     Case eRESULT_SCREEN_MODE.EPC_NORTHERN_IRELAND
@@ -264,6 +265,7 @@ Partial Friend Class frmResults
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_NOTIONAL).Text = "-"
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_TARGET).Text = "-"
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_PASS).Text = "-"
+                        .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_CRITERION_1_PASS).Text = "-"
 
                     Case eRESULT_SCREEN_MODE.EPC_WALES
                         .Cell(iThisResultRow, 1).Text = "0"
@@ -296,6 +298,7 @@ Partial Friend Class frmResults
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_NOTIONAL).Text = "-"
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_TARGET).Text = "-"
                         .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_PEC_PASS).Text = "-"
+                        .Cell(iThisResultRow, RESULT_HISTORY_GRID_COL_WALES_CRITERION_1_PASS).Text = "-"
 
                     Case eRESULT_SCREEN_MODE.BUILDING_REGULATION_IRELAND
                         .Cell(iThisResultRow, 1).Text = "0"
