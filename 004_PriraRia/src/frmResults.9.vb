@@ -529,7 +529,7 @@ Partial Friend Class frmResults
         lineNumber = lineNumber + 1
         inputLine = pColEPCResults(lineNumber)
         strSplitLine = inputLine.Split(","c)
-        If strSplitLine(0) = "Stock Average" Then
+        If Trim(strSplitLine(0)) = "Stock Average" Then
             m_TYPICAL = Math.Round(SafeCDbl(strSplitLine(1), False), 2)
             m_TYPICAL_BAND = Trim(strSplitLine(2))
         End If
@@ -538,7 +538,7 @@ Partial Friend Class frmResults
         lineNumber = lineNumber + 1
         inputLine = pColEPCResults(lineNumber)
         strSplitLine = inputLine.Split(","c)
-        If strSplitLine(0) = "Reference Building" Or strSplitLine(0) = "Standard Emission Rate (SER)" Then
+        If strSplitLine(0) = "Reference Building" Or strSplitLine(0) = "Reference Building (SER)" Or strSplitLine(0) = "Standard Emission Rate (SER)" Then
 
             m_SER = Math.Round(SafeCDbl(strSplitLine(1), False), 2)
             m_SER_BAND = Trim(strSplitLine(2))
@@ -581,8 +581,9 @@ Partial Friend Class frmResults
             If bFoundEndOfLoop = False Then
                 inputLine = pColEPCResults(lineNumber)
 
-                ' This is an exact match on the trimmed line, including the space before "Rating".
-                If Trim(inputLine) = ",Band Limits,Lower,Upper,,Actual Band, Rating" Then
+                ' This is an exact match on the trimmed line, with or without a space before "Rating".
+                If Trim(inputLine) = ",Band Limits,Lower,Upper,,Actual Band, Rating" Or
+                   Trim(inputLine) = ",Band Limits,Lower,Upper,,Actual Band,Rating" Then
                     bFoundEndOfLoop = True
                 End If
 
@@ -643,10 +644,9 @@ Partial Friend Class frmResults
                         Else
                             dBandUpperBound = SafeCDbl(sBandUpperBound, False)
                         End If
-                        If strTermSplitLine.Length > 4 Then
-                            ' Every row with more than four fields overwrites the rated band, so
-                            ' the kept value is field 5 of the last such row, even when that field
-                            ' is empty.
+                        If strTermSplitLine.Length > 4 AndAlso Trim(strTermSplitLine(5)) <> "" Then
+                            ' Only a row with a non-empty field 5 sets the rated band, so
+                            ' the kept value is field 5 of the last such row.
                             sActualEpcBand = strTermSplitLine(5)
                             m_EPC_RATING_BAND = sActualEpcBand
                         End If
