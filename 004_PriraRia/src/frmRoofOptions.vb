@@ -7,6 +7,7 @@ Public Class frmRoofOptions
     Private m_EditZoneDimensionsMode As Boolean = False
     Private m_Zone As clsZone = Nothing
     Private m_CurrentView As eView2D = eView2D.Plan
+    Private m_ApexDistanceFromWall As Single = 0.0F
 
     ''' <summary>
     ''' The help file name set in the designer is replaced by the one GetHelpNamespace returns.
@@ -101,6 +102,7 @@ Public Class frmRoofOptions
                 ' Reached only after the user accepts the warning above. Openings, surface parts
                 ' and TSC on the surface are removed before the shape is rebuilt.
                 Me.m_Zone.RemoveOpeningsAndSurfacePartsAndTSCOnSurface()
+                m_ApexDistanceFromWall = sngDistanceFromWall
                 TransferZoneDimensionsToZone()
 
                 Me.Tag = "OK" 'Y751
@@ -227,7 +229,7 @@ Public Class frmRoofOptions
         sngVertDimAbs = ConvertMetresToAbstract(SafeCSng(nudHeight.Text, False))
         sngRoofDepth = ConvertMetresToAbstract(SafeCSng(nudApexHeight.Text, False))
         sngPlaneAbs = ConvertMetresToAbstract(SafeCSng(nudStartpoint.Text, False))
-        sngApexOffsetFromWall = ConvertMetresToAbstract(SafeCSng(nudApexDistanceFromWall.Text, False))
+        sngApexOffsetFromWall = ConvertMetresToAbstract(m_ApexDistanceFromWall)
 
         ' Index 3 gives four elements, one per rectangle corner.
         ReDim polygonvertex(3)
