@@ -93,6 +93,14 @@ Partial Public Class frmSurface
 				btnPartsLineMove.Pushed = False
 				mnuSelectLinesParts.Checked = False
 				btnPartsLinesSelect.Pushed = False
+				mnuTSCSelect.Checked = False
+				mnuTSCMove.Checked = False
+				mnuTSCCreateRectangular.Checked = False
+				mnuTSCCreateFreehand.Checked = False
+				btnTSCRectangular.Pushed = False
+				btnTSCFreehand.Pushed = False
+				btnTSCSelect.Pushed = False
+				btnTSCMove.Pushed = False
 				'Set the mouse cursor (as cross)
 				m_Cursor = Cursors.Cross
 			Case enumMode.modeFreehandWindow
@@ -450,7 +458,7 @@ Partial Public Class frmSurface
 
 						surfaceAreaRemaining = m_Face.GetAreaInMetres(m_Zone.Polyhedron)
 						r = surfaceAreaRemaining * m_Surface.TSCOnSurfacePercentage / 100
-						oAL.Add("Solar collector percentage on surface = " & Format(m_Surface.TSCOnSurfacePercentage, "0.0") & "% (" & Format(r, "") & "m²)")
+						oAL.Add("Solar collector percentage on surface = " & Format(m_Surface.TSCOnSurfacePercentage, "0.0") & "% (" & Format(r, "0.##") & "m²)")
 					Else
 						Dim surfaceAreaRemaining As Single
 						Dim fpct As Single
