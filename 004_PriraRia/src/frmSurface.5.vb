@@ -312,7 +312,7 @@ Partial Public Class frmSurface
                             System.Windows.Forms.Cursor.Current = m_Cursor
                             bHasHitALine = True
                             ShowStatusBarPanel3Text(cSeperationLine.GetSurfaceLinePosText())
-                        Else
+                        ElseIf bHasHitALine = False Then
                             ShowStatusBarPanel3Text("")
                         End If
 
