@@ -260,7 +260,7 @@ Partial Public Class frmSurface
                     ' The percentage comes from the area over the face area, e.g. 5 m² on 20 m²
                     ' shows 25.0%.
                     fPercentage = Div(m_Surface.GlazingSurfaceArea, m_Face.GetAreaInMetres(m_Zone.Polyhedron)) * 100
-                    sAll = "Glazing Surface Area = " & Format(m_Surface.GlazingSurfaceArea, "0.##") & "m (" & Format(fPercentage, "0.0") & "%)"
+                    sAll = "Glazing Surface Area = " & Format(m_Surface.GlazingSurfaceArea, "0.##") & "m² (" & Format(fPercentage, "0.0") & "%)"
                 Case eGlazingOverride.DoNotOverride
             End Select
 
