@@ -422,9 +422,9 @@ Partial Public Class frmSurface
                 DialogResult = f.MyDisplay(m_Surface, Me)
 
 
-                ' Unlike the per-window branch, which applies only on OK, any result other than
-                ' None redistributes and marks the surface dirty, including Cancel.
-                If DialogResult <> Windows.Forms.DialogResult.None Then
+                ' As in the per-window branch, the surface is redistributed and marked dirty
+                ' only on OK.
+                If DialogResult = Windows.Forms.DialogResult.OK Then
                     m_Surface.DistributeOpeningsToParts(m_Zone, m_Face, m_SurfaceNumber, Nothing)
                     SetDirty("Edited Aspect Ratio from Window", True)
                 End If
