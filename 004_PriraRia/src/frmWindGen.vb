@@ -74,6 +74,7 @@ Friend Class frmWindGen
             m_WindGen.HubHeight = nudHubHeight.Value
             m_WindGen.Power = nudPower.Value
             m_WindGen.Multiplier = nudMultiplier.Value
+            m_WindGen.Area = nudArea.Value
             If optDiameter.Checked = True Then
                 m_WindGen.AreaInputOption = eWIND_GENERATOR_AREA_INPUT_OPTION.DIAMETER
             ElseIf optArea.Checked = True Then
