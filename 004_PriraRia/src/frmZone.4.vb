@@ -197,7 +197,7 @@ Partial Public Class frmZone
             ReportInformation("Zone Name cannot be blank.", Nothing)
             Me.txtZoneName.Focus()
             Return False
-        ElseIf txtZoneName.Text <> m_OriginalName Then
+        ElseIf txtZoneName.Text <> m_OriginalName AndAlso FindZone(txtZoneName.Text) IsNot Nothing Then
 
             If FindZone(txtZoneName.Text) IsNot Nothing Then
                 ReportInformation("The Zone Name (" & Me.txtZoneName.Text & ") you are trying to change to already exists. Please select another name.", Nothing)
@@ -205,7 +205,7 @@ Partial Public Class frmZone
                 Return False
             End If
 
-        ElseIf chkHVACUseHVACForThisZone.Checked = True And chkHVACUseDefault.Checked = False And cboHVACType.Text = "" And chkHVACUseDefault.Enabled = True Then
+        ElseIf chkHVACUseHVACForThisZone.Checked = True And chkHVACUseDefault.Checked = False And cboHVACType.Text = "" And chkHVACUseDefault.Enabled = True AndAlso HVACTypes.HVACTypes.Count > 0 Then
 
             '2014-04-08               ------------------------->         This happens when there is no Database Information for the 
             If HVACTypes.HVACTypes.Count > 0 Then '                   the building type and currently chosen zone activity.
