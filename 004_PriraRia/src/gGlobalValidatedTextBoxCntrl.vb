@@ -823,8 +823,8 @@ Public Class gGlobalValidatedTextBoxCntrl
 
     Private Sub _contextMenu_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles _contextMenu.Popup
         ' Set before the menu opens. Opening it can move the focus away and raise Leave, which
-        ' must not validate at that moment. Only Handle_ContextMenu clears it, after an item was
-        ' chosen.
+        ' must not validate at that moment. It is cleared when the menu closes, and by
+        ' Handle_ContextMenu after an item was chosen.
         _contextMenuActive = True
         Dim SelectedTextActive As Boolean = Me.SelectionLength > 0
         Dim xClipContainsText As String = ""
@@ -847,6 +847,10 @@ Public Class gGlobalValidatedTextBoxCntrl
         Me.mnuItemCopy.Enabled = SelectedTextActive
         Me.mnuItemPaste.Enabled = xClipContainsText.Length > 0 And IsEditable()
         Me.mnuItemDelete.Enabled = SelectedTextActive And Not (Me.ReadOnly) And IsEditable()
+    End Sub
+
+    Private Sub _contextMenu_Collapse(ByVal sender As Object, ByVal e As EventArgs) Handles _contextMenu.Collapse
+        _contextMenuActive = False
     End Sub
 
 
@@ -1795,6 +1799,7 @@ Public Class gGlobalValidatedTextBoxCntrl
         If xCancelCharTyped Then
             ' A blocked keystroke leaves the current text unchanged; only the message is shown.
             xCorrectedImaginaryString = xImaginaryString
+            pClipboardTextLen = 0
         End If
 
         If xCancelCharTyped = False Then
@@ -1811,7 +1816,7 @@ Public Class gGlobalValidatedTextBoxCntrl
             ' keystroke is swallowed. MyBase is used so the Text override does not reformat a
             ' half-typed number. With 2 decimal places, "1" plus the decimal separator would
             ' otherwise become "1.00" at once.
-            If (pKeyChar.Equals(_ctrl_c_cut) Or pKeyChar.Equals(_ctrl_v_paste) Or xSeperatorTyped Or xAutoCorrectingCharacters Or xTextAlreadyConverted Or ConvertLettersToUpperCase Or (pKeyChar.Equals(_backSpace))) Then
+            If (pKeyChar.Equals(_ctrl_c_cut) Or pKeyChar.Equals(_ctrl_v_paste) Or xSeperatorTyped Or xAutoCorrectingCharacters Or xTextAlreadyConverted Or (ConvertLettersToUpperCase And Not (pKeyChar.Equals(_ctrl_c_copy) Or pKeyChar.Equals(_ctrl_z_undo))) Or (pKeyChar.Equals(_backSpace))) Then
                 ' Prohibit change of contents through KeyPress. 
                 MyBase.Text = xCorrectedImaginaryString
 
@@ -1967,12 +1972,11 @@ Public Class gGlobalValidatedTextBoxCntrl
             ' so Value cannot tell a blank optional field from 0.
             If IsInputTypeForNumbers Then
                 ' This solution is for VB 2005
-                Dim tm As Double = CDbl(SafeDecimalParse(Me.Text))
+                Dim tm As Decimal = SafeDecimalParse(Me.Text)
 
-                ' Math.Round on a Double rounds midpoints to even, and the Double step limits
-                ' precision to about 15 significant digits. Example with 1 decimal place: text
-                ' "1.237" reads as 1.2.
-                Dim tr As Double = System.Math.Round(tm, Me.DecimalPlacesEffective)
+                ' Math.Round on the Decimal rounds midpoints away from zero, as the display format
+                ' does. Example with 1 decimal place: text "1.237" reads as 1.2.
+                Dim tr As Decimal = System.Math.Round(tm, Me.DecimalPlacesEffective, MidpointRounding.AwayFromZero)
 
                 Value = CDec(tr)
             End If ' If IsInputTypeForNumbers Then
