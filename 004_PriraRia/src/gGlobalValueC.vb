@@ -913,12 +913,14 @@ Public Class gGlobalValueC
 
         ' Value is turned into text with the current culture, so both "," and "." are searched as
         ' the separator. Example: 12.5 gives "12.5", with 2 digits before the separator.
-        If Value >= 1 Then
+        If Math.Abs(Value) >= 1 Then
             ' Zahl Groesser gleich eins (vor dem Komma sind 1 oder mehr Stellen)
-            If InStr(1, Value, ",", CompareMethod.Text) <> 0 Then
-                lValue_NumberOfDigitsBeforeComma = InStr(1, Value, ",", CompareMethod.Text) - 1
-            ElseIf InStr(1, Value, ".", CompareMethod.Text) <> 0 Then
-                lValue_NumberOfDigitsBeforeComma = InStr(1, Value, ".", CompareMethod.Text) - 1
+            If InStr(1, Math.Abs(Value), ",", CompareMethod.Text) <> 0 Then
+                lValue_NumberOfDigitsBeforeComma = InStr(1, Math.Abs(Value), ",", CompareMethod.Text) - 1
+            ElseIf InStr(1, Math.Abs(Value), ".", CompareMethod.Text) <> 0 Then
+                lValue_NumberOfDigitsBeforeComma = InStr(1, Math.Abs(Value), ".", CompareMethod.Text) - 1
+            Else
+                lValue_NumberOfDigitsBeforeComma = Len(CStr(Math.Abs(Value)))
             End If
         Else
             'Number value is smaller 1 (1 or more digits behind the comma) 
@@ -928,7 +930,7 @@ Public Class gGlobalValueC
             '0,001
             If Value <> 0 Then
                 'Wenn Wert ungleich 0 ist, dann in der folgenden Schleife die Position der ersten Stelle hinter dem Komma ermitteln.
-                lDoubleTemp = Value
+                lDoubleTemp = Math.Abs(Value)
 
                 ' For Value between 0 and 1, this counts the zeros right after the separator by
                 ' multiplying by 10 until the result reaches 1. Example: 0.00456 goes to 0.0456,
