@@ -130,6 +130,7 @@ Public Class gGlobalValueCntrl
         Set(value As ENUM_VALUECNTRL_DISABLEDTYPE)
             propVarDisabledType = value
             UpdategGlobalValueCntrl()
+            HandleEnabledState()
         End Set
     End Property
 
@@ -184,6 +185,7 @@ Public Class gGlobalValueCntrl
         Set(value As Boolean)
             propVarenabled = value
             UpdategGlobalValueCntrl()
+            HandleEnabledState()
         End Set
     End Property
 
@@ -407,9 +409,10 @@ Public Class gGlobalValueCntrl
             ctlValTextBox.Enabled = Enabled
             mvarUnitAndLabelEnabled = Enabled
         ElseIf propVarDisabledType = ENUM_VALUECNTRL_DISABLEDTYPE.ENUM_VALUECNTRL_INPUT_DISABLED Then
+            MyBase.Enabled = True
             ctlNud.Enabled = Enabled
             ctlValTextBox.Enabled = Enabled
-            mvarUnitAndLabelEnabled = Enabled
+            mvarUnitAndLabelEnabled = True
         End If
 
         Me.Invalidate()
