@@ -21,7 +21,7 @@ Public Class gGlobalContainerC
                 For i = 1 To lNumberOfItems
                     ' Scalar keys match by value, object keys only by the same instance.
                     If Not IsObject(lKey) Then
-                        If arrContainer(i).key = lKey Then
+                        If CompareKeys(arrContainer(i).key, lKey) Then
                             fGroupFound = True
                             idx = i
                             Exit For
@@ -229,9 +229,14 @@ Public Class gGlobalContainerC
                 Exit Function
             End If
         Else
-            If key1 = key2 Then
-                CompareKeys = True
-                Exit Function
+            If Not IsObject(key2) Then
+                Try
+                    If key1 = key2 Then
+                        CompareKeys = True
+                        Exit Function
+                    End If
+                Catch ex As InvalidCastException
+                End Try
             End If
         End If
         CompareKeys = False
@@ -383,6 +388,7 @@ Public Class gGlobalContainerC
 
         If fReadOnly = False Then
             Dim contHlp As New gGlobalContainerC
+            contHlp.SetFGroupByKey(False)
 
             ' Copies this container into a helper and keeps only the keys also present in
             ' cont. Deleting those keys from this container leaves only the entries whose keys
