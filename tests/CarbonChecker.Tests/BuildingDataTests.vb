@@ -73,6 +73,12 @@ Public Class BuildingDataTests
     End Sub
 
     <Fact>
+    Public Sub DeletingAnHVACSystemBeforeTheDefault_KeepsTheDefault()
+        Dim r = UiDriver.RunScenario("DeleteHVACBeforeDefault", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
     Public Sub HVACFuelList_FollowsTheHeatSource()
         Dim r = UiDriver.RunScenario("HVACFuelFollowsHeatSource", UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -583,6 +589,31 @@ Public Class BuildingDataTests
         s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmHVACTypes)().btnOK.PerformClick())
         s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmHVACTypes)() Is Nothing)
         s.Check("the zone uses Main HVAC", Function() Zone(0).HVACTypeName = "Main HVAC" AndAlso HVACSystem("Main HVAC") IsNot Nothing AndAlso HVACSystem("My HVAC") Is Nothing)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    ''' <summary>
+    ''' Three HVAC systems, the second made the default; deleting the first leaves the second the
+    ''' default.
+    ''' </summary>
+    Private Shared Sub Scenario_DeleteHVACBeforeDefault(ByVal s As UiScript)
+        StartTests.StartWithNewProject(s)
+        AddHVACSystem(s, "HVAC A")
+        AddHVACSystem(s, "HVAC B")
+        AddHVACSystem(s, "HVAC C")
+        s.Do("Building > Configure HVAC Types", Sub() Main.mnuEditHVACTypes.PerformClick())
+        OnForm(Of PriraRia.frmHVACTypes)(s, "make HVAC B the default, delete HVAC A", Sub(f)
+                                                                                       f.cboHVACTypeName.SelectedItem = "HVAC B"
+                                                                                       f.btnMakeDefault.PerformClick()
+                                                                                       f.cboHVACTypeName.SelectedItem = "HVAC A"
+                                                                                       f.btnDelete.PerformClick()
+                                                                                   End Sub)
+        s.WaitFor("warned, answered Yes", Function() UiDriver.AnswerMessageBox("You are about to delete this HVAC Type", "Yes"))
+        s.WaitFor("gone from the list", Function() Not UiDriver.FindForm(Of PriraRia.frmHVACTypes)().cboHVACTypeName.Items.Contains("HVAC A"))
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmHVACTypes)().btnOK.PerformClick())
+        s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmHVACTypes)() Is Nothing)
+        s.Check("HVAC B is still the default", Function() PriraRia.basGlobalSettings.HVACTypes.HVACTypesDefault.Name = "HVAC B")
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
