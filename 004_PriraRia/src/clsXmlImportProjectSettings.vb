@@ -470,6 +470,7 @@ Public Class clsXmlImportProjectSettings
                     Dim fiSelectedXmlFile As IO.FileInfo = New IO.FileInfo(_fileName)
                     strFileName = fiSelectedXmlFile.Name
                     xmlReader = New System.Xml.XmlTextReader(_fileName)
+                    xmlReader.XmlResolver = Nothing
                     ' Whitespace-only text between elements is not loaded into the document.
                     xmlReader.WhitespaceHandling = Xml.WhitespaceHandling.None
                     xmlReader.Read()
