@@ -383,6 +383,16 @@ Public Class BuildingDataTests
                                                                   f.nudPower.Value = 6
                                                                   f.btnOK.PerformClick()
                                                               End Sub)
+        s.Do("Renewables > Wind Turbines again", Sub() Main.mnuConfigureWindGen.PerformClick())
+        OnForm(Of PriraRia.frmRenewableTypes)(s, "renewables list, Edit", Sub(f) f.btnEdit.PerformClick())
+        OnForm(Of PriraRia.frmWindGen)(s, "hub height 20", Sub(f)
+                                                              f.nudHubHeight.Value = 20
+                                                              f.btnOK.PerformClick()
+                                                          End Sub)
+        s.WaitFor("back in the list", Function() UiDriver.FindForm(Of PriraRia.frmWindGen)() Is Nothing)
+        s.Do("Cancel", Sub() UiDriver.FindForm(Of PriraRia.frmRenewableTypes)().btnCancel.PerformClick())
+        s.WaitFor("list closed, the turbine's hub height still 12", Function() UiDriver.FindForm(Of PriraRia.frmRenewableTypes)() Is Nothing _
+                      AndAlso CType(PriraRia.basGlobalSettings.WindGens(0), PriraRia.clsWindGen).HubHeight = 12)
         s.Do("Renewables > Solar Collectors", Sub() Main.mnuConfigureSolarCollectors.PerformClick())
         OnForm(Of PriraRia.frmTSCs)(s, "solar collectors, Add", Sub(f) f.btnAdd.PerformClick())
         OnForm(Of PriraRia.frmTSC)(s, "solar collector filled", Sub(f)

@@ -151,6 +151,14 @@ Partial Public Class GeometryTests
         OpenEditor(s, 2)
         Answer(Of PriraRia.frmSurface)(s, "vertical parts", Sub(f) UiDriver.ClickToolbar(f.btnPartsVertical))
         Answer(Of PriraRia.frmSurfaceSepLinePos)(s, "in the middle", Sub(f) f.btnOK.PerformClick())
+        Answer(Of PriraRia.frmSurface)(s, "move line mode, press and release on the line", Sub(f)
+                                                                                             Dim p = LineOnPanel(f)
+                                                                                             x0 = p.X
+                                                                                             UiDriver.ClickToolbar(f.btnPartsLineMove)
+                                                                                             UiDriver.Mouse(f.pnlSurface, "Down", System.Windows.Forms.MouseButtons.Left, p.X, p.Y)
+                                                                                             UiDriver.Mouse(f.pnlSurface, "Up", System.Windows.Forms.MouseButtons.Left, p.X, p.Y)
+                                                                                         End Sub)
+        s.WaitFor("the line stays", Function() Math.Abs(LineOnPanel(UiDriver.FindForm(Of PriraRia.frmSurface)()).X - x0) <= 1)
         Answer(Of PriraRia.frmSurface)(s, "move line mode, drag the line 30 pixels right", Sub(f)
                                                                                              Dim p = LineOnPanel(f)
                                                                                              x0 = p.X
