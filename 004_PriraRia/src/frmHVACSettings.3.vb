@@ -143,9 +143,10 @@ Partial Friend Class frmHVACSettings
             UpdateHeatingDependencies(, True, True, , True, True)
             SetControlsStateDH()
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
@@ -313,9 +314,10 @@ Partial Friend Class frmHVACSettings
                 UpdateCoolingDependencies(True)
             End If
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
@@ -401,9 +403,10 @@ Partial Friend Class frmHVACSettings
 
             UpdateHeatingDependencies(, , , , , True)
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
@@ -418,9 +421,10 @@ Partial Friend Class frmHVACSettings
             UpdateHeatingDependencies(, , , , True, True)
             UpdateCoolingDependencies(True)
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
