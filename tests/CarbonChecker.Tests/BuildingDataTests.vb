@@ -518,6 +518,11 @@ Public Class BuildingDataTests
                                                                   f.chkSelectAll.Checked = True
                                                                   f.btnPasteZoneAttributes.PerformClick()
                                                               End Sub)
+        s.Do("as saved, then the second zone's own paste button", Sub()
+                                                                       Main.SetDirty(False, "", False)
+                                                                       ZoneConfigButton("btnPaste", Zone(1)).PerformClick()
+                                                                   End Sub)
+        s.WaitFor("the project changed", Function() Main.Text.EndsWith("(Unsaved)"))
         s.Do("close", Sub() UiDriver.FindForm(Of PriraRia.frmZoneConfig)().btnClose.PerformClick())
         s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmZoneConfig)() Is Nothing)
         s.Check("the second zone is an office too, under its own name", Function()

@@ -426,6 +426,12 @@ Partial Public Class GeometryTests
                                                                          End Sub)
         ' Mono's X11 clipboard takes no images, so the copy is only seen to end without an error.
         s.WaitFor("closed without an error", Function() UiDriver.FindForm(Of PriraRia.frm3DView)() Is Nothing AndAlso UiDriver.MessageBoxForm() Is Nothing)
+        s.Do("Project > 3D View again", Sub() Main.mnu3DView.PerformClick())
+        Answer(Of PriraRia.frm3DView)(s, "solid again, OK", Sub(f)
+                                                                f.chkSolid.Checked = True
+                                                                f.btnOK.PerformClick()
+                                                            End Sub)
+        s.WaitFor("closed, still translucent", Function() UiDriver.FindForm(Of PriraRia.frm3DView)() Is Nothing AndAlso PriraRia.basGlobal.g_bTranslucency)
         CloseUnsaved(s)
     End Sub
 
