@@ -556,8 +556,10 @@ Partial Friend Class frmResults
             m_BER_BAND = Trim(strSplitLine(2))
 
             ' Column 3 holds the numeric rating. The row "Building Emission Rate (BER), 52.13,F,
-            ' 60.42" gives BER 52.13, band F and rating 60.42.
-            m_EPC_RATING = Math.Round(SafeCDbl(strSplitLine(3), False), 2)
+            ' 60.42" gives BER 52.13, band F and rating 60.42. It is read only when present.
+            If strSplitLine.Length > 3 Then
+                m_EPC_RATING = Math.Round(SafeCDbl(strSplitLine(3), False), 2)
+            End If
         End If
 
 
