@@ -161,6 +161,12 @@ Public Class CalculationTests
             Assert.Equal(New Object() {11.0, 21.0, 25.0, 2.0, 30.0}, Fields(f, "m_AssetHeatingNotional", "m_AssetHeating", "m_AssetTotalPlusEquip", "m_AssetDispCHP", "m_AssetTotalReference"))
             Assert.Equal(New Object() {30.5, "B", 90.25, "D", 45.0, 60.75, "C", 67.5},
                          Fields(f, "m_TER", "m_TER_BAND", "m_TYPICAL", "m_TYPICAL_BAND", "m_SER", "m_BER", "m_BER_BAND", "m_EPC_RATING"))
+
+            ' Scotland's benchmarks under the header without the Rating column: the BER row has no rating.
+            Dim cScotland = Lines("EPCgen,x", "BENCHMARKS,kgCO2/m2,Band", "Section 6 (2010) legal standard,28.5,B", "Building Improved,?", "", "",
+                                  "Building Emission Rate (BER),33.25,C", "")
+            SetResults(f, "EPC Scotland", False, Now, Lines(), Peps(1), Peps(2, aCo2), Peps(3), Lines(), cScotland, Lines(), "", False, False)
+            Assert.Equal(New Object() {28.5, "B", 33.25, "C"}, Fields(f, "m_TER", "m_TER_BAND", "m_BER", "m_BER_BAND"))
         End Using
     End Sub
 

@@ -119,8 +119,12 @@ Public Class OptionsHelpAboutTests
                                                                                        AndAlso f.btnWall.BackColor.ToArgb() = System.Drawing.Color.FromArgb(0, 255, 0).ToArgb() _
                                                                                        AndAlso f.txtCC_Validation_Code.Text = "CC-OPTIONS-1"
                                                                                End Function)
-        s.Do("Cancel", Sub() UiDriver.FindForm(Of PriraRia.frmOptions)().btnCancel.PerformClick())
+        s.Do("Reset to defaults, then Cancel", Sub()
+                                                   UiDriver.FindForm(Of PriraRia.frmOptions)().btnResetToDefaults.PerformClick()
+                                                   UiDriver.FindForm(Of PriraRia.frmOptions)().btnCancel.PerformClick()
+                                               End Sub)
         s.WaitFor("the dialog closed", Function() UiDriver.FindForm(Of PriraRia.frmOptions)() Is Nothing)
+        s.Check("the stored colour is kept", Function() Stored("WallColour") = "0,255,0")
         StartTests.CloseMain(s)
     End Sub
 

@@ -404,6 +404,17 @@ Public Class ProjectSettingsTests
         s.Do("Finish", Sub() wiz().btnNext.PerformClick())
         s.WaitFor("wizard closed", Function() wiz() Is Nothing)
         s.Check("the tree shows the project, the title the change", Function() Main.tvBuilding.Nodes(0).Text = "Project: Wizard project" AndAlso Main.Text.EndsWith("(Unsaved)"))
+        s.Do("the wizard again", Sub() Main.btnProjectWizard.PerformClick())
+        s.WaitFor("the wizard's introduction", Function() wiz() IsNot Nothing AndAlso wiz().lblPage.Text = "Page 1 of 5")
+        s.Do("Next", Sub() wiz().btnNext.PerformClick())
+        s.WaitFor("project settings page", Function() wiz().lblPage.Text = "Page 2 of 5")
+        s.Do("rename the project, Exit", Sub()
+                                             wiz().CtlProjectSettings1.txtProjectName.Text = "Renamed project"
+                                             wiz().btnExit.PerformClick()
+                                         End Sub)
+        s.WaitFor("asked to keep the settings", Function() UiDriver.AnswerMessageBox("changes made to the Project Settings screen", "Yes"))
+        s.WaitFor("wizard closed", Function() wiz() Is Nothing)
+        s.Check("the new name is in the project", Function() PriraRia.basProjectVariables.g_sProjectName = "Renamed project")
         StartTests.CloseMain(s)
         s.WaitFor("asked to save", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
