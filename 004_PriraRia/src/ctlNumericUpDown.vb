@@ -1059,6 +1059,7 @@ Public Class ctlNumericUpDown
             ' A refused key leaves the text as it was before the keypress.
             tmp_inputInsertUserCorrection = _
                 tmp_inputTextCurrent
+            pClipboardTextLen = 0
         End If
 #End Region
 
@@ -1209,11 +1210,15 @@ Public Class ctlNumericUpDown
         Catch ex As Exception
             ' Prevent console from "userunhandled exception" messages
         Finally
-            ' This is the only place the flag is cleared. After the menu closes without a choice,
-            ' Leave still skips validation until an item is used.
+            ' Cleared here, and when the menu closes without a choice.
             _contextMenuActive = False
         End Try
 
+    End Sub
+    Private Sub _contextMenu_Collapse(ByVal sender As Object, _
+        ByVal e As System.EventArgs) _
+        Handles _contextMenu.Collapse
+        _contextMenuActive = False
     End Sub
     Private Sub _contextMenu_Popup(ByVal sender As Object, _
         ByVal e As System.EventArgs) _
