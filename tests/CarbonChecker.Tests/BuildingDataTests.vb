@@ -393,6 +393,13 @@ Public Class BuildingDataTests
         s.Do("Cancel", Sub() UiDriver.FindForm(Of PriraRia.frmRenewableTypes)().btnCancel.PerformClick())
         s.WaitFor("list closed, the turbine's hub height still 12", Function() UiDriver.FindForm(Of PriraRia.frmRenewableTypes)() Is Nothing _
                       AndAlso CType(PriraRia.basGlobalSettings.WindGens(0), PriraRia.clsWindGen).HubHeight = 12)
+        s.Do("Renewables > Wind Turbines, one given by its area", Sub() Main.mnuConfigureWindGen.PerformClick())
+        AddRenewable(Of PriraRia.frmWindGen)(s, "Turbine by area", Sub(f)
+                                                                       f.txtName.Text = "Turbine by area"
+                                                                       f.optArea.Checked = True
+                                                                       f.nudArea.Value = 20
+                                                                       f.btnOK.PerformClick()
+                                                                   End Sub)
         s.Do("Renewables > Solar Collectors", Sub() Main.mnuConfigureSolarCollectors.PerformClick())
         OnForm(Of PriraRia.frmTSCs)(s, "solar collectors, Add", Sub(f) f.btnAdd.PerformClick())
         OnForm(Of PriraRia.frmTSC)(s, "solar collector filled", Sub(f)
@@ -415,6 +422,10 @@ Public Class BuildingDataTests
                                                                  AndAlso wg.Name = "My turbine" AndAlso wg.TerrainType = "Suburban" AndAlso wg.Diameter = 5 AndAlso wg.HubHeight = 12 AndAlso wg.Power = 6 _
                                                                  AndAlso sc.Name = "My collector" AndAlso sc.CollectorType = "Transpired" AndAlso sc.Type = "Standard operation"
                                                          End Function)
+        s.Check("the turbine given by its area keeps the area", Function()
+                                                                   Dim wg As PriraRia.clsWindGen = PriraRia.basGlobalSettings.WindGens(1)
+                                                                   Return wg.AreaInputOption = PriraRia.eWIND_GENERATOR_AREA_INPUT_OPTION.AREA AndAlso wg.Area = 20
+                                                               End Function)
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
@@ -471,6 +482,16 @@ Public Class BuildingDataTests
                                                        Return z.ZoneBuildingType = "B1 Offices and Workshop businesses" AndAlso z.ZoneActivity = "Generic Office Area" _
                                                            AndAlso z.ZoneActivityNumber = 1005 AndAlso z.LightCase = "CHOSEN" AndAlso z.LightType = "LED"
                                                    End Function)
+        s.Do("Zone > Edit Zone Settings again", Sub() Main.mnuEditZoneMain.PerformClick())
+        OnForm(Of PriraRia.frmZone)(s, "zone settings: renamed, no lamp type", Sub(f)
+                                                                                  f.txtZoneName.Text = "Office"
+                                                                                  f.cboLightType.SelectedIndex = -1
+                                                                                  f.btnOK.PerformClick()
+                                                                              End Sub)
+        s.WaitFor("the lamp type is asked for", Function() UiDriver.AnswerMessageBox("Lamp Type", "OK"))
+        s.Do("Cancel", Sub() UiDriver.FindForm(Of PriraRia.frmZone)().btnCancel.PerformClick())
+        s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmZone)() Is Nothing)
+        s.Check("the zone keeps its name and lamp", Function() Zone(0).Name <> "Office" AndAlso Zone(0).LightType = "LED")
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
