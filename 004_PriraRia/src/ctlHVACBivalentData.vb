@@ -15,6 +15,7 @@ Public Class ctlHVACBivalentData
     Private m_Initialized As Boolean = False
     Private m_ZoneHVACBivalentData As clsHVACBivalentData
     Private m_SelHVACBivalent As clsHVACBivalent = Nothing
+    Private m_LoadLeftFont As Font = Nothing
 
     Public Sub Init(ByVal pHVACBivalentData As clsHVACBivalentData)
         m_ZoneHVACBivalentData = pHVACBivalentData
@@ -193,11 +194,11 @@ Public Class ctlHVACBivalentData
             lblLoadLeftValue.Text = Format(100 - m_ZoneHVACBivalentData.GetSumPercentLoad(), "0.00") & " %"
 
             If m_ZoneHVACBivalentData.IsSumPercentageLess100Percent Then
-                lblLoadLeftValue.Font = New Font(lblLoadLeftValue.Font, FontStyle.Regular)
+                SetLoadLeftFontStyle(FontStyle.Regular)
                 lblLoadLeftValue.ForeColor = Color.Black
                 lblNoLoadLeft.Visible = False
             Else
-                lblLoadLeftValue.Font = New Font(lblLoadLeftValue.Font, FontStyle.Bold)
+                SetLoadLeftFontStyle(FontStyle.Bold)
                 lblLoadLeftValue.ForeColor = Color.Red
                 lblNoLoadLeft.Visible = True
             End If
@@ -207,6 +208,14 @@ Public Class ctlHVACBivalentData
         m_InTransferToControls.Down()
 
         Me.ResumeLayout()
+    End Sub
+
+    Private Sub SetLoadLeftFontStyle(ByVal pStyle As FontStyle)
+        If lblLoadLeftValue.Font.Style = pStyle Then Exit Sub
+        Dim lOldFont As Font = m_LoadLeftFont
+        m_LoadLeftFont = New Font(lblLoadLeftValue.Font, pStyle)
+        lblLoadLeftValue.Font = m_LoadLeftFont
+        If lOldFont IsNot Nothing Then lOldFont.Dispose()
     End Sub
 
     Private Sub HandleHVACBivalentSelectedChange()
