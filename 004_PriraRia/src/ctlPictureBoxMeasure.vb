@@ -405,9 +405,9 @@ Public Class ctlPictureBoxMeasure
             _mouseButtonPressedXButton2 = True
         End If
 
-        ' In pan mode only a left press records the drag start used by the move handler.
+        ' In pan mode a left or right press records the start used by drag panning and zooming.
         If _currentMode = ectlPictureBoxCustomMode.ZoomAndPan Then
-            If _mouseButtonPressedLeft And e.Button = System.Windows.Forms.MouseButtons.Left Then
+            If (_mouseButtonPressedLeft And e.Button = System.Windows.Forms.MouseButtons.Left) Or (_mouseButtonPressedRight And e.Button = System.Windows.Forms.MouseButtons.Right) Then
                 Dim vPoint As System.Drawing.PointF = New System.Drawing.PointF(e.X, e.Y)
                 SetZoomPanPosition(vPoint)
             End If
