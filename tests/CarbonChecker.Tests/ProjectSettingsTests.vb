@@ -38,6 +38,19 @@ Public Class ProjectSettingsTests
     End Sub
 
     <Fact>
+    Public Sub ProjectXmlImport_Version004_SetsTheProjectDetails()
+        Dim sHome As String = UiDriver.NewHome()
+        Dim sFile As String = System.IO.Path.Combine(sHome, "project.xml")
+        System.IO.File.WriteAllText(sFile, PropertyXml("200003455321", "NOS4", "JOB-17").Replace("AAAA003.xsd", "AAAA004.xsd") _
+            .Replace("<Energy-Assessor>", "<Project-Details><Project-Name>Mill offices</Project-Name><Type-Of-Analysis>EPC England</Type-Of-Analysis>" &
+                     "<Weather-Zone>Manchester</Weather-Zone></Project-Details><Energy-Assessor>") _
+            .Replace("</Job-Reference>", "</Job-Reference><Inspection-Date>2024-03-05</Inspection-Date>"))
+
+        Dim r = UiDriver.RunScenario("ProjectXml004", sHome, sFile, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
     Public Sub XmlFileBreakingItsSchema_IsRefusedWithTheValidatorsMessages()
         Dim sHome As String = UiDriver.NewHome()
         Dim sFile As String = System.IO.Path.Combine(sHome, "broken.xml")
@@ -62,6 +75,12 @@ Public Class ProjectSettingsTests
         Assert.True(r.Passed, r.Output)
 
         r = UiDriver.RunScenario("RecommendationsReopened", sHome, sFile, """" & sFile & """")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
+    Public Sub Recommendations_NCMRecommendationNotEdited_IsAcceptedWithoutComment()
+        Dim r = UiDriver.RunScenario("RecommendationNCMTakenOut", UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
     End Sub
 
@@ -352,6 +371,19 @@ Public Class ProjectSettingsTests
         s.WaitFor("asked to save", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
 
+    Friend Shared Sub Scenario_ProjectXml004(ByVal s As UiScript)
+        StartWithNewProject(s)
+        OpenSettings(s)
+        s.Do("Import project details", Sub() Ctl().btnXmlImport.PerformClick())
+        s.WaitFor("asked to overwrite", Function() UiDriver.AnswerMessageBox("About to import details for the property", "Yes"))
+        s.WaitFor("file chosen", Function() AnswerFileDialog("Selection of an XML file for Import Building Details, Certifier & Insurance Details", File, "Open"))
+        s.WaitFor("the project details are set", Function() Ctl().txtProjectName.Text = "Mill offices")
+        s.Check("with the analysis, weather zone and inspection date", Function() Ctl().cboTypeOfAnalysis.Text = "EPC England" _
+                    AndAlso Ctl().cboWeatherZone.Text = "Manchester" AndAlso Ctl().dtpBInspDate.Value.Date = New Date(2024, 3, 5))
+        s.Do("Cancel", Sub() Settings().btnCancel.PerformClick())
+        StartTests.CloseMain(s)
+    End Sub
+
     Friend Shared Sub Scenario_ProjectXmlRefused(ByVal s As UiScript)
         StartWithNewProject(s)
         OpenSettings(s)
@@ -453,6 +485,30 @@ Public Class ProjectSettingsTests
         s.WaitFor("closed", Function() Recs() Is Nothing)
         s.Check("kept in the project, changed", Function() UserRecs()(0).RecText = "Fit draught lobbies to the main entrances." AndAlso Main.Text.EndsWith("(Unsaved)"))
         SaveAndClose(s)
+    End Sub
+
+    Friend Shared Sub Scenario_RecommendationNCMTakenOut(ByVal s As UiScript)
+        Dim ncm = Function() System.Linq.Enumerable.First(PriraRia.basGlobalSettings.Recommendations.Recommendations.Cast(Of PriraRia.clsRecommendation)(), Function(x) x.Code_SBEMString = "EPC-L1")
+        StartWithNewProject(s)
+        s.Do("Project > Recommendations", Sub() Main.mnuItemProjectRecommendations.PerformClick())
+        s.WaitFor("recommendations", Function() Recs() IsNot Nothing)
+        s.Do("EPC-L1, Edit", Sub()
+                                 Dim g = Recs().ctlRecommendations.flex
+                                 Dim i As Integer = System.Linq.Enumerable.First(System.Linq.Enumerable.Range(1, g.Rows.Count - 1), Function(x) CStr(g.Rows(x)("CODE")) = "EPC-L1")
+                                 g.Select(g.GetCellRange(i, 0, i, 0), True)
+                                 Recs().ctlRecommendations.cmdEditRec.PerformClick()
+                             End Sub)
+        s.WaitFor("the recommendation dialog", Function() Rec() IsNot Nothing)
+        s.Do("taken out, not edited, OK", Sub()
+                                              Rec().ctlRecommendation.chkUserTakenOut.Checked = True
+                                              Rec().cmdOK.PerformClick()
+                                          End Sub)
+        s.WaitFor("accepted without a comment", Function() Rec() Is Nothing)
+        s.Do("OK", Sub() Recs().cmdOK.PerformClick())
+        s.WaitFor("closed", Function() Recs() Is Nothing)
+        s.Check("taken out in the project", Function() ncm().UserTakenOut AndAlso Not ncm().Edited)
+        StartTests.CloseMain(s)
+        s.WaitFor("asked to save", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
 
     Friend Shared Sub Scenario_RecommendationsReopened(ByVal s As UiScript)
