@@ -421,7 +421,7 @@ Partial Module basDatabase
         ' Nothing or an empty sector counts as still defined.
         If pSector <> "" Then
 
-            sWhere = "Sector = '" & pSector & "'"
+            sWhere = "Sector = '" & EscapeQueryValue(pSector, "'") & "'"
             dbRows = Construction_GetTable(ConstructionVariant).Select(sWhere)
             bDefined = dbRows.Length > 0
 
