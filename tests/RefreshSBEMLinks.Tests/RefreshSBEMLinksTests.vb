@@ -30,4 +30,19 @@ Public Class RefreshSBEMLinksTests
         Directory.Delete(sInstall, True)
     End Sub
 
+    ''' <summary>
+    ''' A database file that the provider cannot open (here not a database at all): the check and
+    ''' the relink fail with the provider's own error, which the tool shows the user.
+    ''' </summary>
+    <Fact>
+    Public Sub DatabaseThatCannotBeOpened_FailsWithTheProvidersError()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "RefreshSBEMLinksTest" & Guid.NewGuid().ToString("N") & ".mdb")
+        File.WriteAllText(sFile, New String("x"c, 4096))
+        Dim oCheck = Assert.ThrowsAny(Of Exception)(Sub() RefreshSBEMLinks.basMain.AreSBEMLinkedLinkedTablesLinkedProperly(sFile, Path.GetTempPath()))
+        Assert.Contains("not a database", oCheck.Message)
+        Dim oRelink = Assert.ThrowsAny(Of Exception)(Sub() RefreshSBEMLinks.basMain.RefreshSBEMLinkedTables(sFile, Path.GetTempPath()))
+        Assert.Contains("not a database", oRelink.Message)
+        File.Delete(sFile)
+    End Sub
+
 End Class
