@@ -426,6 +426,7 @@ Public Class clsXmlImportProjectSettings
         _handledXmlSchemeNames.Add("CommercialEPCPrireRelXML_AAAA001.xsd")
         _handledXmlSchemeNames.Add("CommercialEPCPrireRelXML_AAAA002.xsd")
         _handledXmlSchemeNames.Add("CommercialEPCPrireRelXML_AAAA003.xsd")
+        _handledXmlSchemeNames.Add("CommercialEPCPrireRelXML_AAAA004.xsd")
 
     End Sub
 
@@ -469,6 +470,7 @@ Public Class clsXmlImportProjectSettings
                     Dim fiSelectedXmlFile As IO.FileInfo = New IO.FileInfo(_fileName)
                     strFileName = fiSelectedXmlFile.Name
                     xmlReader = New System.Xml.XmlTextReader(_fileName)
+                    xmlReader.XmlResolver = Nothing
                     ' Whitespace-only text between elements is not loaded into the document.
                     xmlReader.WhitespaceHandling = Xml.WhitespaceHandling.None
                     xmlReader.Read()

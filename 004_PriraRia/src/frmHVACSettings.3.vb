@@ -33,9 +33,10 @@ Partial Friend Class frmHVACSettings
 
             RefreshSystemAdjustmentLabels()
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
@@ -142,9 +143,10 @@ Partial Friend Class frmHVACSettings
             UpdateHeatingDependencies(, True, True, , True, True)
             SetControlsStateDH()
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
@@ -312,9 +314,10 @@ Partial Friend Class frmHVACSettings
                 UpdateCoolingDependencies(True)
             End If
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
@@ -400,9 +403,10 @@ Partial Friend Class frmHVACSettings
 
             UpdateHeatingDependencies(, , , , , True)
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 
@@ -417,9 +421,10 @@ Partial Friend Class frmHVACSettings
             UpdateHeatingDependencies(, , , , True, True)
             UpdateCoolingDependencies(True)
 
-            Me.ResumeLayout()
         Catch ex As Exception
             ReportError(ex)
+        Finally
+            Me.ResumeLayout()
         End Try
     End Sub
 

@@ -73,6 +73,12 @@ Public Class BuildingDataTests
     End Sub
 
     <Fact>
+    Public Sub DeletingAnHVACSystemBeforeTheDefault_KeepsTheDefault()
+        Dim r = UiDriver.RunScenario("DeleteHVACBeforeDefault", UiDriver.NewHome(), Nothing, "")
+        Assert.True(r.Passed, r.Output)
+    End Sub
+
+    <Fact>
     Public Sub HVACFuelList_FollowsTheHeatSource()
         Dim r = UiDriver.RunScenario("HVACFuelFollowsHeatSource", UiDriver.NewHome(), Nothing, "")
         Assert.True(r.Passed, r.Output)
@@ -377,6 +383,23 @@ Public Class BuildingDataTests
                                                                   f.nudPower.Value = 6
                                                                   f.btnOK.PerformClick()
                                                               End Sub)
+        s.Do("Renewables > Wind Turbines again", Sub() Main.mnuConfigureWindGen.PerformClick())
+        OnForm(Of PriraRia.frmRenewableTypes)(s, "renewables list, Edit", Sub(f) f.btnEdit.PerformClick())
+        OnForm(Of PriraRia.frmWindGen)(s, "hub height 20", Sub(f)
+                                                              f.nudHubHeight.Value = 20
+                                                              f.btnOK.PerformClick()
+                                                          End Sub)
+        s.WaitFor("back in the list", Function() UiDriver.FindForm(Of PriraRia.frmWindGen)() Is Nothing)
+        s.Do("Cancel", Sub() UiDriver.FindForm(Of PriraRia.frmRenewableTypes)().btnCancel.PerformClick())
+        s.WaitFor("list closed, the turbine's hub height still 12", Function() UiDriver.FindForm(Of PriraRia.frmRenewableTypes)() Is Nothing _
+                      AndAlso CType(PriraRia.basGlobalSettings.WindGens(0), PriraRia.clsWindGen).HubHeight = 12)
+        s.Do("Renewables > Wind Turbines, one given by its area", Sub() Main.mnuConfigureWindGen.PerformClick())
+        AddRenewable(Of PriraRia.frmWindGen)(s, "Turbine by area", Sub(f)
+                                                                       f.txtName.Text = "Turbine by area"
+                                                                       f.optArea.Checked = True
+                                                                       f.nudArea.Value = 20
+                                                                       f.btnOK.PerformClick()
+                                                                   End Sub)
         s.Do("Renewables > Solar Collectors", Sub() Main.mnuConfigureSolarCollectors.PerformClick())
         OnForm(Of PriraRia.frmTSCs)(s, "solar collectors, Add", Sub(f) f.btnAdd.PerformClick())
         OnForm(Of PriraRia.frmTSC)(s, "solar collector filled", Sub(f)
@@ -399,6 +422,10 @@ Public Class BuildingDataTests
                                                                  AndAlso wg.Name = "My turbine" AndAlso wg.TerrainType = "Suburban" AndAlso wg.Diameter = 5 AndAlso wg.HubHeight = 12 AndAlso wg.Power = 6 _
                                                                  AndAlso sc.Name = "My collector" AndAlso sc.CollectorType = "Transpired" AndAlso sc.Type = "Standard operation"
                                                          End Function)
+        s.Check("the turbine given by its area keeps the area", Function()
+                                                                   Dim wg As PriraRia.clsWindGen = PriraRia.basGlobalSettings.WindGens(1)
+                                                                   Return wg.AreaInputOption = PriraRia.eWIND_GENERATOR_AREA_INPUT_OPTION.AREA AndAlso wg.Area = 20
+                                                               End Function)
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
@@ -455,6 +482,16 @@ Public Class BuildingDataTests
                                                        Return z.ZoneBuildingType = "B1 Offices and Workshop businesses" AndAlso z.ZoneActivity = "Generic Office Area" _
                                                            AndAlso z.ZoneActivityNumber = 1005 AndAlso z.LightCase = "CHOSEN" AndAlso z.LightType = "LED"
                                                    End Function)
+        s.Do("Zone > Edit Zone Settings again", Sub() Main.mnuEditZoneMain.PerformClick())
+        OnForm(Of PriraRia.frmZone)(s, "zone settings: renamed, no lamp type", Sub(f)
+                                                                                  f.txtZoneName.Text = "Office"
+                                                                                  f.cboLightType.SelectedIndex = -1
+                                                                                  f.btnOK.PerformClick()
+                                                                              End Sub)
+        s.WaitFor("the lamp type is asked for", Function() UiDriver.AnswerMessageBox("Lamp Type", "OK"))
+        s.Do("Cancel", Sub() UiDriver.FindForm(Of PriraRia.frmZone)().btnCancel.PerformClick())
+        s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmZone)() Is Nothing)
+        s.Check("the zone keeps its name and lamp", Function() Zone(0).Name <> "Office" AndAlso Zone(0).LightType = "LED")
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
@@ -502,6 +539,11 @@ Public Class BuildingDataTests
                                                                   f.chkSelectAll.Checked = True
                                                                   f.btnPasteZoneAttributes.PerformClick()
                                                               End Sub)
+        s.Do("as saved, then the second zone's own paste button", Sub()
+                                                                       Main.SetDirty(False, "", False)
+                                                                       ZoneConfigButton("btnPaste", Zone(1)).PerformClick()
+                                                                   End Sub)
+        s.WaitFor("the project changed", Function() Main.Text.EndsWith("(Unsaved)"))
         s.Do("close", Sub() UiDriver.FindForm(Of PriraRia.frmZoneConfig)().btnClose.PerformClick())
         s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmZoneConfig)() Is Nothing)
         s.Check("the second zone is an office too, under its own name", Function()
@@ -583,6 +625,31 @@ Public Class BuildingDataTests
         s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmHVACTypes)().btnOK.PerformClick())
         s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmHVACTypes)() Is Nothing)
         s.Check("the zone uses Main HVAC", Function() Zone(0).HVACTypeName = "Main HVAC" AndAlso HVACSystem("Main HVAC") IsNot Nothing AndAlso HVACSystem("My HVAC") Is Nothing)
+        StartTests.CloseMain(s)
+        s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
+    End Sub
+
+    ''' <summary>
+    ''' Three HVAC systems, the second made the default; deleting the first leaves the second the
+    ''' default.
+    ''' </summary>
+    Private Shared Sub Scenario_DeleteHVACBeforeDefault(ByVal s As UiScript)
+        StartTests.StartWithNewProject(s)
+        AddHVACSystem(s, "HVAC A")
+        AddHVACSystem(s, "HVAC B")
+        AddHVACSystem(s, "HVAC C")
+        s.Do("Building > Configure HVAC Types", Sub() Main.mnuEditHVACTypes.PerformClick())
+        OnForm(Of PriraRia.frmHVACTypes)(s, "make HVAC B the default, delete HVAC A", Sub(f)
+                                                                                       f.cboHVACTypeName.SelectedItem = "HVAC B"
+                                                                                       f.btnMakeDefault.PerformClick()
+                                                                                       f.cboHVACTypeName.SelectedItem = "HVAC A"
+                                                                                       f.btnDelete.PerformClick()
+                                                                                   End Sub)
+        s.WaitFor("warned, answered Yes", Function() UiDriver.AnswerMessageBox("You are about to delete this HVAC Type", "Yes"))
+        s.WaitFor("gone from the list", Function() Not UiDriver.FindForm(Of PriraRia.frmHVACTypes)().cboHVACTypeName.Items.Contains("HVAC A"))
+        s.Do("OK", Sub() UiDriver.FindForm(Of PriraRia.frmHVACTypes)().btnOK.PerformClick())
+        s.WaitFor("closed", Function() UiDriver.FindForm(Of PriraRia.frmHVACTypes)() Is Nothing)
+        s.Check("HVAC B is still the default", Function() PriraRia.basGlobalSettings.HVACTypes.HVACTypesDefault.Name = "HVAC B")
         StartTests.CloseMain(s)
         s.WaitFor("not saved", Function() UiDriver.AnswerMessageBox("save", "No"))
     End Sub
