@@ -54,7 +54,7 @@ Public Class DatabaseTests
     End Sub
 
     ''' <summary>
-    ''' notes §1.3 A: type of analysis, weather, stage, accreditation and the project code lists.
+    ''' Type of analysis, weather, stage, accreditation and the project code lists.
     ''' </summary>
     <Fact>
     Public Sub ProjectSettingsListsAnswerForEveryTypeOfAnalysis()
@@ -92,7 +92,7 @@ Public Class DatabaseTests
     End Sub
 
     ''' <summary>
-    ''' notes §1.3 B: activities and the zone lists.
+    ''' Activities and the zone lists.
     ''' </summary>
     <Fact>
     Public Sub ZoneListsAndActivityDefaultsComeFromTheDatabase()
@@ -129,7 +129,7 @@ Public Class DatabaseTests
     End Sub
 
     ''' <summary>
-    ''' notes §1.3 C: each construction and glazing list leads to values, library and inference alike.
+    ''' Each construction and glazing list leads to values, library and inference alike.
     ''' </summary>
     <Fact>
     Public Sub ConstructionAndGlazingListsLeadToTheirValues()
@@ -180,7 +180,7 @@ Public Class DatabaseTests
     End Sub
 
     ''' <summary>
-    ''' notes §1.3 D: every HVAC system type the program offers has its ID, heat sources, fuels and
+    ''' Every HVAC system type the program offers has its ID, heat sources, fuels and
     ''' defaults; cooling systems their chillers, ECAs and efficiencies.
     ''' </summary>
     <Fact>
@@ -249,7 +249,7 @@ Public Class DatabaseTests
     End Sub
 
     ''' <summary>
-    ''' notes §1.3 E: hot water, solar, renewables, CHP, transpired collectors and recommendations.
+    ''' Hot water, solar, renewables, CHP, transpired collectors and recommendations.
     ''' </summary>
     <Fact>
     Public Sub HotWaterRenewablesAndRecommendationsComeFromTheDatabase()
