@@ -6,8 +6,8 @@ unsafe class Example
         System.Console.WriteLine("(1,2) > (0,2.00000005): " + Module._greater_than(&a, &b));
         System.Console.WriteLine("(1,2) = (0,2.00000005): " + Module._equal_to(&a, &b));
         System.Console.WriteLine("log*(65536) = " + Module.math_logstar_n(65536));
-        x* v = stackalloc x[3];
-        v[0] = new x { X = 0, Y = 0, Z = 0 }; v[1] = new x { X = 1, Y = 2, Z = 3 }; v[2] = new x { X = 3, Y = 2, Z = 1 };
+        vertex_t* v = stackalloc vertex_t[3];
+        v[0] = new vertex_t { X = 0, Y = 0, Z = 0 }; v[1] = new vertex_t { X = 1, Y = 2, Z = 3 }; v[2] = new vertex_t { X = 3, Y = 2, Z = 1 };
         double* d = stackalloc double[3]; d[0] = 1; d[1] = 0; d[2] = 0;
         double* s = stackalloc double[3]; int i;
         System.Console.WriteLine("Hp along x = " + Module.Hp(v, 3, d, s, &i) + " at vertex " + i);

@@ -248,10 +248,10 @@ internal partial class Module
     /// must be at least 1. Ties keep the lower index, because only a strictly larger projection
     /// wins.
     /// </summary>
-    public unsafe static double Hp(x* vertices, int count, double* direction, double* support, int* index)
+    public unsafe static double Hp(vertex_t* vertices, int count, double* direction, double* support, int* index)
 
     {
-        x* current;
+        vertex_t* current;
         double best;
         int i;
 
@@ -264,7 +264,7 @@ internal partial class Module
         {
             // Points at vertex 1's y (24 + 8 bytes), so current - 8 is its x and current + 8 its
             // z.
-            current = (x*)((nint)vertices + 32L);
+            current = (vertex_t*)((nint)vertices + 32L);
 
             do
             {
@@ -280,7 +280,7 @@ internal partial class Module
                 }
 
                 i = i + 1;
-                current = (x*)((nint)current + 24L);
+                current = (vertex_t*)((nint)current + 24L);
             }
 
             while (i < count);
@@ -297,7 +297,7 @@ internal partial class Module
     /// one with the smallest sqrt(sum / lambda), and returns -1 when none qualifies. Each subset
     /// row starts with its size followed by member vertex indices, and rows are stride ints apart.
     /// </summary>
-    public unsafe static int sub_dist_back(x* vertices, int count, double* lambdas, y* coefficients, int* subsets, int stride)
+    public unsafe static int sub_dist_back(vertex_t* vertices, int count, double* lambdas, coefficient_t* coefficients, int* subsets, int stride)
 
     {
         float bestDistance = default;
@@ -340,7 +340,7 @@ internal partial class Module
                     {
                         // The first member is the anchor that every member's coordinates are
                         // dotted with.
-                        x* anchor = (x*)((nint)vertices + *(int*)((nint)subset + 4) * 24);
+                        vertex_t* anchor = (vertex_t*)((nint)vertices + *(int*)((nint)subset + 4) * 24);
                         float sum = 0f;
 
                         if (1 <= size)
@@ -351,7 +351,7 @@ internal partial class Module
                             do
                             {
                                 int vertexIndex = *member;
-                                x* vertex = (x*)((nint)vertices + vertexIndex * 24);
+                                vertex_t* vertex = (vertex_t*)((nint)vertices + vertexIndex * 24);
 
                                 // The running sum is rounded to float at every step, so the
                                 // distance has single precision even though the inputs are

@@ -30,7 +30,7 @@ internal struct p_shape
 
 /// <summary>A vertex: x, y and z doubles, 24 bytes.</summary>
 [StructLayout(LayoutKind.Sequential)]
-internal struct x
+internal struct vertex_t
 {
     public double X;
     public double Y;
@@ -39,7 +39,7 @@ internal struct x
 
 /// <summary>One coefficient of a subset row (rows hold four).</summary>
 [StructLayout(LayoutKind.Sequential)]
-internal struct y
+internal struct coefficient_t
 {
     public double value;
 }

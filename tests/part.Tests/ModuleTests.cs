@@ -66,10 +66,10 @@ public unsafe class ModuleTests
     [Fact]
     public void SupportMappingPicksTheFarthestVertexAndKeepsTheFirstOnTies()
     {
-        x* v = stackalloc x[3];
-        v[0] = new x { X = 0, Y = 0, Z = 0 };
-        v[1] = new x { X = 1, Y = 2, Z = 3 };
-        v[2] = new x { X = 3, Y = 2, Z = 1 };
+        vertex_t* v = stackalloc vertex_t[3];
+        v[0] = new vertex_t { X = 0, Y = 0, Z = 0 };
+        v[1] = new vertex_t { X = 1, Y = 2, Z = 3 };
+        v[2] = new vertex_t { X = 3, Y = 2, Z = 1 };
         double* d = stackalloc double[3];
         double* s = stackalloc double[3];
         int i;
