@@ -155,7 +155,7 @@ internal partial class Module
     /// byte 8 and the right at byte 12, both 32-bit. The left subtree recurses, and the right is
     /// followed by the loop. values must have room for every node from the starting count.
     /// </summary>
-    public unsafe static void fb(int* count, double* values, sbt_t_shape* node)
+    public unsafe static void collect_inorder(int* count, double* values, sbt_t_shape* node)
 
     {
         uint right;
@@ -168,7 +168,7 @@ internal partial class Module
 
             if (left != 0U)
             {
-                fb(count, values, (sbt_t_shape*)left);
+                collect_inorder(count, values, (sbt_t_shape*)left);
             }
 
             *(double*)(count[0] * 8 + (nint)values) = ((System.Double*)node)[0];
@@ -190,7 +190,7 @@ internal partial class Module
     /// Post-order free: both subtrees are released and their links zeroed before the node itself.
     /// *root is then set to zero so the caller's link does not point at freed memory.
     /// </summary>
-    public unsafe static void fc(sbt_t_shape** root)
+    public unsafe static void free_tree(sbt_t_shape** root)
 
     {
         sbt_t_shape* node;
@@ -199,8 +199,8 @@ internal partial class Module
 
         if (node != null)
         {
-            fc((sbt_t_shape**)((nint)node + 8L));
-            fc((sbt_t_shape**)(*(int*)root + 12));
+            free_tree((sbt_t_shape**)((nint)node + 8L));
+            free_tree((sbt_t_shape**)(*(int*)root + 12));
             node = (sbt_t_shape*)(*(int*)root);
 
             if (node != null)
@@ -217,7 +217,7 @@ internal partial class Module
     /// Counts shapes in the list, linked through byte 16, whose leading int exceeds 2. A null list
     /// gives 0.
     /// </summary>
-    public unsafe static int fp(p_shape* shape)
+    public unsafe static int count_polygons(p_shape* shape)
 
     {
         int count;
@@ -458,11 +458,11 @@ internal partial class Module
     public static double log2(double value)
 
     {
-        return System.Math.Log(value) / ec;
+        return System.Math.Log(value) / ln2;
     }
 
     /// <summary>
-    /// Counts how many times Log(value) / ec can be applied while value stays at least 1, then
+    /// Counts how many times Log(value) / ln2 can be applied while value stays at least 1, then
     /// subtracts one. An n below 1 returns -1.
     /// </summary>
     public static int math_logstar_n(int n)
@@ -478,7 +478,7 @@ internal partial class Module
         {
             double scale;
 
-            scale = 1.0 / ec;
+            scale = 1.0 / ln2;
 
             do
             {
@@ -492,7 +492,7 @@ internal partial class Module
     }
 
     /// <summary>
-    /// Applies Log(value) / ec to n h times and returns ceil(n / result). With h of 0 or less this
+    /// Applies Log(value) / ln2 to n h times and returns ceil(n / result). With h of 0 or less this
     /// is ceil(n / n).
     /// </summary>
     public static int math_N(int n, int h)
@@ -509,7 +509,7 @@ internal partial class Module
         {
             double scale;
 
-            scale = 1.0 / ec;
+            scale = 1.0 / ln2;
             remaining = (uint)h;
 
             do

@@ -56,8 +56,8 @@ internal unsafe struct polyhedron
 
 internal partial class Module
 {
-    /// <summary>ln 2, so that Log(v) / ec is the base-2 logarithm.</summary>
-    public static double ec = System.Math.Log(2.0);
+    /// <summary>ln 2, so that Log(v) / ln2 is the base-2 logarithm.</summary>
+    public static double ln2 = System.Math.Log(2.0);
 
     /// <summary>Counters of the node and trapezoid indexes handed out by fv and fw.</summary>
     public static int eg;
