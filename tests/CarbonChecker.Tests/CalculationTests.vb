@@ -340,6 +340,7 @@ Public Class CalculationTests
                                                                                      Click(f.btnGetHeatingDefault)
                                                                                      Click(f.btnOK)
                                                                                  End Sub)
+        s.WaitFor("boiler and radiators saved", Function() UiDriver.FindForm(Of PriraRia.frmHVACSettings)() Is Nothing)
         OnDialog(Of PriraRia.frmHVACTypes)(s, "HVAC types closed", Sub(f) Click(f.btnOK))
         s.Do("draw a zone", Sub()
                                 Main.Grid.UseGrid = False
