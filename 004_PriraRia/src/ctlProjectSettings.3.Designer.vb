@@ -1,4 +1,0 @@
-Partial Class ctlProjectSettings
-    Inherits System.Windows.Forms.UserControl
-
-End Class
