@@ -124,7 +124,7 @@ End Sub
             Case "Unheated adjoining space"
                 GetZoneSpaceTypeAsEnum = eZoneSpaceType.Unheated_adjoining_space
             
-            Case "Unheated adjoining space"
+            Case "Same space"
                 GetZoneSpaceTypeAsEnum = eZoneSpaceType.SameSpace
         End Select
 
