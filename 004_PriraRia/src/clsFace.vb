@@ -1354,7 +1354,7 @@ CheckFaceIsValidEnd:
         lResult = lResult & Space(pTabCount * 2) & "====== clsFace ============" & vbCrLf
         lResult = lResult & Space(pTabCount * 2) & "EdgesList = "
         For i As Integer = 0 To EdgesList.Count - 1
-            Dim lEdge As clsEdge = EdgesList(i)
+            Dim lEdge As clsEdgeIndexWithDirection = EdgesList(i)
             lResult = lResult & Space((pTabCount + 1) * 2) & "EdgesList[" & i & "] = " & lEdge.DumpToString(0) & vbCrLf
         Next
 
