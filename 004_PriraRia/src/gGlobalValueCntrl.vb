@@ -304,6 +304,9 @@ Public Class gGlobalValueCntrl
         ' shown again.
         ctlNud.Visible = False
         ctlValTextBox.Visible = False
+        ' Locked makes both inputs read-only, so no edit reaches the bound value.
+        ctlNud.ReadOnly = Me.Locked
+        ctlValTextBox.ReadOnly = Me.Locked
 
         ' circle
         Select Case UsedControl
