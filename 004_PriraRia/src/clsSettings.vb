@@ -925,9 +925,16 @@ Class clsSettings
     Public Shared Property HTTP_PROXY_Password As String
         Get
             Dim retVal As String = GetSettingString("HTTP_PROXY_Password", "")
-            Return retVal
+            If retVal = "" Then Return retVal
+            Try
+                Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(retVal), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+            Catch ex As Exception
+                'Saved before the password was encrypted
+                Return retVal
+            End Try
         End Get
         Set(ByVal value As String)
+            If value <> "" Then value = Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(value), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
             SetSettingString("HTTP_PROXY_Password", value)
         End Set
     End Property

@@ -145,7 +145,14 @@ Public Class OptionsHelpAboutTests
         s.WaitFor("the dialog closed", Function() UiDriver.FindForm(Of PriraRia.frmLANSettings)() Is Nothing)
         s.Check("they are in the registry", Function() Stored("HTTP_PROXY_UseHttpProxy") = "True" AndAlso Stored("HTTP_PROXY_Address") = "proxy.lan" _
                     AndAlso Stored("HTTP_PROXY_Port") = "3128" AndAlso Stored("HTTP_PROXY_PasswordRequired") = "True" _
-                    AndAlso Stored("HTTP_PROXY_UserName") = "alice" AndAlso Stored("HTTP_PROXY_Password") = "secret")
+                    AndAlso Stored("HTTP_PROXY_UserName") = "alice" AndAlso Stored("HTTP_PROXY_Password") <> "" AndAlso Stored("HTTP_PROXY_Password") <> "secret")
+        s.Do("Tools > LAN Settings again", Sub() Main.mnuItemLANSettings.PerformClick())
+        s.WaitFor("the password shown again", Function()
+                                                   Dim f = UiDriver.FindForm(Of PriraRia.frmLANSettings)()
+                                                   Return f IsNot Nothing AndAlso f.ctlHttpProxy.txtPassword.Text = "secret"
+                                               End Function)
+        s.Do("Cancel", Sub() UiDriver.FindForm(Of PriraRia.frmLANSettings)().btnCancel.PerformClick())
+        s.WaitFor("the dialog closed again", Function() UiDriver.FindForm(Of PriraRia.frmLANSettings)() Is Nothing)
         CheckMainUsable(s)
         StartTests.CloseMain(s)
     End Sub
