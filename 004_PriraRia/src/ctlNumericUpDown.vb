@@ -1462,8 +1462,9 @@ Public Class ctlNumericUpDown
     End Sub
 
     ''' <summary>
-    ''' Returns 0 for "", for "-", for text IsNumeric rejects, and on a FormatException; an
-    ''' OverflowException from Decimal.Parse is not caught. IsNumeric and Decimal.Parse use the
+    ''' Returns 0 for "", for "-", for text IsNumeric rejects, and on a FormatException. A number
+    ''' too large for a Decimal gives Decimal.MaxValue, or Decimal.MinValue when the text holds a
+    ''' minus, which the range checks then refuse or clamp. IsNumeric and Decimal.Parse use the
     ''' current culture.
     ''' </summary>
     Private Shared Function SafeDecimalParse(ByVal pText As String) As Decimal
@@ -1476,6 +1477,8 @@ Public Class ctlNumericUpDown
             End If
         Catch ex As FormatException
             tmp_returnValue = Nothing
+        Catch ex As OverflowException
+            tmp_returnValue = If(pText.Contains("-"), Decimal.MinValue, Decimal.MaxValue)
         End Try
         Return tmp_returnValue
     End Function
@@ -1499,6 +1502,8 @@ Public Class ctlNumericUpDown
             End If
         Catch ex As FormatException
             tmp_returnValue = Nothing
+        Catch ex As OverflowException
+            tmp_returnValue = If(pText.Contains("-"), Decimal.MinValue, Decimal.MaxValue)
         End Try
         Return tmp_returnValue
     End Function

@@ -2288,6 +2288,9 @@ Public Class gGlobalValidatedTextBoxCntrl
         Catch ex As FormatException
             xDecimal = 0
             ' NB - we parsed in a totally unexpected value and it simply couldn't be parsed.
+        Catch ex As OverflowException
+            ' Too large for a Decimal: the nearest Decimal, which the range checks then refuse or clamp.
+            xDecimal = If(pText.Contains("-"), Decimal.MinValue, Decimal.MaxValue)
         End Try
 
         Return xDecimal
@@ -2316,6 +2319,9 @@ Public Class gGlobalValidatedTextBoxCntrl
         Catch ex As FormatException
             xDecimal = 0
             ' NB - we parsed in a totally unexpected value and it simply couldn't be parsed.
+        Catch ex As OverflowException
+            ' Too large for a Decimal: the nearest Decimal, which the range checks then refuse or clamp.
+            xDecimal = If(pText.Contains("-"), Decimal.MinValue, Decimal.MaxValue)
         End Try
 
         Return xDecimal

@@ -77,6 +77,14 @@ Public Class OptionsHelpAboutTests
     End Property
 
     ''' <summary>
+    ''' Ctrl+V as the box receives it from the keyboard.
+    ''' </summary>
+    Private Shared Sub PasteInto(ByVal pBox As System.Windows.Forms.Control, ByVal pText As String)
+        System.Windows.Forms.Clipboard.SetText(pText)
+        UiDriver.CallProtected(pBox, "OnKeyPress", New System.Windows.Forms.KeyPressEventArgs(ChrW(22)))
+    End Sub
+
+    ''' <summary>
     ''' A dialog that only hid itself must not leave the main window disabled.
     ''' </summary>
     Private Shared Sub CheckMainUsable(ByVal s As UiScript)
@@ -88,6 +96,8 @@ Public Class OptionsHelpAboutTests
         s.Do("a warning turned off earlier", Sub() PriraRia.clsSettings.WARNING_DISABLED_AdjacencyWarning = True)
         s.Do("Tools > Options", Sub() Main.mnuItemOptions.PerformClick())
         s.WaitFor("the options dialog", Function() UiDriver.FindForm(Of PriraRia.frmOptions)() IsNot Nothing)
+        s.Do("a 30-digit number pasted into the undo memory", Sub() PasteInto(UiDriver.FindForm(Of PriraRia.frmOptions)().nudUndoRedoStackSizeMB, New String("9"c, 30)))
+        s.Check("it is refused, the box stays within its range", Function() UiDriver.FindForm(Of PriraRia.frmOptions)().nudUndoRedoStackSizeMB.Value <= 1000)
         s.Do("change grid, undo memory, line width, snapping, a colour, warnings and the code, then OK",
              Sub()
                  Dim f = UiDriver.FindForm(Of PriraRia.frmOptions)()
@@ -132,6 +142,12 @@ Public Class OptionsHelpAboutTests
         StartTests.CancelStartDialog(s)
         s.Do("Tools > LAN Settings", Sub() Main.mnuItemLANSettings.PerformClick())
         s.WaitFor("the LAN dialog", Function() UiDriver.FindForm(Of PriraRia.frmLANSettings)() IsNot Nothing)
+        s.Do("a 30-digit number pasted as the port", Sub()
+                                                         Dim p = UiDriver.FindForm(Of PriraRia.frmLANSettings)().ctlHttpProxy
+                                                         p.chkUseProxy.Checked = True
+                                                         PasteInto(p.txtPort, New String("9"c, 30))
+                                                     End Sub)
+        s.Check("it is refused, the port stays within its range", Function() UiDriver.FindForm(Of PriraRia.frmLANSettings)().ctlHttpProxy.txtPort.Value <= 65535)
         s.Do("a proxy with a password, then OK", Sub()
                                                      Dim p = UiDriver.FindForm(Of PriraRia.frmLANSettings)().ctlHttpProxy
                                                      p.chkUseProxy.Checked = True
