@@ -511,7 +511,7 @@ CheckFaceIsValidEnd:
         For i = 0 To Me.TrianglesList.Count - 1
             lTriangle3D = Me.TrianglesList.Item(i)
             lPolyhedron = _
-            New clsPolyhedron(lTriangle3D, Me.UnitNormal, 0.4, False, False)
+            New clsPolyhedron(lTriangle3D, Me.UnitNormal, 0.4, False, True)
             Me.VeryCloseTriangleSolidListWallBack.Add(lPolyhedron)
         Next
     End Sub

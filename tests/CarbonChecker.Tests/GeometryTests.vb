@@ -16,6 +16,7 @@ Partial Public Class GeometryTests
     <InlineData("RotateMoveDelete")>
     <InlineData("ZoneAttributesAndMerge")>
     <InlineData("Adjacencies")>
+    <InlineData("VeryCloseAdjacencyOfASlantingWall")>
     <InlineData("OverlapInValidityReport")>
     <InlineData("Compass")>
     <InlineData("View3D")>
@@ -329,6 +330,33 @@ Partial Public Class GeometryTests
                                                                                      f.btnOK.PerformClick()
                                                                                  End Sub)
         s.WaitFor("the north wall is 40% underground", Function() Math.Abs(CType(Zone(0).Surfaces(2), PriraRia.clsSurface).AdjacenciesForThisSurfaceFromZoneNotSavedExtra.UndergroundAdjacencyAreaInMetres - 0.4 * Metres(120) * 3) < 0.01)
+        CloseUnsaved(s)
+    End Sub
+
+    ''' <summary>
+    ''' The second zone's west wall slants from 1 px east to 1 px west of the first zone's east wall.
+    ''' The very close adjacency takes the slant from 0.375 px inside the east wall to 0.4 px
+    ''' outside it, 0.775 px of the 2 px across the wall's 80 px.
+    ''' </summary>
+    Private Shared Sub Scenario_VeryCloseAdjacencyOfASlantingWall(ByVal s As UiScript)
+        NewPlan(s)
+        DrawZone(s, 100, 100)
+        s.Do("freehand mode, four corners east of the first zone, then C", Sub()
+                                                                                UiDriver.ClickToolbar(Main.btnFreehandZone)
+                                                                                For Each pt In New System.Drawing.Point() {New System.Drawing.Point(221, 100), New System.Drawing.Point(340, 100), New System.Drawing.Point(340, 180), New System.Drawing.Point(219, 180)}
+                                                                                    UiDriver.Mouse(Main.pnlLayer, "Move", System.Windows.Forms.MouseButtons.None, pt.X, pt.Y)
+                                                                                    UiDriver.Mouse(Main.pnlLayer, "Down", System.Windows.Forms.MouseButtons.Left, pt.X, pt.Y)
+                                                                                Next
+                                                                                UiDriver.KeyUp(Main, System.Windows.Forms.Keys.C)
+                                                                            End Sub)
+        Answer(Of PriraRia.frmZoneSettings)(s, "depth 3 m", Sub(f)
+                                                             SetValue(f.nudDepth, 3)
+                                                             f.cmdOK.PerformClick()
+                                                         End Sub)
+        s.WaitFor("zone added", Function() Zones.Count = 2)
+        s.Do("Project > Calculate Adjacencies", Sub() Main.mnuUpdateAdjacencies.PerformClick())
+        s.WaitFor("one very close adjacency, 31 px of the slanting wall", Function() PriraRia.basGlobal.g_bAdjacenciesCalculated AndAlso Zone(0).VeryCloseAdjacencies.Count = 1 _
+                      AndAlso Math.Abs(CType(Zone(0).VeryCloseAdjacencies(1), PriraRia.clsAdjacency).AreaInMetres - Metres(40 * 0.775) * 3) < 0.01)
         CloseUnsaved(s)
     End Sub
 
