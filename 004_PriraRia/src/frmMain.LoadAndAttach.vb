@@ -9,7 +9,7 @@ Partial Friend Class frmMain
 
     Private Sub LoadFileNameZippedOrUnzippedProject(ByVal sFileName As String)
 
-        Dim bf As New BinaryFormatter
+        Dim bf As New BinaryFormatter With {.Binder = New clsProjectFileBinder()}
 
         Dim LastBackupFirmDocument As TreeNode = Nothing
         Dim FirmDocumentToPrint As TreeNode = Nothing

@@ -90,6 +90,7 @@ Public Class ProjectFileTests
     <InlineData("NotAProject.ccz")>
     <InlineData("WrongPassword.ccz")>
     <InlineData("Newer.ccz")>
+    <InlineData("ForeignType.ccz")>
     Public Sub BadFile_IsRefused(ByVal pFileName As String)
         Dim sHome As String = UiDriver.NewHome()
         Dim r = UiDriver.RunScenario("BadFile", sHome, System.IO.Path.Combine(sHome, pFileName), "")
@@ -287,7 +288,7 @@ Public Class ProjectFileTests
         DrawRectangle(s, 100, 100, 220, 180)
         s.Do("write it as an older program did, with a type of analysis no longer offered", Sub()
                                                                                                 PriraRia.basProjectVariables.g_sTypeOfAnalysis = "England and Wales Building Regulations Part L 2010"
-                                                                                                System.IO.File.WriteAllBytes(File, ProjectStream(76))
+                                                                                                System.IO.File.WriteAllBytes(File, ProjectStream(76L))
                                                                                             End Sub)
         CloseProject(s)
         Open(s, File)
@@ -314,7 +315,7 @@ Public Class ProjectFileTests
     ''' </summary>
     Private Shared Sub Scenario_BadFile(ByVal s As UiScript)
         Dim sKind As String = System.IO.Path.GetFileNameWithoutExtension(File)
-        Dim sMessage As String = If(sKind = "Truncated", "this project file is corrupted and can't be opened",
+        Dim sMessage As String = If(sKind = "Truncated" OrElse sKind = "ForeignType", "this project file is corrupted and can't be opened",
                                  If(sKind = "Newer", "is for a later version of Carbon Checker and cannot be opened", "Count not open invalid/corrupt file"))
         StartNew(s)
         DrawRectangle(s, 100, 100, 220, 180)
@@ -330,7 +331,7 @@ Public Class ProjectFileTests
     ''' The open project as Save writes it, unzipped (SaveSerialize, SaveNonUndoSerialize), with its
     ''' leading file version written as pVersion.
     ''' </summary>
-    Private Shared Function ProjectStream(ByVal pVersion As Long) As Byte()
+    Private Shared Function ProjectStream(ByVal pVersion As Object) As Byte()
         Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
         Dim msProject As New System.IO.MemoryStream()
         PriraRia.basSerialize.SaveSerialize(bf, msProject, PriraRia.basGlobalSettings.Layers, Main.tvBuilding.Nodes(0), Main.tvBuilding.SelectedNode, False)
@@ -358,14 +359,16 @@ Public Class ProjectFileTests
     Private Shared Function BadFile(ByVal pKind As String) As Byte()
         Select Case pKind
             Case "Truncated"
-                Dim ab = ProjectStream(77)
+                Dim ab = ProjectStream(77L)
                 Return ab.Take(ab.Length \ 2).ToArray()
             Case "NotAProject"
                 Return System.Text.Encoding.ASCII.GetBytes("Notes on the building, not a project.")
             Case "WrongPassword"
-                Return Zipped(ProjectStream(77), "not the program's password")
+                Return Zipped(ProjectStream(77L), "not the program's password")
+            Case "ForeignType" ' the version as a framework enum that no project file holds
+                Return Zipped(ProjectStream(CType(77, DayOfWeek)), PriraRia.clsZippedProjectFile.ZIP_FILE_PASSWORD)
             Case Else ' Newer
-                Return Zipped(ProjectStream(78), PriraRia.clsZippedProjectFile.ZIP_FILE_PASSWORD)
+                Return Zipped(ProjectStream(78L), PriraRia.clsZippedProjectFile.ZIP_FILE_PASSWORD)
         End Select
     End Function
 
